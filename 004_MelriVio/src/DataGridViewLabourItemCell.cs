@@ -1,0 +1,70 @@
+using System;
+using System.Windows.Forms;
+using System.ComponentModel;
+
+using MelriVio.Data;
+
+namespace MelriVio
+{
+    /// <summary>
+    /// Grid cell whose value is a LabourItem object; it shows the item's DisplayName and edits it
+    /// through LabourItemEditingControl.
+    /// </summary>
+    public class DataGridViewLabourItemCell : DataGridViewTextBoxCell
+    {
+        public override void InitializeEditingControl(int rowIndex, object initialFormattedValue, DataGridViewCellStyle dataGridViewCellStyle)
+        {
+            base.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle);
+
+            // EditType makes the grid create a LabourItemEditingControl, so this cast matches;
+            // base setup runs before the item is assigned.
+            LabourItemEditingControl ctl = this.DataGridView.EditingControl as LabourItemEditingControl;
+            ctl.Value = (LabourItem)this.Value;
+        }
+
+        public override Type EditType
+        {
+            get
+            {
+                return typeof(LabourItemEditingControl);
+            }
+        }
+
+        public override Type ValueType
+        {
+            get
+            {
+                return typeof(LabourItem);
+            }
+        }
+
+        public override object DefaultNewRowValue
+        {
+            get
+            {
+                return DBNull.Value;
+            }
+        }
+
+        /// <summary>
+        /// The editor's result is stored unchanged, with no type conversion.
+        /// </summary>
+        public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, TypeConverter formattedValueTypeConverter, TypeConverter valueTypeConverter)
+        {
+            return formattedValue;
+        }
+
+        protected override object GetFormattedValue(object value, int rowIndex, ref DataGridViewCellStyle cellStyle, TypeConverter valueTypeConverter, TypeConverter formattedValueTypeConverter, DataGridViewDataErrorContexts context)
+        {
+            // Null and the DBNull new-row default use base formatting.
+            if (value == DBNull.Value || value == null)
+            {
+                return base.GetFormattedValue(value, rowIndex, ref cellStyle, valueTypeConverter, formattedValueTypeConverter, context);
+            }
+            else
+            {
+                return ((LabourItem)value).DisplayName;
+            }
+        }
+    }
+}

@@ -1,0 +1,19 @@
+namespace MelriVio
+{
+    /// <summary>
+    /// Values are explicit, so Credit follows Unknown; renumbering changes stored integers'
+    /// meaning.
+    /// </summary>
+    public enum PaymentTypeKind
+    {
+        Debit = 0,
+        Cash = 1,
+        CreditCard = 2,
+        Charge = 3,
+        Redemption = 4,
+        Cheque = 5,
+        BalanceForward = 6,
+        Unknown = 7,
+        Credit = 8,
+    }
+}

@@ -1,0 +1,14 @@
+namespace MelriVio
+{
+    /// <summary>
+    /// Identifies user-renamable labels; keep numbers fixed once values are saved.
+    /// </summary>
+    public enum ValueKind
+    {
+        ServiceItemsTabText = 0,
+        ServiceItemText = 1,
+        CounterText = 2,
+        SerialNumberText = 3,
+        PlateText = 4,
+    }
+}

@@ -1,0 +1,90 @@
+Namespace Customer
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class AgedListParameterUserControl
+    Inherits ParameterUserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.OrderByComboBox = New System.Windows.Forms.ComboBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.AsAtDateTimePicker = New System.Windows.Forms.DateTimePicker
+        Me.SuspendLayout()
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(173, 6)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(55, 13)
+        Me.Label2.TabIndex = 3
+        Me.Label2.Text = "Order by:"
+        '
+        'OrderByComboBox
+        '
+        Me.OrderByComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.OrderByComboBox.FormattingEnabled = True
+        Me.OrderByComboBox.Items.AddRange(New Object() {"Id", "Name"})
+        Me.OrderByComboBox.Location = New System.Drawing.Point(229, 3)
+        Me.OrderByComboBox.Name = "OrderByComboBox"
+        Me.OrderByComboBox.Size = New System.Drawing.Size(121, 21)
+        Me.OrderByComboBox.TabIndex = 2
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(3, 6)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(35, 13)
+        Me.Label1.TabIndex = 4
+        Me.Label1.Text = "As at:"
+        '
+        'AsAtDateTimePicker
+        '
+        Me.AsAtDateTimePicker.CustomFormat = "MMM yyyy"
+        Me.AsAtDateTimePicker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.AsAtDateTimePicker.Location = New System.Drawing.Point(45, 3)
+        Me.AsAtDateTimePicker.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.AsAtDateTimePicker.Name = "AsAtDateTimePicker"
+        Me.AsAtDateTimePicker.Size = New System.Drawing.Size(122, 22)
+        Me.AsAtDateTimePicker.TabIndex = 5
+        '
+        'AgedListParameterUserControl
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.AsAtDateTimePicker)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.OrderByComboBox)
+        Me.Name = "AgedListParameterUserControl"
+        Me.Size = New System.Drawing.Size(457, 34)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents OrderByComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents AsAtDateTimePicker As System.Windows.Forms.DateTimePicker
+
+End Class
+End Namespace

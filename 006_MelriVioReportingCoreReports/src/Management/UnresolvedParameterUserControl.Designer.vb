@@ -1,0 +1,66 @@
+Namespace Management
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+<Global.System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Naming", "CA1726")> _
+Partial Class UnresolvedParameterUserControl
+    Inherits MelriVio.Reporting.CoreReports.ParameterUserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.StartDateTimePicker = New System.Windows.Forms.DateTimePicker
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(3, 6)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(34, 13)
+        Me.Label1.TabIndex = 4
+        Me.Label1.Text = "Start:"
+        '
+        'StartDateTimePicker
+        '
+        Me.StartDateTimePicker.CustomFormat = ""
+        Me.StartDateTimePicker.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.StartDateTimePicker.Location = New System.Drawing.Point(45, 3)
+        Me.StartDateTimePicker.MinDate = New Date(1900, 1, 1, 0, 0, 0, 0)
+        Me.StartDateTimePicker.Name = "StartDateTimePicker"
+        Me.StartDateTimePicker.Size = New System.Drawing.Size(122, 22)
+        Me.StartDateTimePicker.TabIndex = 5
+        '
+        'UnresolvedParameterUserControl
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.StartDateTimePicker)
+        Me.Controls.Add(Me.Label1)
+        Me.Name = "UnresolvedParameterUserControl"
+        Me.Size = New System.Drawing.Size(457, 34)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents StartDateTimePicker As System.Windows.Forms.DateTimePicker
+
+End Class
+End Namespace
