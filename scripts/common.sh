@@ -3,16 +3,13 @@ ROOT=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 export MONO_IOMAP=all
 export DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1 DOTNET_SKIP_FIRST_TIME_EXPERIENCE=1
 
-# Projects in the build, in order. A project joins this list as soon as it compiles;
-# the README says which are still out and why.
-BUILD_PROJECTS=(
-  stubs/XtremeCommandBars/XtremeCommandBars.csproj
-  001_AxXtremeCommandBars/src/AxXtremeCommandBars.csproj
-  002_XtremeCalendarControl/src/XtremeCalendarControl.csproj
-  003_XtremeShortcutBar/src/XtremeShortcutBar.csproj
-)
-# Test assemblies (relative to ROOT) run by test.sh.
+export LANG=${LANG:-en_US.UTF-8}
+[ "$LANG" = C.UTF-8 ] && export LANG=en_US.UTF-8  # the program needs a real region (RegionInfo)
+
+# Everything in MelriVio.sln builds; test assemblies (relative to ROOT) run by test.sh.
 TEST_ASSEMBLIES=(
+  tests/MelriVio.Tests/bin/Debug/net48/MelriVio.Tests.dll
+  tests/MelriVio.Reporting.Tests/bin/Debug/net48/MelriVio.Reporting.Tests.dll
 )
 
 install_deps() {
@@ -28,11 +25,7 @@ install_deps() {
 }
 
 build_all() {
-  local p
-  for p in "${BUILD_PROJECTS[@]}"; do
-    echo "== build $p"
-    dotnet build "$ROOT/$p" -nologo -v:q -clp:ErrorsOnly || return 1
-  done
+  dotnet build "$ROOT/MelriVio.sln" -nologo -v:q -clp:ErrorsOnly
 }
 
 start_services() {

@@ -118,7 +118,7 @@ namespace MelriVio
             {
                 // Without a given start, the start is the current time passed through
                 // RoundDateToMinuteInterval with 15, and the end is 30 minutes after it.
-                item.StartTime = DateTime.Now.RoundDateToMinuteInterval(15);
+                item.StartTime = DateTime.Now.RoundDateToMinuteInterval(15, RoundingDirection.Round);
                 item.EndTime = item.StartTime.AddMinutes(30);
             }
 

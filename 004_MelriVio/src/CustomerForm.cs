@@ -1,12 +1,9 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
-using MelriVio.Data.Logic;
 using MelriVio.Properties;
 using XtremeCommandBars;
-using MelriVio.Reporting.CoreSubreportProviders;
 using MelriVio.Reporting;
-using Customer = MelriVio.Data.Linq.dbo.Customer;
 
 namespace MelriVio
 {
@@ -19,7 +16,7 @@ namespace MelriVio
 			// This must follow InitializeComponent, which creates dataItemUserControl.
 			this.DataItemControl = this.dataItemUserControl;
 
-			this.Icon = Resources.Customer_16x16.ToIcon();
+			this.Icon = Resources.Customer_16x16.ToIcon(16, true);
 		}
 
 		private void ribbonBar_AccountReceivablesPaymentButtonClick( object sender,

@@ -7,7 +7,7 @@ using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 
-using MelriVio.Core;
+using static MelriVio.Core;
 using MelriVio.Data;
 using MelriVio.Properties;
 using MelriVio.Reporting.CoreReports.Customer;

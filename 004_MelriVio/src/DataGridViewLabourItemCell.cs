@@ -14,10 +14,8 @@ namespace MelriVio
     {
         public override void InitializeEditingControl(int rowIndex, object initialFormattedValue, DataGridViewCellStyle dataGridViewCellStyle)
         {
-            base.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle);
-
-            // EditType makes the grid create a LabourItemEditingControl, so this cast matches;
-            // base setup runs before the item is assigned.
+            // EditType makes the grid create a LabourItemEditingControl, so this cast matches. The
+            // text box cell's setup is not run: under Mono it puts a text box in the editor's place.
             LabourItemEditingControl ctl = this.DataGridView.EditingControl as LabourItemEditingControl;
             ctl.Value = (LabourItem)this.Value;
         }

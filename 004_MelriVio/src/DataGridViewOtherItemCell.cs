@@ -14,10 +14,8 @@ namespace MelriVio
     {
         public override void InitializeEditingControl(int rowIndex, object initialFormattedValue, DataGridViewCellStyle dataGridViewCellStyle)
         {
-            base.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle);
-
-            // EditType makes the grid create an OtherItemEditingControl, so this cast matches;
-            // base setup runs first, then the item is handed over.
+            // EditType makes the grid create an OtherItemEditingControl, so this cast matches. The
+            // text box cell's setup is not run: under Mono it puts a text box in the editor's place.
             OtherItemEditingControl ctl = this.DataGridView.EditingControl as OtherItemEditingControl;
             ctl.Value = (OtherItem)this.Value;
         }

@@ -1,6 +1,6 @@
 using System;
 using System.Windows.Forms;
-using Core;
+using static MelriVio.Core;
 using MelriVio.Data;
 using System.ComponentModel;
 

@@ -6,7 +6,6 @@ using System.Data;
 using System.Windows.Forms;
 using System.Linq;
 using System.Data.Linq;
-using LinkLabel2.Classes;
 using MelriVio.Data;
 using System.Threading;
 using System.ServiceModel;

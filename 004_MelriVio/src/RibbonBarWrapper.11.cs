@@ -2,7 +2,7 @@ using System;
 using System.Windows.Forms;
 using System.Reflection;
 using XtremeCommandBars;
-using MelriVio.Core;
+using static MelriVio.Core;
 using MelriVio.Data;
 using MelriVio.Properties;
 

@@ -1,4 +1,4 @@
-using MelriVio.Core;
+using static MelriVio.Core;
 using XtremeCommandBars;
 using _DCommandBarsEvents_ExecuteEvent = AxXtremeCommandBars._DCommandBarsEvents_ExecuteEvent;
 
@@ -429,9 +429,9 @@ namespace MelriVio
                 return;
             if (matchButtonClick(control, _homeNewTechnicianButton, OnNewTechnicianButtonClick))
                 return;
-            // A null _NewEntityButton simply makes this check fail, and the interaction check
+            // A null _newEntityButton simply makes this check fail, and the interaction check
             // below is still tried.
-            if (matchButtonClick(control, _NewEntityButton, OnNewEntityButtonClick))
+            if (matchButtonClick(control, _newEntityButton, OnNewEntityButtonClick))
                 return;
             if (matchButtonClick(control, _homeNewInteractionButton, OnHomeNewInteractionButtonClick))
                 return;

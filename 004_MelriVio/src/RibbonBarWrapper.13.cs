@@ -162,7 +162,7 @@ namespace MelriVio
             if (matchButtonClick(control, _checkoutOrderButton, OnCheckoutOrderButtonClick)) return;
             // The field name starts with an upper case D, unlike the other fields. Use it exactly
             // as declared when referring to it.
-            if (matchButtonClick(control, _DeleteEntityButton, OnDeleteEntityButtonClick)) return;
+            if (matchButtonClick(control, _deleteEntityButton, OnDeleteEntityButtonClick)) return;
             if (matchButtonClick(control, _accountReceivablesPaymentButton, OnAccountReceivablesPaymentButtonClick)) return;
             if (matchButtonClick(control, _accountReceivablesInterestButton, OnAccountReceivablesInterestButtonClick)) return;
             if (matchButtonClick(control, _cancelEstimateButton, OnCancelEstimateButtonClick)) return;

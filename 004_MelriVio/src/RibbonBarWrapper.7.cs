@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using XtremeCommandBars;
 using System.Windows.Forms;
 using log4net.Core;
-using MelriVio.Core;
+using static MelriVio.Core;
 
 namespace MelriVio
 {

@@ -1,18 +1,11 @@
 using System.Windows.Forms;
 
-using HtmlAgilityPack;
 
-using MelriVio.Controls;
 using MelriVio.Data;
-using MelriVio.ReportingSystem;
-using MelriVio.ReportingSystem.Base;
-using MelriVio.Reporting.BaseReports;
 using MelriVio.Reporting.CoreReports;
-using MelriVio.Reporting.Design;
 
 using AxXtremeCommandBars;
 using XtremeCommandBars;
-using MelriVio.ETCSystem;
 
 namespace MelriVio
 {
@@ -179,11 +172,6 @@ namespace MelriVio
 
         #region Home
 
-        private RibbonTab _homeTab;
-        private RibbonGroup _homeNewGroup;
-        private CommandBarButton _homeNewInteractionButton;
-        private CommandBarButton _homeNewOrderButton;
-        private CommandBarButton _homeNewEstimateButton;
         private CommandBarButton _homeNewCustomerButton;
         private CommandBarButton _homeNewSupplierButton;
         private CommandBarButton _homeNewAppointmentButton;
@@ -191,9 +179,6 @@ namespace MelriVio
         private CommandBarButton _homeNewStockItemButton;
         private CommandBarButton _homeNewOtherItemButton;
         private CommandBarButton _homeNewTechnicianButton;
-        private CommandBarPopup _homeNewItemsButton;
-        private RibbonGroup _homeActionGroup;
-        private CommandBarComboBox _homeSearchComboBox;
 
         /// <summary>
         /// This is the next id the add helpers will hand out. It starts at 200, the same value as
@@ -214,15 +199,6 @@ namespace MelriVio
 
         #region Orders
 
-        private RibbonTab _ordersTab;
-        private RibbonGroup _commonOrdersGroup;
-        private CommandBarButton _newOrderButton;
-        private CommandBarButton _newEstimateButton;
-        private CommandBarButton _openOrderButton;
-        private CommandBarButton _refreshOrdersButton;
-        private RibbonGroup _actionOrdersGroup;
-        private CommandBarButton _creditOrderButton;
-        private CommandBarButton _voidOrderButton;
         private CommandBarButton _duplicateOrderButton;
         private CommandBarButton _completeOrderButton;
         private CommandBarButton _checkoutOrderButton;
@@ -278,37 +254,16 @@ namespace MelriVio
         private CommandBarButton _customerStatementReportButton;
         private CommandBarButton _customerChargesReportButton;
         private CommandBarButton _customerAccountHistoryReportButton;
-        private CommandBarButton _customerAgedListReportButton;
-        private CommandBarButton _allCustomerAccountStatementsReportButton;
-        private CommandBarButton _selectedCustomerAccountStatementsReportButton;
-        private CommandBarPopup _customerAccountStatementsReportPopup;
-        private CommandBarButton _customerCreditReportButton;
-        private CommandBarButton _customerOutstandingChargeListButton;
-        private RibbonGroup _findCustomersGroup;
-        private CommandBarButton _findCustomerButton;
-        private CommandBarButton _goToCustomerButton;
-        private CommandBarPopup _selectCustomerButton;
-        private CommandBarControl _selectAllCustomerButton;
-        private CommandBarControl _selectNoneCustomerButton;
-        private CommandBarControl _selectInvertedCustomerButton;
-        private CommandBarButton _clearFindCustomerButton;
 
         #endregion
 
         #region Appointments
 
-        private RibbonTab _appointmentsTab;
-        private RibbonGroup _appointmentsCustomersGroup;
-        private CommandBarButton _newAppointmentButton;
-        private CommandBarButton _deleteCustomerAppointmentButton;
-        private CommandBarButton _refreshAppointmentsButton;
-        private CommandBarButton _printAppointmentsButton;
 
         #endregion
 
         #region Suppliers
 
-        private RibbonTab _suppliersTab;
         private RibbonGroup _commonSuppliersGroup;
         private CommandBarButton _newSupplierButton;
         private CommandBarButton _openSupplierButton;
@@ -366,35 +321,11 @@ namespace MelriVio
         private RibbonGroup _commonServiceGroup;
         private CommandBarButton _newServiceItemButton;
         private CommandBarButton _openServiceItemButton;
-        private CommandBarButton _deleteServiceItemButton;
-        private CommandBarButton _refreshServiceButton;
-        private RibbonGroup _displayServiceItemsGroup;
-        private CommandBarButton _displayServiceItemsShowAllButton;
-        private CommandBarButton _displayServiceItemsShowActiveButton;
-        private CommandBarButton _displayServiceItemsShowInactiveButton;
-        private RibbonGroup _labourReportsGroup;
-        private CommandBarButton _serviceHistoryReportButton;
-        private RibbonGroup _findServiceItemsGroup;
-        private CommandBarButton _findServiceItemButton;
-        private CommandBarButton _goToServiceItemButton;
-        private CommandBarPopup _selectServiceItemButton;
-        private CommandBarControl _selectAllServiceItemButton;
-        private CommandBarControl _selectNoneServiceItemButton;
-        private CommandBarControl _selectInvertedServiceItemButton;
-        private CommandBarButton _clearFindServiceItemButton;
 
         #endregion
 
         #region Other Items
 
-        private RibbonTab _otherTab;
-        private RibbonGroup _commonOtherGroup;
-        private CommandBarButton _newOtherButton;
-        private CommandBarButton _openOtherButton;
-        private CommandBarButton _deleteOtherButton;
-        private CommandBarButton _refreshOtherButton;
-        private RibbonGroup _displayOthersGroup;
-        private CommandBarButton _displayOthersShowAllButton;
         private CommandBarButton _displayOthersShowActiveButton;
         private CommandBarButton _displayOthersShowInactiveButton;
         private RibbonGroup _otherReportsGroup;
@@ -474,8 +405,8 @@ namespace MelriVio
         private RibbonGroup _actionsEntityGroup;
 
         private CommandBarButton _saveAndCloseEntityButton;
-        private CommandBarButton _DeleteEntityButton;
-        private CommandBarButton _NewEntityButton;
+        private CommandBarButton _deleteEntityButton;
+        private CommandBarButton _newEntityButton;
 
         /// <summary>
         /// Quick access controls are held as the base control type, so any control type can be
@@ -483,23 +414,13 @@ namespace MelriVio
         /// </summary>
         private CommandBarControl _saveQuickAccessButton;
         private CommandBarControl _printQuickAccessButton;
-        private CommandBarControl _labourQuickAccessButton;
-        private CommandBarControl _searchQuickAccessButton;
-        private CommandBarControl _accountQuickAccessButton;
 
         #endregion
 
         #region Appointments Tab
 
-        private RibbonGroup _appointmentOptionsGroup;
-        private CommandBarComboBox _appointmentShowAsComboBox;
 
-        private RibbonGroup _appointmentTagsGroup;
-        private CommandBarButton _AppointmentPrivateButton;
-        private CommandBarButton _AppointmentHighImportanceButton;
-        private CommandBarButton _AppointmentLowImportanceButton;
 
-        private CommandBarButton _decodeSerialNumberButton;
 
         #endregion
 

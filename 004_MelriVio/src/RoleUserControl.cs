@@ -4,7 +4,6 @@ using System.Linq;
 using System.Windows.Forms;
 using MelriVio.Data;
 using System.Reflection;
-using MelriVio.Helpers;
 using MelriVio.Properties;
 
 namespace MelriVio
@@ -59,9 +58,8 @@ namespace MelriVio
 		/// </summary>
 		private void wirePropertyGrids(Role role)
 		{
-			// Each wrapper getter builds a new settings object, so the instance passed to
-			// setReadOnly is not the one later shown in the grid; this only works because the
-			// read-only flag lives on type-level cached attributes.
+			// The read-only flag lives on type-level cached attributes, so it applies to the
+			// settings objects shown in the grids.
 			var wrapper = new RoleWrapper(role);
 
 			setReadOnly(wrapper.TabSettings, role.IsSystem);
@@ -115,7 +113,8 @@ namespace MelriVio
 				// change applies to every instance of the settings type, not just this wrapper's
 				// object; each call therefore sets the flag explicitly rather than relying on a
 				// previous state.
-				fieldInfo = attribute.GetType().GetField("isReadOnly", BindingFlags.NonPublic | BindingFlags.Instance);
+				fieldInfo = attribute.GetType().GetField("isReadOnly", BindingFlags.NonPublic | BindingFlags.Instance)
+					?? attribute.GetType().GetField("<IsReadOnly>k__BackingField", BindingFlags.NonPublic | BindingFlags.Instance); // Mono's name
 				fieldInfo.SetValue(attribute, readOnly);
 			}
 		}
@@ -267,61 +266,5 @@ namespace MelriVio
 			systemPanel.Visible = Role.IsSystem;
 			base.OnDataChanged();
 		}
-	}
-
-	public class RoleWrapper
-	{
-		public Role Role { get; private set; }
-		public RoleWrapper(Role role)
-		{
-			Role = role;
-		}
-
-		[DisplayName("Tabs")]
-		[Browsable(false)]
-		public TabSettings TabSettings { get { return new TabSettings(Role); } }
-
-		[DisplayName("Orders, Estimates & Invoices")]
-		[Browsable(false)]
-		public OrderSettings OrderSettings { get { return new OrderSettings(Role); } }
-
-		[DisplayName("Customers")]
-		[Browsable(false)]
-		public CustomerSettings CustomerSettings { get { return new CustomerSettings(Role); } }
-
-		[DisplayName("Appointments")]
-		[Browsable(false)]
-		public AppointmentSettings AppointmentSettings { get { return new AppointmentSettings(Role); } }
-
-		[DisplayName("Suppliers")]
-		[Browsable(false)]
-		public SupplierSettings SupplierSettings { get { return new SupplierSettings(Role); } }
-
-		[DisplayName("Stock")]
-		[Browsable(false)]
-		public StockSettings StockSettings { get { return new StockSettings(Role); } }
-
-		[DisplayName("Service Items")]
-		[Browsable(false)]
-		public ServiceItemSettings ServiceItemSettings { get { return new ServiceItemSettings(Role); } }
-
-		[DisplayName("Other Items")]
-		[Browsable(false)]
-		public OtherSettings OtherSettings { get { return new OtherSettings(Role); } }
-
-		[DisplayName("Technicians")]
-		[Browsable(false)]
-		public TechnicianSettings TechnicianSettings { get { return new TechnicianSettings(Role); } }
-
-		/// <summary>
-		/// PaidOutSettings is hidden from browsing, so this display name is not shown in any grid.
-		/// </summary>
-		[DisplayName("Technicians")]
-		[Browsable(false)]
-		public PaidOutSettings PaidOutSettings { get { return new PaidOutSettings(Role); } }
-
-		[DisplayName("Management")]
-		[Browsable(false)]
-		public ManagementSettings ManagementSettings { get { return new ManagementSettings(Role); } }
 	}
 }

@@ -127,7 +127,7 @@ namespace MelriVio
 				if (CustomerId.HasValue)
 					query = query.Where(p => p.CustomerId == CustomerId.Value);
 
-				if (ActiveFilter != ActiveFilter.Both)
+				if (ActiveFilter != ActiveFilter.All)
 					query = query.Where(p => p.Inactive == (ActiveFilter == ActiveFilter.Inactive));
 
 				return query;

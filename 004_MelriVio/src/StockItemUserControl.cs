@@ -6,7 +6,7 @@ namespace MelriVio
     using System.Linq;
     using System.Windows.Forms;
     using MelriVio.Data;
-    using Core;
+    using static MelriVio.Core;
 
     public partial class StockItemUserControl : DataItemUserControl
     {

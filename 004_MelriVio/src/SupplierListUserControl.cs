@@ -147,11 +147,11 @@ namespace MelriVio
 					query = query.Where(p => p.Name.StartsWith(filterLetter));
 				}
 
-				if (ActiveFilter != ActiveFilter.Any)
+				if (ActiveFilter != ActiveFilter.All)
 				{
-					// InactiveOnly keeps rows with Inactive true. Any other non-Any value keeps
-					// rows with Inactive false.
-					query = query.Where(p => p.Inactive == (ActiveFilter == ActiveFilter.InactiveOnly));
+					// Inactive keeps rows with Inactive true. Active keeps rows with Inactive
+					// false.
+					query = query.Where(p => p.Inactive == (ActiveFilter == ActiveFilter.Inactive));
 				}
 				return query;
             }

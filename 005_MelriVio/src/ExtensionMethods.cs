@@ -598,7 +598,7 @@ namespace MelriVio
 
             // The date is inlined into SQL text in a culture-independent format; milliseconds are
             // dropped.
-            return string.Format("CONVERT(DATETIME, '{0}', 102)", value.ToString("yyyy-MM-dd HH:mm:ss"));
+            return string.Format("CONVERT(DATETIME, '{0}', 102)", value.ToString("yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture));
         }
     }
 }

@@ -15,5 +15,10 @@ namespace MelriVio
         BalanceForward = 6,
         Unknown = 7,
         Credit = 8,
+        Amex = 9,
+        CreditCardLater = 10,
+        TimExternal = 11,
+        TimInternal = 12,
+        AccountsReceivable = Charge,
     }
 }

@@ -7,5 +7,7 @@ namespace MelriVio
     {
         Customer = 0,
         Technician = 1,
+        CustomerCopy = Customer,
+        TechnicianCopy = Technician,
     }
 }

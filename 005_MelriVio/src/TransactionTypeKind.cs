@@ -9,5 +9,12 @@ namespace MelriVio
         Charge = 1,
         Credit = 2,
         Payment = 3,
+        ArDebit = 4,
+        Interest = 5,
+        PrepaymentReceipt = 6,
+        AccountsReceivableCustomerPayment = Payment,
+        AccountsReceivableJobCustomerCharge = Charge,
+        ArInvoice = Charge,
+        ArCredit = Credit,
     }
 }

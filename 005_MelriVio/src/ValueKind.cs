@@ -10,5 +10,15 @@ namespace MelriVio
         CounterText = 2,
         SerialNumberText = 3,
         PlateText = 4,
+        ServiceItemsTab = ServiceItemsTabText,
+        ServiceItem = ServiceItemText,
+        Counter = CounterText,
+        SerialNumber = SerialNumberText,
+        CompanySerialNo = SerialNumberText,
+        SerialNumberFieldLabel = SerialNumberText,
+        PlateNumber = PlateText,
+        LicensePlateNo = PlateText,
+        Registration = PlateText,
+        PlateFieldLabel = PlateText,
     }
 }

@@ -14,5 +14,13 @@ namespace MelriVio
         Converted = 6,
         Cancelled = 7,
         Credited = 8,
+        Closed = 9,
+        Estimate = 10,
+        Paid = 11,
+        Written = 12,
+        NoSale = 13,
+        WrittenAndInvoiced = 14,
+        WIP = WorkInProgress,
+        Void = Voided,
     }
 }

@@ -77,21 +77,21 @@ Namespace Customer
             Me.Data = New DataTable("CustomerHistory")
 
             'these elements serve as connections to the customers active account
-            Dim tidColumn As New Data.DataColumn("TransactionID", GetType(System.Int32))
-            Dim oidColumn As New Data.DataColumn("OrderHeaderID", GetType(System.Int32))
-            Dim tranCodeColumn As New Data.DataColumn("TransactionCode", GetType(System.String))
-            Dim customeridColumn As New Data.DataColumn("CustomerID", GetType(System.Int32))
-            Dim tranDateColumn As New Data.DataColumn("TransactionDate", GetType(System.DateTime))
-            Dim tranTypeColumn As New Data.DataColumn("TransactionType", GetType(System.String))
+            Dim tidColumn As New System.Data.DataColumn("TransactionID", GetType(System.Int32))
+            Dim oidColumn As New System.Data.DataColumn("OrderHeaderID", GetType(System.Int32))
+            Dim tranCodeColumn As New System.Data.DataColumn("TransactionCode", GetType(System.String))
+            Dim customeridColumn As New System.Data.DataColumn("CustomerID", GetType(System.Int32))
+            Dim tranDateColumn As New System.Data.DataColumn("TransactionDate", GetType(System.DateTime))
+            Dim tranTypeColumn As New System.Data.DataColumn("TransactionType", GetType(System.String))
             ' Only POS rows set PosAmount, and only BF and AR rows set Amount. The other column
             ' stays null on each row.
-            Dim posAmountColumn As New Data.DataColumn("PosAmount", GetType(System.Double))
-            Dim amountColumn As New Data.DataColumn("Amount", GetType(System.Double))
-            Dim methodOfPaymentColumn As New Data.DataColumn("MethodOfPayment", GetType(System.String))
-            Dim refColumn As New Data.DataColumn("Reference", GetType(System.String))
-            Dim servDescColumn As New Data.DataColumn("ServiceDescription", GetType(System.String))
-            Dim lastnameColumn As New Data.DataColumn("LastName", GetType(System.String))
-            Dim firstnameColumn As New Data.DataColumn("FirstName", GetType(System.String))
+            Dim posAmountColumn As New System.Data.DataColumn("PosAmount", GetType(System.Double))
+            Dim amountColumn As New System.Data.DataColumn("Amount", GetType(System.Double))
+            Dim methodOfPaymentColumn As New System.Data.DataColumn("MethodOfPayment", GetType(System.String))
+            Dim refColumn As New System.Data.DataColumn("Reference", GetType(System.String))
+            Dim servDescColumn As New System.Data.DataColumn("ServiceDescription", GetType(System.String))
+            Dim lastnameColumn As New System.Data.DataColumn("LastName", GetType(System.String))
+            Dim firstnameColumn As New System.Data.DataColumn("FirstName", GetType(System.String))
 
             Me.Data.Columns.Add(tidColumn)
             Me.Data.Columns.Add(oidColumn)
@@ -194,7 +194,7 @@ Namespace Customer
             Dim r1 As SqlClient.SqlDataReader = helper.GetReader(sql)
             If r1.HasRows Then
                 Do While r1.Read = True
-                    Dim r As Data.DataRow = Me.Data.NewRow
+                    Dim r As System.Data.DataRow = Me.Data.NewRow
                     r.Item("TransactionID") = SqlWrapper.Field2Long(r1.Item("ID"))
                     r.Item("OrderHeaderID") = SqlWrapper.Field2Long(r1.Item("OrderHeaderID"))
                     r.Item("TransactionCode") = "AR"
@@ -279,7 +279,7 @@ Namespace Customer
                                     ' for a row to be added.
                                     If (Not SqlWrapper.Field2Long(PosAmounts.Item("PaymentTypeId")) = PaymentTypeWrapper.GetId(PaymentTypeKind.CreditCardLater)) And Not (SqlWrapper.Field2Long(PosAmounts.Item("OriginalPaymentTypeId")) = PaymentTypeWrapper.GetId(PaymentTypeKind.CreditCardLater)) Then
 
-                                        Dim r3 As Data.DataRow = Me.Data.NewRow
+                                        Dim r3 As System.Data.DataRow = Me.Data.NewRow
                                         ' POS rows carry the order id as both TransactionID and
                                         ' OrderHeaderID.
                                         r3.Item("TransactionID") = orderinfo.Item("Id")

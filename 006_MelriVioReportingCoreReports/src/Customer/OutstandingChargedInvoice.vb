@@ -67,7 +67,7 @@ Public Class OutstandingChargedInvoice
         Dim SqlString As String = String.Empty
 
         Dim SQLHelper As New SqlHelper(ConnectionString, SiteId)
-        Dim myReader As Data.SqlClient.SqlDataReader
+        Dim myReader As System.Data.SqlClient.SqlDataReader
 
         SqlString = String.Empty
         SqlString &= "SELECT     OrderHeader.DocumentNumber, TransactionTypes.FriendlyName AS TransactionType, TransactionArHeader.Amount, TransactionArHeader.CurrentBalance, "

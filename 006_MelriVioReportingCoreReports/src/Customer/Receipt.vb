@@ -145,7 +145,7 @@ Public Class Receipt
         SqlString &= $"WHERE     (TransactionArHeader.Id = {TransactionArHeaderId})"
 
         ' The connection is opened and closed around the single Fill.
-        SqlConnection = New Data.SqlClient.SqlConnection(ConnectionString)
+        SqlConnection = New System.Data.SqlClient.SqlConnection(ConnectionString)
         SqlConnection.Open()
         SqlAdapter = New SqlDataAdapter(SqlString, SqlConnection)
         SqlAdapter.Fill(Data)

@@ -28,8 +28,8 @@ Public Class CategoryList
 
     Protected Overrides Sub GenerateData()
         Dim SqlString As String = Nothing
-        Dim SqlConnection As Data.SqlClient.SqlConnection
-        Dim SqlAdapter As Data.SqlClient.SqlDataAdapter
+        Dim SqlConnection As System.Data.SqlClient.SqlConnection
+        Dim SqlAdapter As System.Data.SqlClient.SqlDataAdapter
 
         ' Only active categories for this site are returned, sorted by name.
         SqlString = "SELECT TOP (100) PERCENT Name, Id, Tax1, "
@@ -45,8 +45,8 @@ Public Class CategoryList
 
         ' The connection is not opened here. Fill opens a closed connection itself and closes it
         ' again when it is done.
-        SqlConnection = New Data.SqlClient.SqlConnection(ConnectionString)
-        SqlAdapter = New Data.SqlClient.SqlDataAdapter(SqlString, SqlConnection)
+        SqlConnection = New System.Data.SqlClient.SqlConnection(ConnectionString)
+        SqlAdapter = New System.Data.SqlClient.SqlDataAdapter(SqlString, SqlConnection)
 
         SqlAdapter.Fill(Data)
         SqlConnection.Close()

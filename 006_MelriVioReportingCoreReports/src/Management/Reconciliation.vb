@@ -5,7 +5,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Data.SqlClient
 Imports MelriVio.TransactionTypeWrapper
 Imports CrystalDecisions.ReportSource
-Imports MelriVio.PaymentTypeWrapper
 Imports System.Windows.Forms
 Imports MelriVio
 Imports CrystalDecisions.Shared
@@ -420,7 +419,7 @@ Namespace Management
             ' The outer join keeps payments with no matching card; CreditCardName is then null.
             commandText += "                      CreditCards ON TransactionArHeader.CreditCardId = CreditCards.Id "
             ' Only interest and prepayment receipt transactions count as collections here.
-            commandText += String.Format("WHERE     (TransactionTypes.Id IN ({0})) ", String.Join(",", {GetId(TransactionTypeKind.Interest), GetId(TransactionTypeKind.PrepaymentReceipt)}))
+            commandText += String.Format("WHERE     (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {GetId(TransactionTypeKind.Interest), GetId(TransactionTypeKind.PrepaymentReceipt)}))
             commandText += " AND     (TransactionArHeader.SiteID = " & CStr(SiteId) & ") "
             commandText += String.Format("AND (TransactionArHeader.TransactionDate >= {0}) ", CStr(StartOfDay(StartDate).ToSqlDateTime))
             commandText += String.Format("AND (TransactionArHeader.TransactionDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
@@ -454,7 +453,7 @@ Namespace Management
             commandText += "Customers ON TransactionArHeader.CustomerId = Customers.Id INNER JOIN "
             commandText += "TransactionTypes ON TransactionArHeader.TransactionTypeId = TransactionTypes.Id "
             ' Only charge transactions are listed.
-            commandText += String.Format("WHERE     (TransactionTypes.Id IN ({0})) ", String.Join(",", {GetId(TransactionTypeKind.Charge)}))
+            commandText += String.Format("WHERE     (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {GetId(TransactionTypeKind.Charge)}))
             commandText += String.Format("AND (TransactionArHeader.TransactionDate >= {0}) ", CStr(StartOfDay(StartDate).ToSqlDateTime))
             commandText += String.Format("AND (TransactionArHeader.TransactionDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
 

@@ -2,7 +2,7 @@ Namespace Management
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 <Global.System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Naming", "CA1726")> _
 Partial Class VoidsParameterUserControl
-    Inherits MelriVio.Reporting.CoreReports.ParameterUserControl
+    Inherits MelriVio.Reporting.ParameterUserControl
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -753,7 +753,7 @@ Public Class DocumentCustomerStyle1
     ''' </summary>
     Private _OrderHeaderId As Integer
 
-    Public Overrides Property OrderHeaderId() As Integer
+    Public Overrides Property OrderHeaderId() As Integer Implements ICustomerInvoice.OrderHeaderId
         Get
             Return _OrderHeaderId
         End Get

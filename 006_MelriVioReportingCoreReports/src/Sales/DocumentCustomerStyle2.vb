@@ -18,7 +18,7 @@ Namespace Sales
     Dim _OrderHeaderId As Int32
     Dim _Report As ReportDocument
 
-    Public Overrides Property OrderHeaderId() As Integer
+    Public Overrides Property OrderHeaderId() As Integer Implements ICustomerInvoice.OrderHeaderId
     Get
         Return _OrderHeaderId
     End Get

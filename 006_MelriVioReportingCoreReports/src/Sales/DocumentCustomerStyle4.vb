@@ -28,7 +28,7 @@ Namespace Sales
             End Set
         End Property
 
-        Public Overrides Property OrderHeaderId() As Integer
+        Public Overrides Property OrderHeaderId() As Integer Implements ICustomerInvoice.OrderHeaderId
             Get
                 Return _OrderHeaderId
             End Get

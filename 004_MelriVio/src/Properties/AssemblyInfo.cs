@@ -1,0 +1,5 @@
+using System.Runtime.InteropServices;
+
+// Product, company and version come from the project file.
+[assembly: ComVisible(false)]
+[assembly: log4net.Config.XmlConfigurator(Watch = false)]

@@ -1,0 +1,28 @@
+using System;
+using System.Windows.Forms;
+
+namespace MelriVio
+{
+    public partial class TaxProfileListForm : DataListForm
+    {
+        public TaxProfileListForm()
+        {
+            InitializeComponent();
+            // Set after InitializeComponent, which creates the list control.
+            this.DataListControl = taxProfileListUserControl1;
+            this.Icon = MelriVio.Properties.Resources.TableHS.ToIcon(16, true);
+        }
+
+        #region EVENT HANDLING
+
+        private void TaxProfileListForm_Load(object sender, EventArgs e)
+        {
+            ribbonBar.AddShortcut(ribbonBar.NewEntityButton, "Ctrl+N");
+            ribbonBar.AddShortcut(ribbonBar.DeleteEntityButton, "Del");
+            // The list is filled when the form loads, not when it is constructed.
+            this.taxProfileListUserControl1.LoadCache();
+        }
+
+        #endregion EVENT HANDLING
+    }
+}

@@ -1,0 +1,80 @@
+Imports MelriVio.Reporting.CoreReports.Management
+
+Public Class ManagementReportTests
+    Inherits ReportTest
+
+    <Fact> Public Sub CategoryListHasTheActiveCategoriesByName()
+        Category("Zeta Tyres") : Category("Old", "Inactive", True)
+        Dim names = Col(Run(New CategoryList()).Data, "Name").Cast(Of String).ToList()
+        Assert.Contains("Zeta Tyres", names)
+        Assert.DoesNotContain("Old", names)
+        Assert.Equal(names.OrderBy(Function(n) n, StringComparer.OrdinalIgnoreCase), names)
+    End Sub
+
+    <Fact> Public Sub InspectionsDueListsServiceItemsDueThatDay()
+        Dim c = Customer("Due")
+        ServiceItem(c, "PlateNumber", "ABC1", "InspectionDue", Date.Today.AddDays(7).AddHours(10))
+        ServiceItem(c, "PlateNumber", "LATER", "InspectionDue", Date.Today.AddDays(8))
+        Dim r = New InspectionsDue()
+        Pick(r.ParameterControl, "DueDateTimePicker", Date.Today.AddDays(7))
+        Assert.Equal({"ABC1"}, Col(Run(r).Data, "PlateNumber"))
+    End Sub
+
+    <Fact> Public Sub LabourCodeListsCodesWithTheirSubItems()
+        Dim item = Ins("LabourItems", "SiteId", SiteId, "Code", "BR", "Description", "Brakes", "SalesCategoryId", Category("Labour"))
+        Ins("LabourSubItems", "SiteId", SiteId, "LabourItemId", item, "Description", "Rotors", "Amount", 120D)
+        Ins("LabourSubItems", "SiteId", SiteId, "LabourItemId", item, "Description", "Pads", "Amount", 80D)
+        Dim r = Run(New LabourCode())
+        Dim lines = Rows(r.Data).Where(Function(x) CStr(x("Code")) = "BR").ToArray()
+        Assert.Equal({"Pads", "Rotors"}, lines.Select(Function(x) x("SubCategoryDescription")))
+        Assert.Equal({80.0, 120.0}, lines.Select(Function(x) CDbl(x("SubCategoryAmount"))))
+        Assert.Equal("Labour Code List", Text(r, "txtReportTitle"))
+    End Sub
+
+    <Fact> Public Sub ReconciliationTotalsSalesAndCostPerCategory()
+        Dim cat = Category("Parts X")
+        Dim c = Customer("Recon")
+        Dim o = Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.Closed), "DocumentTypeId", CInt(OrderDocumentType.Invoice))
+        Ins("OrderDetailStockItems", "OrderHeaderId", o, "SalesCategoryId", cat, "Units", 2D, "LineTotal", 100D, "Cost", 30D)
+        Ins("OrderDetailServiceLabour", "OrderHeaderId", o, "SalesCategoryId", cat, "Units", 1D, "LineTotal", 50D, "Cost", 0D)
+        Dim open = Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.Open))
+        Ins("OrderDetailStockItems", "OrderHeaderId", open, "SalesCategoryId", cat, "Units", 1D, "LineTotal", 999D, "Cost", 1D)
+        Ins("PaidOuts", "SiteId", SiteId, "TransactionDate", Date.Today.AddHours(8), "Payee", "Courier", "Amount", 12D)
+        ' The report lists these payment types too, so a site that reconciles has them.
+        For Each n In {"Amex", "TimExternal", "TimInternal"}
+            Ins("PaymentTypes", "SiteId", SiteId, "Name", n, "FriendlyName", n)
+        Next
+        Dim cash = PaymentTypeWrapper.GetId(PaymentTypeKind.Cash)
+        Ins("OrderCheckoutDetail", "OrderHeaderId", o, "Amount", 40D, "PaymentTypeId", cash, "OriginalPaymentTypeId", cash, "CheckoutDate", Date.Today.AddHours(10))
+        Dim r = Run(New Reconciliation())
+        Dim row = Rows(r.Data).Single(Function(x) CStr(x("SalesCategoryName")) = "Parts X")
+        Assert.Equal({150.0, 60.0}, {CDbl(row("TotalSalesAmount")), CDbl(row("CostOfSales"))})
+        Assert.Equal(60.0, r.TotalCostOfSales)
+        Assert.Equal("Courier", Rows(r.TotalCashPaidOutSubreport).Single()("Payee"))
+        Assert.Equal(28.0, CDbl(Rows(r.TotalSalesAccountedForSubreport)(0)("AmountAccountedFor")))
+    End Sub
+
+    <Fact> Public Sub UnresolvedListsOpenAttentionItemsSinceTheStartDate()
+        Dim c = Customer("Attention")
+        Dim o = Order(c, ServiceItem(c), "DocumentNumber", "WO-1", "DocumentTypeId", 1, "StatusId", 1)
+        Ins("OrderDetailNeedAttention", "OrderHeaderId", o, "Description", "Brake light", "Comment", "rear")
+        Ins("OrderDetailNeedAttention", "OrderHeaderId", o, "Description", "Wipers", "Resolved", True)
+        Dim r = New UnresolvedAttentionItems()
+        Pick(r.ParameterControl, "StartDateTimePicker", Date.Today.AddDays(-2))
+        Dim row = Rows(Run(r).Data).Single()
+        Assert.Equal({"Brake light", "WO-1", "Attention"}, {row("Description"), row("DocumentNumber"), row("LastName")})
+    End Sub
+
+    <Fact> Public Sub VoidListsVoidedOrdersInTheRange()
+        Dim c = Customer("Void")
+        Order(c, ServiceItem(c), "DocumentNumber", "V-1", "StatusId", 2, "VoidReason", "duplicate", "Total", 45D)
+        Order(c, ServiceItem(c), "DocumentNumber", "V-OLD", "StatusId", 2, "DocumentDate", Date.Today.AddDays(-40))
+        Order(c, ServiceItem(c), "DocumentNumber", "OPEN", "StatusId", 1)
+        Dim r = New Void()
+        Pick(r.ParameterControl, "StartDateTimePicker", Date.Today.AddDays(-5))
+        Pick(r.ParameterControl, "EndDateTimePicker", Date.Today)
+        Dim row = Rows(Run(r).Data).Single()
+        Assert.Equal({"V-1", "duplicate", "45"}, {row("DocumentNumber"), row("VoidReason"), CDbl(row("Total"))}.Select(Function(v) CStr(v)))
+    End Sub
+
+End Class
