@@ -29,10 +29,10 @@ start_mariadb() {
       --skip-test-db > "$RUN/mariadb-install.log" 2>&1 || { cat "$RUN/mariadb-install.log"; return 1; }
   fi
   "$bin" --no-defaults --datadir="$RUN/mariadb" --user=root --bind-address=127.0.0.1 --port="$MARIADB_PORT" \
-    --socket="$RUN/mariadb.sock" --pid-file="$RUN/mariadbd.pid" --lower-case-table-names=1 \
+    --socket="$RUN/mariadb.sock" --pid-file="$RUN/mariadb.pid" --lower-case-table-names=1 \
     --character-set-server=utf8mb4 --collation-server=utf8mb4_unicode_ci --skip-log-bin --max-connections=2000 \
     --sql-mode=STRICT_TRANS_TABLES,ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION,NO_BACKSLASH_ESCAPES \
-    --innodb-flush-log-at-trx-commit=2 --innodb-buffer-pool-size=64M --innodb-file-per-table=0 > "$RUN/mariadb.log" 2>&1 &
+    --innodb-flush-log-at-trx-commit=2 --innodb-buffer-pool-size=64M --innodb-file-per-table=0 > "$RUN/mariadb.log" 2>&1 9>&- &
   echo $! > "$RUN/mariadb.pid"
   wait_port "$MARIADB_PORT" 60 mariadb
 }
@@ -48,13 +48,12 @@ start_dotnet() {
     dotnet build "$ROOT/$proj" -c Release -nologo -v:q -clp:ErrorsOnly > "$RUN/$name-build.log" 2>&1 \
       || { cat "$RUN/$name-build.log"; return 1; }
   fi
-  (cd "$ROOT" && exec dotnet "$dll" "$@") > "$RUN/$name.log" 2>&1 &
+  (cd "$ROOT" && exec dotnet "$dll" "$@") > "$RUN/$name.log" 2>&1 9>&- &
   echo $! > "$RUN/$name.pid"
   wait_port "$port" 60 "$name"
 }
 
 start() {
-  mkdir -p "$RUN"
   start_mariadb || return 1
   start_dotnet sqlserver stubs/SqlServer/SqlServer.csproj "$SQLSERVER_PORT" "$SQLSERVER_PORT" \
     --init 005_MelriVio/Database/MelriVio.sql --mariadb "Server=127.0.0.1;Port=$MARIADB_PORT;User ID=root" || return 1
@@ -74,6 +73,9 @@ stop() {
   done
 }
 
+mkdir -p "$RUN"
+exec 9> "$RUN/lock"
+flock 9   # one start or stop at a time
 case "${1:-}" in
   start) start ;;
   stop) stop ;;

@@ -15,14 +15,20 @@ status=0
 for t in "${TEST_ASSEMBLIES[@]}"; do
   name=$(basename "$t" .dll)
   echo "== test $name"
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$ROOT/$t" -parallel none -noshadow -xml "$results/$name.xml" || status=1
+  # The summary is read from the runner's output: Mono may crash while finalizing forms when the
+  # test domain unloads, after the results are printed but before an XML file would be written.
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$ROOT/$t" -parallel none -noshadow 2>&1 | tee "$results/$name.txt"
+  grep -Eq "^ +$name +Total: [0-9]+, Errors: 0, Failed: 0," "$results/$name.txt" || status=1
 done
 python3 - "$results" <<'PY' || true
-import glob, sys, xml.etree.ElementTree as ET
+import glob, re, sys
 p = f = s = 0
-for x in glob.glob(sys.argv[1] + "/*.xml"):
-    for a in ET.parse(x).getroot().iter("assembly"):
-        p += int(a.get("passed", 0)); f += int(a.get("failed", 0)); s += int(a.get("skipped", 0))
+for x in glob.glob(sys.argv[1] + "/*.txt"):
+    m = re.search(r"Total: (\d+), Errors: (\d+), Failed: (\d+), Skipped: (\d+)", open(x, errors="replace").read())
+    if m:
+        t, e, fl, sk = map(int, m.groups()); f += e + fl; s += sk; p += t - fl - sk
+    else:
+        f += 1  # the runner died before its summary
 line = f"{p} passed, {f} failed" + (f", {s} skipped" if s else "")
 open(sys.argv[1] + "/summary", "w").write(line + "\n")
 print(line)

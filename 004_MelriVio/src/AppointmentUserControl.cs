@@ -12,6 +12,10 @@ namespace MelriVio
         public AppointmentUserControl()
         {
             this.InitializeComponent();
+            // Mono binds each combo box's value before filling its list, which would set every loaded
+            // appointment to the first bay, technician and service item; an own context binds now, while
+            // the lists are empty.
+            this.BindingContext = new BindingContext();
         }
 
         #region Properties
@@ -53,6 +57,7 @@ namespace MelriVio
                     if (this.Appointment != null && this.Appointment.Customer != null)
                     {
                         this.serviceItemBindingSource.DataSource = this.DataContext.ServiceItems.Where(p => p.CustomerId == this.Appointment.CustomerId);
+                        this.customerTextBox.Text = this.Appointment.Customer.FullName;
                     }
                 }
             }
@@ -152,6 +157,12 @@ namespace MelriVio
             this.technicianBindingSource.DataSource = this.CurrentSite.Technicians;
         }
 
+        protected override void DeleteEntity()
+        {
+            this.DataContext.Appointments.DeleteOnSubmit(this.Appointment);
+            base.DeleteEntity();
+        }
+
         private void appointmentBindingSource_CurrentItemChanged(object sender, EventArgs e)
         {
             // The bindings update on every property change, so each keystroke in a bound field
@@ -205,8 +216,9 @@ namespace MelriVio
 
             this.serviceItemBindingSource.DataSource = this.DataContext.ServiceItems.Where(p => p.CustomerId == item.Id);
             
-            // Needed so the nested Customer.FullName binding shows the new customer.
+            // Mono's nested Customer.FullName binding does not follow a new customer, so the name is set here.
             this.appointmentBindingSource.ResetBindings(false);
+            this.customerTextBox.Text = item.FullName;
         }
 
         private void customerTextBox_Click(object sender, EventArgs e)
@@ -412,7 +424,7 @@ namespace MelriVio
             // 
             // allDayEventCheckBox
             // 
-            this.allDayEventCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.appointmentBindingSource, "AllDayEvent", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.allDayEventCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.appointmentBindingSource, "AllDayEvent", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.allDayEventCheckBox.Location = new System.Drawing.Point(313, 2);
             this.allDayEventCheckBox.Name = "allDayEventCheckBox";
             this.allDayEventCheckBox.Size = new System.Drawing.Size(104, 24);
@@ -497,7 +509,6 @@ namespace MelriVio
             // serviceItemIdComboBox
             // 
             this.serviceItemIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedValue", this.appointmentBindingSource, "ServiceItemId", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
-            this.serviceItemIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("Text", this.appointmentBindingSource, "ServiceItemId", true));
             this.serviceItemIdComboBox.DataSource = this.serviceItemBindingSource;
             this.serviceItemIdComboBox.DisplayMember = "DisplayName";
             this.serviceItemIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;

@@ -70,7 +70,7 @@ namespace MelriVio
 
             cache = null;
             if (clear)
-                updateView();
+                axCalendarControl1.Populate();
             base.RefreshCache(clear);
         }
 
@@ -90,16 +90,11 @@ namespace MelriVio
             if (items != null && items.Count > 0)
             {
                 Cache.AddRange(items);
-                updateView();
+                axCalendarControl1.Populate();
                 base.OnRunWorkerCompleted(e);
             }
             else if (e.Error != null)
                 base.OnRunWorkerCompleted(e);
-        }
-
-        private void updateView()
-        {
-            axCalendarControl1.Populate();
         }
 
         /// <summary>
@@ -178,12 +173,12 @@ namespace MelriVio
                 appointment = baseQuery.FirstOrDefault(p => p.Id == form.Id);
                 if (appointment != null)
                     Cache.Add(appointment);
-                updateView();
+                axCalendarControl1.Populate();
             };
             form.Deleted += (sender, e) =>
             {
                 Cache.Remove(appointment);
-                updateView();
+                axCalendarControl1.Populate();
             };
         }
 
@@ -200,7 +195,7 @@ namespace MelriVio
             control.AfterDelete += (sender, e) =>
             {
                 Cache.Remove((Appointment)selected.Tag);
-                updateView();
+                axCalendarControl1.Populate();
             };
             control.Delete();
             base.Delete();

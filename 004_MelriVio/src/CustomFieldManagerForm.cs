@@ -18,7 +18,6 @@ namespace MelriVio
         {
             Text = "Custom Fields";
             Width = 1100;
-            dataGridView.AllowUserToAddRows = false;
             dataGridView.AllowUserToDeleteRows = false;
             tables = DataContext.TableNames.ToList().ToDictionary(p => p.Name);
             var table = AddColumn("TableName", "Table", 110);
@@ -50,8 +49,9 @@ namespace MelriVio
         {
             if (e.RowIndex < 0 || e.RowIndex >= Items.Count)
                 return;
-            if (e.ColumnIndex == 0 && tables.ContainsKey((string)e.Value))
-                e.Value = tables[(string)e.Value].FriendlyName;
+            TableName table;
+            if (e.ColumnIndex == 0 && e.Value is string && tables.TryGetValue((string)e.Value, out table))
+                e.Value = table.FriendlyName;
             else if (e.ColumnIndex > fieldCount(e.RowIndex))
                 e.CellStyle.BackColor = System.Drawing.SystemColors.Control;
         }

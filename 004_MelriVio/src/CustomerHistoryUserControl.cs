@@ -72,9 +72,9 @@ namespace MelriVio
         private void historyDataGridView_SelectionChanged(object sender, EventArgs e)
         {
             detailDataGridView.Rows.Clear();
-            if (!ShowDetail || historyDataGridView.CurrentRow == null)
+            var header = historyDataGridView.CurrentRow == null ? null : historyDataGridView.CurrentRow.Tag as TransactionArHeader;
+            if (!ShowDetail || header == null)
                 return;
-            var header = (TransactionArHeader)historyDataGridView.CurrentRow.Tag;
             var details = DataContext.GetTable<TransactionArDetail>()
                 .Where(p => p.TransactionArHeaderId == header.Id || p.RelatedTransactionArHeaderId == header.Id)
                 .OrderBy(p => p.TransactionDate).ToList();

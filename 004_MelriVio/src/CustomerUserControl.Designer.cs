@@ -458,7 +458,7 @@ namespace MelriVio
             // inactiveCheckBox
             // 
             resources.ApplyResources(this.inactiveCheckBox, "inactiveCheckBox");
-            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.inactiveCheckBox.Name = "inactiveCheckBox";
             this.inactiveCheckBox.TabStop = false;
             this.inactiveCheckBox.UseVisualStyleBackColor = true;
@@ -633,7 +633,7 @@ namespace MelriVio
             // showReminderCheckBox
             // 
             resources.ApplyResources(this.showReminderCheckBox, "showReminderCheckBox");
-            this.showReminderCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "ShowReminder", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.showReminderCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "ShowReminder", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.showReminderCheckBox.Name = "showReminderCheckBox";
             this.showReminderCheckBox.TabStop = false;
             this.showReminderCheckBox.UseVisualStyleBackColor = true;
@@ -641,7 +641,7 @@ namespace MelriVio
             // showAlertCheckBox
             // 
             resources.ApplyResources(this.showAlertCheckBox, "showAlertCheckBox");
-            this.showAlertCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "ShowAlert", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.showAlertCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "ShowAlert", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.showAlertCheckBox.Name = "showAlertCheckBox";
             this.showAlertCheckBox.TabStop = false;
             this.showAlertCheckBox.UseVisualStyleBackColor = true;
@@ -700,7 +700,7 @@ namespace MelriVio
             // taxExemptCheckBox
             // 
             resources.ApplyResources(this.taxExemptCheckBox, "taxExemptCheckBox");
-            this.taxExemptCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "Tax1Exempt", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.taxExemptCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "Tax1Exempt", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.taxExemptCheckBox.Name = "taxExemptCheckBox";
             this.taxExemptCheckBox.TabStop = false;
             this.taxExemptCheckBox.UseVisualStyleBackColor = true;
@@ -708,7 +708,7 @@ namespace MelriVio
             // tax2ExemptCheckBox
             // 
             resources.ApplyResources(this.tax2ExemptCheckBox, "tax2ExemptCheckBox");
-            this.tax2ExemptCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "Tax2Exempt", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.tax2ExemptCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "Tax2Exempt", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.tax2ExemptCheckBox.Name = "tax2ExemptCheckBox";
             this.tax2ExemptCheckBox.TabStop = false;
             this.tax2ExemptCheckBox.UseVisualStyleBackColor = true;
@@ -716,7 +716,7 @@ namespace MelriVio
             // sendStatementCheckBox
             // 
             resources.ApplyResources(this.sendStatementCheckBox, "sendStatementCheckBox");
-            this.sendStatementCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "SendStatement", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.sendStatementCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "SendStatement", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.sendStatementCheckBox.Name = "sendStatementCheckBox";
             this.sendStatementCheckBox.TabStop = false;
             this.sendStatementCheckBox.UseVisualStyleBackColor = true;
@@ -724,7 +724,7 @@ namespace MelriVio
             // priceLevel4CheckBox
             // 
             resources.ApplyResources(this.priceLevel4CheckBox, "priceLevel4CheckBox");
-            this.priceLevel4CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "PriceLevel4", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.priceLevel4CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "PriceLevel4", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.priceLevel4CheckBox.Name = "priceLevel4CheckBox";
             this.priceLevel4CheckBox.TabStop = false;
             this.priceLevel4CheckBox.UseVisualStyleBackColor = true;
@@ -732,7 +732,7 @@ namespace MelriVio
             // priceLevel3CheckBox
             // 
             resources.ApplyResources(this.priceLevel3CheckBox, "priceLevel3CheckBox");
-            this.priceLevel3CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "PriceLevel3", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.priceLevel3CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "PriceLevel3", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.priceLevel3CheckBox.Name = "priceLevel3CheckBox";
             this.priceLevel3CheckBox.TabStop = false;
             this.priceLevel3CheckBox.UseVisualStyleBackColor = true;
@@ -740,7 +740,7 @@ namespace MelriVio
             // priceLevel2CheckBox
             // 
             resources.ApplyResources(this.priceLevel2CheckBox, "priceLevel2CheckBox");
-            this.priceLevel2CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "PriceLevel2", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.priceLevel2CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "PriceLevel2", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.priceLevel2CheckBox.Name = "priceLevel2CheckBox";
             this.priceLevel2CheckBox.TabStop = false;
             this.priceLevel2CheckBox.UseVisualStyleBackColor = true;
@@ -748,7 +748,7 @@ namespace MelriVio
             // priceLevel1CheckBox
             // 
             resources.ApplyResources(this.priceLevel1CheckBox, "priceLevel1CheckBox");
-            this.priceLevel1CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "PriceLevel1", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.priceLevel1CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "PriceLevel1", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.priceLevel1CheckBox.Name = "priceLevel1CheckBox";
             this.priceLevel1CheckBox.TabStop = false;
             this.priceLevel1CheckBox.UseVisualStyleBackColor = true;
@@ -762,7 +762,7 @@ namespace MelriVio
             // chargeInterestCheckBox
             // 
             resources.ApplyResources(this.chargeInterestCheckBox, "chargeInterestCheckBox");
-            this.chargeInterestCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "ChargeInterest", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.chargeInterestCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "ChargeInterest", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.chargeInterestCheckBox.Name = "chargeInterestCheckBox";
             this.chargeInterestCheckBox.TabStop = false;
             this.chargeInterestCheckBox.UseVisualStyleBackColor = true;
@@ -770,7 +770,7 @@ namespace MelriVio
             // chargeCustomerCheckBox
             // 
             resources.ApplyResources(this.chargeCustomerCheckBox, "chargeCustomerCheckBox");
-            this.chargeCustomerCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.customerBindingSource, "AllowCharge", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.chargeCustomerCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.customerBindingSource, "AllowCharge", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.chargeCustomerCheckBox.Name = "chargeCustomerCheckBox";
             this.chargeCustomerCheckBox.TabStop = false;
             this.chargeCustomerCheckBox.UseVisualStyleBackColor = true;

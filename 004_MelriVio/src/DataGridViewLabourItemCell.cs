@@ -17,7 +17,7 @@ namespace MelriVio
             // EditType makes the grid create a LabourItemEditingControl, so this cast matches. The
             // text box cell's setup is not run: under Mono it puts a text box in the editor's place.
             LabourItemEditingControl ctl = this.DataGridView.EditingControl as LabourItemEditingControl;
-            ctl.Value = (LabourItem)this.Value;
+            ctl.Value = this.Value as LabourItem;
         }
 
         public override Type EditType

@@ -17,7 +17,7 @@ namespace MelriVio
             // EditType makes the grid create an OtherItemEditingControl, so this cast matches. The
             // text box cell's setup is not run: under Mono it puts a text box in the editor's place.
             OtherItemEditingControl ctl = this.DataGridView.EditingControl as OtherItemEditingControl;
-            ctl.Value = (OtherItem)this.Value;
+            ctl.Value = this.Value as OtherItem;
         }
 
         public override Type EditType

@@ -17,7 +17,7 @@ namespace MelriVio
             // EditType makes the grid create a StockItemEditingControl, so this cast matches. The
             // text box cell's setup is not run: under Mono it puts a text box in the editor's place.
             StockItemEditingControl ctl = this.DataGridView.EditingControl as StockItemEditingControl;
-            ctl.Value = (StockItem)this.Value;
+            ctl.Value = this.Value as StockItem;
         }
 
         public override Type EditType

@@ -154,6 +154,7 @@ namespace MelriVio
             }
 
             toolStripProgressBar1.Visible = false;
+            listView.Invalidate();
             if (e.Error != null)
                 base.OnRunWorkerCompleted(e);
             updateCount();
@@ -182,8 +183,12 @@ namespace MelriVio
 
         private void listView_RetrieveVirtualItem(object sender, RetrieveVirtualItemEventArgs e)
         {
+            // A reload that keeps the list's size (Refresh with clear false) shows blank rows until its rows arrive.
             if (e.ItemIndex > Cache.Count - 1)
+            {
+                e.Item = new ListViewItem();
                 return;
+            }
 
             var item = new ListViewItem();
             for (int i = 0; i < listView.Columns.Count; i++)

@@ -8,6 +8,8 @@ namespace MelriVio
         private System.Windows.Forms.Panel buttonPanel;
         private System.Windows.Forms.Button okButton;
         private System.Windows.Forms.Button cancelButton;
+        private System.Windows.Forms.Button addButton;
+        private System.Windows.Forms.Button deleteButton;
 
         protected override void Dispose(bool disposing)
         {
@@ -26,6 +28,8 @@ namespace MelriVio
             this.buttonPanel = new System.Windows.Forms.Panel();
             this.okButton = new System.Windows.Forms.Button();
             this.cancelButton = new System.Windows.Forms.Button();
+            this.addButton = new System.Windows.Forms.Button();
+            this.deleteButton = new System.Windows.Forms.Button();
             ((System.ComponentModel.ISupportInitialize)(this.dataGridView)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.bindingSource)).BeginInit();
             this.buttonPanel.SuspendLayout();
@@ -33,6 +37,7 @@ namespace MelriVio
             // 
             // dataGridView
             // 
+            this.dataGridView.AllowUserToAddRows = false;
             this.dataGridView.AutoGenerateColumns = false;
             this.dataGridView.BackgroundColor = System.Drawing.SystemColors.Window;
             this.dataGridView.DataSource = this.bindingSource;
@@ -47,6 +52,8 @@ namespace MelriVio
             // 
             // buttonPanel
             // 
+            this.buttonPanel.Controls.Add(this.addButton);
+            this.buttonPanel.Controls.Add(this.deleteButton);
             this.buttonPanel.Controls.Add(this.okButton);
             this.buttonPanel.Controls.Add(this.cancelButton);
             this.buttonPanel.Dock = System.Windows.Forms.DockStyle.Bottom;
@@ -54,6 +61,24 @@ namespace MelriVio
             this.buttonPanel.Name = "buttonPanel";
             this.buttonPanel.Size = new System.Drawing.Size(564, 40);
             this.buttonPanel.TabIndex = 1;
+            // 
+            // addButton
+            // 
+            this.addButton.Location = new System.Drawing.Point(0, 10);
+            this.addButton.Name = "addButton";
+            this.addButton.Size = new System.Drawing.Size(75, 25);
+            this.addButton.TabIndex = 2;
+            this.addButton.Text = "&Add";
+            this.addButton.Click += new System.EventHandler(this.addButton_Click);
+            // 
+            // deleteButton
+            // 
+            this.deleteButton.Location = new System.Drawing.Point(81, 10);
+            this.deleteButton.Name = "deleteButton";
+            this.deleteButton.Size = new System.Drawing.Size(75, 25);
+            this.deleteButton.TabIndex = 3;
+            this.deleteButton.Text = "&Delete";
+            this.deleteButton.Click += new System.EventHandler(this.deleteButton_Click);
             // 
             // okButton
             // 

@@ -39,7 +39,7 @@ namespace MelriVio
             return Enumerable.Empty<T>();
         }
 
-        /// <summary>A new row of the current site, for the grid's new-row line.</summary>
+        /// <summary>A new row of the current site, for the Add button.</summary>
         protected virtual T NewItem()
         {
             return null;
@@ -75,9 +75,30 @@ namespace MelriVio
                 return;
 
             Items = new BindingList<T>(LoadItems().ToList());
-            Items.AllowNew = dataGridView.AllowUserToAddRows;
-            Items.AddingNew += (s, a) => a.NewObject = NewItem();
             bindingSource.DataSource = Items;
+            addButton.Visible = deleteButton.Visible = dataGridView.AllowUserToDeleteRows;
+        }
+
+        /// <summary>
+        /// Rows are added with the button rather than the grid's new-row line, which Mono's
+        /// DataGridView mishandles on an empty bound list.
+        /// </summary>
+        private void addButton_Click(object sender, EventArgs e)
+        {
+            dataGridView.EndEdit();
+            Items.Add(NewItem());
+            dataGridView.CurrentCell = dataGridView.Rows[Items.Count - 1].Cells[dataGridView.Columns.Count > 1 && dataGridView.Columns[0].ReadOnly ? 1 : 0];
+            dataGridView.BeginEdit(true);
+        }
+
+        private void deleteButton_Click(object sender, EventArgs e)
+        {
+            if (dataGridView.CurrentRow == null)
+                return;
+            var row = dataGridView.CurrentRow;
+            dataGridView_UserDeletingRow(dataGridView, new DataGridViewRowCancelEventArgs(row));
+            dataGridView.CancelEdit();
+            Items.Remove((T)row.DataBoundItem);
         }
 
         /// <summary>

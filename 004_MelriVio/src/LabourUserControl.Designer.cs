@@ -180,8 +180,6 @@ namespace MelriVio
             this.labourSubItemAllowedHoursColumn,
             this.labourSubItemAmountColumn,
             this.labourSubItemInactiveColumn});
-            this.labourSubItemsDataGridView.DataMember = "LabourSubItems";
-            this.labourSubItemsDataGridView.DataSource = this.labourItemBindingSource;
             this.labourSubItemsDataGridView.Dock = System.Windows.Forms.DockStyle.Fill;
             this.labourSubItemsDataGridView.GridColor = System.Drawing.SystemColors.ControlLight;
             this.labourSubItemsDataGridView.Location = new System.Drawing.Point(0, 138);
@@ -259,7 +257,7 @@ namespace MelriVio
             // 
             // inactiveCheckBox
             // 
-            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.labourItemBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.labourItemBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.inactiveCheckBox.Location = new System.Drawing.Point(94, 86);
             this.inactiveCheckBox.Name = "inactiveCheckBox";
             this.inactiveCheckBox.Size = new System.Drawing.Size(104, 24);
@@ -308,6 +306,10 @@ namespace MelriVio
             this.Size = new System.Drawing.Size(800, 508);
             this.Load += new System.EventHandler(this.LabourUserControl_Load);
             ((System.ComponentModel.ISupportInitialize)(this.labourItemBindingSource)).EndInit();
+            // Bound once the binding source has left initialisation: Mono cannot resolve the
+            // LabourSubItems member of a binding source that is still initialising.
+            this.labourSubItemsDataGridView.DataMember = "LabourSubItems";
+            this.labourSubItemsDataGridView.DataSource = this.labourItemBindingSource;
             ((System.ComponentModel.ISupportInitialize)(this.labourItemDataGridView)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.salesCategoryBindingSource)).EndInit();
             this.splitContainer1.Panel1.ResumeLayout(false);

@@ -269,7 +269,9 @@ namespace MelriVio
 
         private void labourSubItemsDataGridView_CellLeave(object sender, DataGridViewCellEventArgs e)
         {
-            labourSubItemsDataGridView.EditingPanel.Select();
+            // The editing control sits on the editing panel; Mono has no EditingPanel property.
+            if (labourSubItemsDataGridView.EditingControl != null && labourSubItemsDataGridView.EditingControl.Parent != null)
+                labourSubItemsDataGridView.EditingControl.Parent.Select();
         }
 
         private void labourSubItemsDataGridView_CellValidated(object sender, DataGridViewCellEventArgs e)

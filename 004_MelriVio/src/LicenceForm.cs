@@ -18,7 +18,8 @@ namespace MelriVio
 
         private void signInButton_Click(object sender, EventArgs e)
         {
-            call(() => Core.GetLicenceCustomer(emailTextBox.Text, passwordTextBox.Text));
+            if (call(() => Core.GetLicenceCustomer(emailTextBox.Text, passwordTextBox.Text)) && Core.Licence == null)
+                MessageBox.Show("The licence server gave no licence for this account.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
         }
 
         private void signUpButton_Click(object sender, EventArgs e)

@@ -27,6 +27,8 @@ namespace MelriVio
         private BindingSource technicianBindingSource;
         private DataGridView dataGridView;
         private ContextMenuStrip contextMenuStrip1;
+        private ToolStripMenuItem addToolStripMenuItem;
+        private ToolStripMenuItem deleteToolStripMenuItem;
         private ToolStripMenuItem moveUpToolStripMenuItem;
         private ToolStripMenuItem moveDownToolStripMenuItem;
         private DataGridViewColumn itemColumn;
@@ -131,6 +133,7 @@ namespace MelriVio
         {
             foreach (var line in Lines(id).ToList())
                 bindingSource.Add(Copy(line, 1));
+            CalculateTax();
         }
 
         /// <summary>
@@ -140,6 +143,7 @@ namespace MelriVio
         {
             foreach (var line in Lines(id).ToList())
                 bindingSource.Add(Copy(line, -1));
+            CalculateTax();
         }
 
         protected override void OnBeforeSaveChanges(CancelEventArgs e)
@@ -157,8 +161,9 @@ namespace MelriVio
         protected override void OnReadOnlyChanged()
         {
             dataGridView.ReadOnly = ReadOnly;
-            dataGridView.AllowUserToAddRows = !ReadOnly;
             dataGridView.AllowUserToDeleteRows = !ReadOnly;
+            addToolStripMenuItem.Enabled = !ReadOnly;
+            deleteToolStripMenuItem.Enabled = !ReadOnly;
             moveUpToolStripMenuItem.Enabled = !ReadOnly;
             moveDownToolStripMenuItem.Enabled = !ReadOnly;
             // The calculated columns stay read-only when the grid is editable again.
@@ -210,8 +215,7 @@ namespace MelriVio
                 return;
 
             Fill(line, item);
-            updateLineTotal(line);
-            bindingSource.ResetCurrentItem();
+            lineChanged(line);
         }
 
         private void dataGridView_CellEndEdit(object sender, DataGridViewCellEventArgs e)
@@ -227,8 +231,18 @@ namespace MelriVio
             if (e.ColumnIndex == discountColumn.Index)
                 line.DiscountPercent = line.DiscountPercent / 100;
 
+            lineChanged(line);
+        }
+
+        /// <summary>
+        /// Lines do not report their own changes, so totals and taxes are worked out again here.
+        /// </summary>
+        private void lineChanged(TLine line)
+        {
             updateLineTotal(line);
             bindingSource.ResetCurrentItem();
+            CalculateTax();
+            OnDataChanged();
         }
 
         private void dataGridView_CellMouseUp(object sender, DataGridViewCellMouseEventArgs e)
@@ -236,6 +250,30 @@ namespace MelriVio
             // A check box changes the line only once its edit ends.
             if (e.RowIndex != -1 && (e.ColumnIndex == tax1Column.Index || e.ColumnIndex == tax2Column.Index || e.ColumnIndex == suppliesColumn.Index))
                 dataGridView.EndEdit();
+        }
+
+        /// <summary>
+        /// Adds a line at the end and starts editing its item. Lines are added this way rather
+        /// than through the grid's new row, whose editing Mono's grid does not commit reliably.
+        /// </summary>
+        private void addLine()
+        {
+            if (ReadOnly)
+                return;
+            dataGridView.EndEdit();
+            bindingSource.AddNew();
+            bindingSource.EndEdit();
+            dataGridView.CurrentCell = dataGridView[itemColumn.Index, dataGridView.Rows.Count - 1];
+            dataGridView.BeginEdit(true);
+        }
+
+        private void dataGridView_KeyDown(object sender, KeyEventArgs e)
+        {
+            if (e.KeyCode == Keys.Insert)
+            {
+                addLine();
+                e.Handled = true;
+            }
         }
 
         private void move(SortOrderMoveDirection direction)
@@ -275,6 +313,8 @@ namespace MelriVio
             this.lineTotalColumn = new DataGridViewTextBoxColumn();
             this.technicianColumn = new DataGridViewComboBoxColumn();
             this.contextMenuStrip1 = new ContextMenuStrip(this.components);
+            this.addToolStripMenuItem = new ToolStripMenuItem();
+            this.deleteToolStripMenuItem = new ToolStripMenuItem();
             this.moveUpToolStripMenuItem = new ToolStripMenuItem();
             this.moveDownToolStripMenuItem = new ToolStripMenuItem();
             ((ISupportInitialize)(this.bindingSource)).BeginInit();
@@ -346,6 +386,7 @@ namespace MelriVio
             // 
             // dataGridView
             // 
+            this.dataGridView.AllowUserToAddRows = false;
             this.dataGridView.AutoGenerateColumns = false;
             this.dataGridView.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells;
             this.dataGridView.BackgroundColor = SystemColors.Window;
@@ -372,13 +413,22 @@ namespace MelriVio
             this.dataGridView.CellMouseUp += new DataGridViewCellMouseEventHandler(this.dataGridView_CellMouseUp);
             this.dataGridView.DataError += (s, e) => { };
             this.dataGridView.EditingControlShowing += new DataGridViewEditingControlShowingEventHandler(this.dataGridView_EditingControlShowing);
+            this.dataGridView.KeyDown += new KeyEventHandler(this.dataGridView_KeyDown);
             // 
             // contextMenuStrip1
             // 
             this.contextMenuStrip1.Items.AddRange(new ToolStripItem[] {
+            this.addToolStripMenuItem,
+            this.deleteToolStripMenuItem,
             this.moveUpToolStripMenuItem,
             this.moveDownToolStripMenuItem});
             this.contextMenuStrip1.Name = "contextMenuStrip1";
+            this.addToolStripMenuItem.ShortcutKeyDisplayString = "Ins";
+            this.addToolStripMenuItem.Text = "Add Line";
+            this.addToolStripMenuItem.Click += (s, e) => addLine();
+            this.deleteToolStripMenuItem.ShortcutKeyDisplayString = "Del";
+            this.deleteToolStripMenuItem.Text = "Delete Line";
+            this.deleteToolStripMenuItem.Click += (s, e) => { if (bindingSource.Current != null) bindingSource.RemoveCurrent(); };
             this.moveUpToolStripMenuItem.Image = Resources.up;
             this.moveUpToolStripMenuItem.Text = "Move Up";
             this.moveUpToolStripMenuItem.Click += (s, e) => move(SortOrderMoveDirection.Up);

@@ -33,7 +33,7 @@ namespace MelriVio
             System.Windows.Forms.DataGridViewCellStyle dataGridViewCellStyle2 = new System.Windows.Forms.DataGridViewCellStyle();
             System.Windows.Forms.DataGridViewCellStyle dataGridViewCellStyle3 = new System.Windows.Forms.DataGridViewCellStyle();
             this.bindingSource = new System.Windows.Forms.BindingSource(this.components);
-            this.orderDetailNeedAttentionsDataGridView = new System.Windows.Forms.DataGridView();
+            this.orderDetailNeedAttentionsDataGridView = new MelriVio.BoundDataGridView();
             this.descriptionDataGridViewTextBoxColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.resolvedDataGridViewCheckBoxColumn = new System.Windows.Forms.DataGridViewCheckBoxColumn();
             this.showAlertDataGridViewCheckBoxColumn = new System.Windows.Forms.DataGridViewCheckBoxColumn();
@@ -194,7 +194,7 @@ namespace MelriVio
         #endregion
 
         private System.Windows.Forms.BindingSource bindingSource;
-        private System.Windows.Forms.DataGridView orderDetailNeedAttentionsDataGridView;
+        private MelriVio.BoundDataGridView orderDetailNeedAttentionsDataGridView;
         private System.Windows.Forms.DataGridViewTextBoxColumn descriptionDataGridViewTextBoxColumn;
         private System.Windows.Forms.DataGridViewCheckBoxColumn resolvedDataGridViewCheckBoxColumn;
         private System.Windows.Forms.DataGridViewCheckBoxColumn showAlertDataGridViewCheckBoxColumn;

@@ -85,7 +85,7 @@ namespace MelriVio
                     // its visibility unchanged.
                     if (OrderHeader != null)
                     {
-                        resolvedDataGridViewCheckBoxColumn.Visible = OrderHeader.DocumentType == OrderDocumentType.ServiceInvoice;
+                        resolvedDataGridViewCheckBoxColumn.Visible = OrderHeader.DocumentType == OrderDocumentType.Invoice;
                     }
                 }
             }

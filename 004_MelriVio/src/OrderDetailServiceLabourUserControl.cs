@@ -24,7 +24,7 @@ namespace MelriVio
         private BindingSource labourItemBindingSource;
         private BindingSource labourSubItemBindingSource;
         private BindingSource filteredLabourSubItemBindingSource;
-        private DataGridView dataGridView;
+        private BoundDataGridView dataGridView;
         private ContextMenuStrip contextMenuStrip1;
         private ToolStripMenuItem moveUpToolStripMenuItem;
         private ToolStripMenuItem moveDownToolStripMenuItem;
@@ -513,6 +513,7 @@ namespace MelriVio
 
                 bindingSource.Add(newOrderDetailLabour);
             }
+            CalculateTax();
         }
 
         /// <summary>
@@ -548,6 +549,7 @@ namespace MelriVio
 
                 bindingSource.Add(newOrderDetailLabour);
             }
+            CalculateTax();
         }
 
         /// <summary>
@@ -663,7 +665,7 @@ namespace MelriVio
             this.labourItemBindingSource = new BindingSource(this.components);
             this.labourSubItemBindingSource = new BindingSource(this.components);
             this.filteredLabourSubItemBindingSource = new BindingSource(this.components);
-            this.dataGridView = new DataGridView();
+            this.dataGridView = new BoundDataGridView();
             this.labourItemDataGridViewColumn = new DataGridViewLabourItemColumn();
             this.labourSubItemDataGridViewComboBoxColumn = new DataGridViewComboBoxColumn();
             this.salesCategoryDataGridViewComboBoxColumn = new DataGridViewComboBoxColumn();

@@ -261,24 +261,24 @@ namespace MelriVio
             ribbonBar.ConvertEstimateButton.Enabled = dataItemUserControl.CanCloseEstimate;
 
             //Sale
-            ribbonBar.CompleteOrderButton.Visible = (order.DocumentType == OrderDocumentType.Sale);
+            ribbonBar.CompleteOrderButton.Visible = (order.DocumentType == OrderDocumentType.Order);
             ribbonBar.CompleteOrderButton.Enabled = dataItemUserControl.CanCompleteOrder;
 
-            ribbonBar.VoidOrderButton.Visible = (order.DocumentType == OrderDocumentType.Sale);
+            ribbonBar.VoidOrderButton.Visible = (order.DocumentType == OrderDocumentType.Order);
             // Bitwise & on two bools evaluates both sides; the result is the same as && here.
             ribbonBar.VoidOrderButton.Enabled = ((order.Status == OrderStatus.Open) & AuthenticatedUser.Role.OrdersCanVoid);
             ribbonBar.VoidOrderButton.IconId = 9;
 
             //Order
-            ribbonBar.DuplicateOrderButton.Visible = (order.DocumentType == OrderDocumentType.Estimate || order.DocumentType == OrderDocumentType.Sale);
+            ribbonBar.DuplicateOrderButton.Visible = (order.DocumentType == OrderDocumentType.Estimate || order.DocumentType == OrderDocumentType.Order);
             // Duplicating is allowed for a role that may create either kind, whichever kind the
             // source is.
             ribbonBar.DuplicateOrderButton.Enabled = (AuthenticatedUser.Role.OrdersCanCreateEstimate || AuthenticatedUser.Role.OrdersCanCreateOrder);
 
-            ribbonBar.CheckoutOrderButton.Visible = (order.DocumentType == OrderDocumentType.Order);
+            ribbonBar.CheckoutOrderButton.Visible = (order.DocumentType == OrderDocumentType.Invoice || order.DocumentType == OrderDocumentType.Credit);
             ribbonBar.CheckoutOrderButton.Enabled = dataItemUserControl.CanCheckoutOrder;
 
-            ribbonBar.CreditOrderButton.Visible = (order.DocumentType == OrderDocumentType.Order);
+            ribbonBar.CreditOrderButton.Visible = (order.DocumentType == OrderDocumentType.Invoice);
             ribbonBar.CreditOrderButton.IconId = 21;
             // A credited order cannot be credited again, even for a role that may credit.
             ribbonBar.CreditOrderButton.Enabled = (AuthenticatedUser.Role.OrdersCanCredit && (order.Status != OrderStatus.Credited));
@@ -288,8 +288,8 @@ namespace MelriVio
             ribbonBar.SaveAndCloseEntityButton.Enabled = (order.DocumentType == OrderDocumentType.Estimate ? AuthenticatedUser.Role.OrdersCanEditEstimate : AuthenticatedUser.Role.OrdersCanEditOrder);
 
             //Print
-            ribbonBar.PrintPreviewOrdersTechnicianButton.Visible = (order.DocumentType == OrderDocumentType.Sale);
-            ribbonBar.PrintToPrinterOrdersTechnicianButton.Visible = (order.DocumentType == OrderDocumentType.Sale);
+            ribbonBar.PrintPreviewOrdersTechnicianButton.Visible = (order.DocumentType == OrderDocumentType.Order);
+            ribbonBar.PrintToPrinterOrdersTechnicianButton.Visible = (order.DocumentType == OrderDocumentType.Order);
         }
 
         private void dataItemUserControl_CloseRequested(object sender, EventArgs e)

@@ -129,14 +129,14 @@ namespace MelriVio
             // The image index selects from imageList1: 2 for invoice and written, 1 for in
             // progress and estimate, 0 for everything else.
             switch (dataItem.Status) {
-                case OrderStatus.Invoice:
+                case OrderStatus.Invoiced:
                 case OrderStatus.Written:
                     {
                         item.ImageIndex = 2;
                         break;
                     }
-                case OrderStatus.InProgress:
-                case OrderStatus.Estimate:
+                case OrderStatus.Open:
+                case OrderStatus.EstimateSent:
                     {
                         item.ImageIndex = 1;
                         break;
@@ -196,18 +196,38 @@ namespace MelriVio
                         }
                     case ViewOrderStatus.Estimate:
                         {
-                            query = query.Where(p => p.StatusId == (int)OrderStatus.Estimate
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.EstimateSent
                                 || p.StatusId == (int)OrderStatus.Written);
+                            break;
+                        }
+                    case ViewOrderStatus.WIP:
+                        {
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.Open);
+                            break;
+                        }
+                    case ViewOrderStatus.Invoiced:
+                        {
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.Invoiced);
                             break;
                         }
                     case ViewOrderStatus.Open:
                         {
-                            query = query.Where(p => p.StatusId == (int)OrderStatus.InProgress);
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.EstimateSent);
+                            break;
+                        }
+                    case ViewOrderStatus.Converted:
+                        {
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.EstimateConverted);
+                            break;
+                        }
+                    case ViewOrderStatus.Cancelled:
+                        {
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.EstimateCancelled);
                             break;
                         }
                     case ViewOrderStatus.Paid:
                         {
-                            query = query.Where(p => p.StatusId == (int)OrderStatus.Invoice
+                            query = query.Where(p => p.StatusId == (int)OrderStatus.Invoiced
                                  || p.StatusId == (int)OrderStatus.Paid);
                             break;
                         }
@@ -229,7 +249,7 @@ namespace MelriVio
                     case ViewOrderStatus.WrittenAndInvoiced:
                         {
                             query = query.Where(p => p.StatusId == (int)OrderStatus.Written
-                                || p.StatusId == (int)OrderStatus.Invoice);
+                                || p.StatusId == (int)OrderStatus.Invoiced);
                             break;
                         }
                     case ViewOrderStatus.All:
@@ -794,7 +814,7 @@ namespace MelriVio
 
                 foreach (int index in listView.SelectedIndices) {
                     OrderStatus status = Cache[index].Status;
-                    if (status == OrderStatus.InProgress) {
+                    if (status == OrderStatus.Open) {
                         hasInProgressItems = true;
                     } else {
                         hasOtherItems = true;
@@ -843,7 +863,7 @@ namespace MelriVio
 
             // order is the tracked entity, and DataContext.Refresh has already brought its values
             // up to date, so changing it here is what SubmitChanges saves.
-            if (order.Status == OrderStatus.InProgress) {
+            if (order.Status == OrderStatus.Open) {
                 order.Status = OrderStatus.Void;
                 order.VoidReason = reason;
                 DataContext.SubmitChanges();
@@ -1156,22 +1176,22 @@ namespace MelriVio
 
         private void printCustomerCopyToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            PrintPreview(PrintPreviewAction.Print, PrintPreviewTarget.CustomerCopy);
+            PrintPreview(PrintPreviewAction.Print, PrintPreviewTarget.Customer);
         }
 
         private void printTechnicianCopyToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            PrintPreview(PrintPreviewAction.Print, PrintPreviewTarget.TechnicianCopy);
+            PrintPreview(PrintPreviewAction.Print, PrintPreviewTarget.Technician);
         }        
 
         private void previewCustomerCopyToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            PrintPreview(PrintPreviewAction.Preview, PrintPreviewTarget.CustomerCopy);
+            PrintPreview(PrintPreviewAction.Preview, PrintPreviewTarget.Customer);
         }
 
         private void previewTechnicianCopyToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            PrintPreview(PrintPreviewAction.Preview, PrintPreviewTarget.TechnicianCopy);
+            PrintPreview(PrintPreviewAction.Preview, PrintPreviewTarget.Technician);
         }
 
         private IContainer components;

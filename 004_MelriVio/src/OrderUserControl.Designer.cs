@@ -953,7 +953,7 @@ namespace MelriVio
             // 
             this.printNotesCheckBox.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right)));
             this.printNotesCheckBox.AutoSize = true;
-            this.printNotesCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.orderHeaderBindingSource, "PrintNotes", true));
+            this.printNotesCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.orderHeaderBindingSource, "PrintNotes", true));
             this.printNotesCheckBox.Location = new System.Drawing.Point(193, 5);
             this.printNotesCheckBox.Name = "printNotesCheckBox";
             this.printNotesCheckBox.Size = new System.Drawing.Size(83, 17);
@@ -1247,7 +1247,7 @@ namespace MelriVio
             // overrideShopSuppliesCheckBox
             // 
             this.overrideShopSuppliesCheckBox.AutoSize = true;
-            this.overrideShopSuppliesCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.orderHeaderBindingSource, "OverrideShopSupplies", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.overrideShopSuppliesCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.orderHeaderBindingSource, "OverrideShopSupplies", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.overrideShopSuppliesCheckBox.Location = new System.Drawing.Point(261, 31);
             this.overrideShopSuppliesCheckBox.Name = "overrideShopSuppliesCheckBox";
             this.overrideShopSuppliesCheckBox.Size = new System.Drawing.Size(70, 17);

@@ -929,7 +929,7 @@ namespace MelriVio
                     
                 }
 
-                if (OrderHeader.Status != OrderStatus.Voided)
+                if (OrderHeader.Status != OrderStatus.Void)
                 {
                     this.orderTabControl.TabPages.Remove(this.voidTabPage);
                 }

@@ -688,7 +688,7 @@ namespace MelriVio
       // inactiveCheckBox
       // 
       this.inactiveCheckBox.AutoSize = true;
-      this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.otherItemBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+      this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.otherItemBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
       this.inactiveCheckBox.Location = new System.Drawing.Point(62, 8);
       this.inactiveCheckBox.Name = "inactiveCheckBox";
       this.inactiveCheckBox.Size = new System.Drawing.Size(15, 14);

@@ -546,7 +546,7 @@ namespace MelriVio
       {
         if (_serviceItemTab == null)
         {
-          _serviceItemTab = RibbonBar.InsertTab(nextControlId, EditionWrapper.GetValue(ValueKind.ServiceItemsTab));
+          _serviceItemTab = RibbonBar.InsertTab(nextControlId, EditionWrapper.GetValue(ValueKind.ServiceItemsTabText));
         }
 
         return _serviceItemTab;

@@ -30,10 +30,33 @@ namespace MelriVio
                 return;
 
             // The window title follows the edition's name for a service item.
-            DataItemName = EditionWrapper.GetValue(ValueKind.ServiceItemText);
+            DataItemName = EditionWrapper.GetValue(ValueKind.ServiceItem);
             dataItemUserControl.CloseRequested += (s, args) => Close();
             dataItemUserControl.DataChanged += (s, args) => updateRibbon();
+            // The service item Reports group goes on the entity tab.
+            ribbonBar.ServiceItemTab = ribbonBar.EntityTab;
+            ribbonBar.ServiceHistoryReportButtonClick += ribbonBar_ServiceHistoryReportButtonClick;
             updateRibbon();
+        }
+
+        private void ribbonBar_ServiceHistoryReportButtonClick(object sender, EventArgs e)
+        {
+            try
+            {
+                Cursor = Cursors.WaitCursor;
+                var report = new MelriVio.Reporting.CoreReports.ServiceItem.ServiceItemHistory
+                {
+                    ConnectionString = Properties.Settings.Default.ConnectionString,
+                    SiteId = Program.CurrentSite.Id,
+                    SendToPrinter = Program.CurrentSite.Setting.SendToPrinter,
+                    ServiceItemId = dataItemUserControl.Id
+                };
+                new MelriVio.Reporting.ReportForm().ShowReport(report);
+            }
+            finally
+            {
+                Cursor = Cursors.Default;
+            }
         }
 
         private void updateRibbon()
@@ -42,6 +65,7 @@ namespace MelriVio
             ribbonBar.DeleteEntityButton.Visible = dataItemUserControl.Id > 0 && Core.AuthenticatedUser.Role.ServiceItemsCanDelete;
             ribbonBar.SaveQuickAccessButton.Enabled = Core.AuthenticatedUser.Role.ServiceItemsCanEdit;
             ribbonBar.SaveAndCloseEntityButton.Enabled = Core.AuthenticatedUser.Role.ServiceItemsCanEdit;
+            ribbonBar.ServiceHistoryReportButton.Visible = dataItemUserControl.Id > 0 && Core.AuthenticatedUser.Role.ServiceItemsShowHistoryReport;
         }
 
         protected override void Dispose(bool disposing)

@@ -198,7 +198,7 @@ namespace MelriVio
             // 
             // modelYearNumericUpDown
             // 
-            this.modelYearNumericUpDown.DataBindings.Add(new System.Windows.Forms.Binding("Value", this.serviceItemBindingSource, "ModelYear", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.modelYearNumericUpDown.DataBindings.Add(new System.Windows.Forms.Binding("Value", this.serviceItemBindingSource, "ModelYear", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged, 1900m));
             this.modelYearNumericUpDown.Location = new System.Drawing.Point(97, 52);
             this.modelYearNumericUpDown.Maximum = new decimal(new int[] {
             2500,

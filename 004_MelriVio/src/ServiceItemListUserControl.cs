@@ -368,8 +368,8 @@ namespace MelriVio
 
 			newServiceItemToolStripMenuItem.Text = EditionWrapper.GetValue("NewServiceItemButtonText",
 				Properties.Resources.NewServiceItemButtonText);
-			serialNumberColumnHeader.Text = EditionWrapper.GetValue(ValueKind.CompanySerialNo);
-			plateColumnHeader.Text = EditionWrapper.GetValue(ValueKind.LicensePlateNo);
+			serialNumberColumnHeader.Text = EditionWrapper.GetValue(ValueKind.SerialNumber);
+			plateColumnHeader.Text = EditionWrapper.GetValue(ValueKind.PlateNumber);
 		}
 
 		private void alphaPanelUserControl1_LetterClick(object sender, LetterClickEventArgs e)

@@ -214,8 +214,8 @@ namespace MelriVio
                 }
             }
 
-            serialNumberColumnHeader.Text = EditionWrapper.GetValue(ValueKind.SerialNumberFieldLabel);
-            plateColumnHeader.Text = EditionWrapper.GetValue(ValueKind.PlateFieldLabel);
+            serialNumberColumnHeader.Text = EditionWrapper.GetValue(ValueKind.SerialNumber);
+            plateColumnHeader.Text = EditionWrapper.GetValue(ValueKind.PlateNumber);
         }
 
         private void editToolStripMenuItem_Click(object sender, EventArgs e)

@@ -16,7 +16,7 @@ namespace MelriVio
         public ServiceItemPickerForm()
         {
             InitializeComponent();
-            this.Text = "Find " + EditionWrapper.GetValue(ValueKind.ServiceItemText);
+            this.Text = "Find " + EditionWrapper.GetValue(ValueKind.ServiceItem);
         }
 
         public int? CustomerId

@@ -113,9 +113,9 @@ namespace MelriVio
         {
             if (!IsDesignMode)
             {
-                serialNumberLabel.Text = EditionWrapper.GetLabel(ValueKind.SerialNumberText);
-                plateLabel.Text = EditionWrapper.GetLabel(ValueKind.PlateText);
-                counterLabel.Text = EditionWrapper.GetLabel(ValueKind.CounterText);
+                serialNumberLabel.Text = EditionWrapper.GetLabel(ValueKind.SerialNumber);
+                plateLabel.Text = EditionWrapper.GetLabel(ValueKind.PlateNumber);
+                counterLabel.Text = EditionWrapper.GetLabel(ValueKind.Counter);
             }
             base.OnLoad(e);
         }

@@ -31,7 +31,31 @@ namespace MelriVio
 
             dataItemUserControl.CloseRequested += (s, args) => Close();
             dataItemUserControl.DataChanged += (s, args) => updateRibbon();
+            // The stock Reports group goes on the entity tab, with the item's own sales history.
+            ribbonBar.StockItemsTab = ribbonBar.EntityTab;
+            ribbonBar.StockSalesHistoryReportButtonClick += ribbonBar_StockSalesHistoryReportButtonClick;
             updateRibbon();
+        }
+
+        private void ribbonBar_StockSalesHistoryReportButtonClick(object sender, EventArgs e)
+        {
+            try
+            {
+                Cursor = Cursors.WaitCursor;
+                var report = new MelriVio.Reporting.CoreReports.Stock.SalesHistoryItem
+                {
+                    ConnectionString = Properties.Settings.Default.ConnectionString,
+                    SiteId = Program.CurrentSite.Id,
+                    SendToPrinter = Program.CurrentSite.Setting.SendToPrinter,
+                    StockId = dataItemUserControl.Id,
+                    StockName = dataItemUserControl.StockItem.Name
+                };
+                new MelriVio.Reporting.ReportForm().ShowReport(report);
+            }
+            finally
+            {
+                Cursor = Cursors.Default;
+            }
         }
 
         private void updateRibbon()
@@ -40,6 +64,7 @@ namespace MelriVio
             ribbonBar.DeleteEntityButton.Visible = dataItemUserControl.Id > 0 && Core.AuthenticatedUser.Role.StockCanDelete;
             ribbonBar.SaveQuickAccessButton.Enabled = Core.AuthenticatedUser.Role.StockCanEdit;
             ribbonBar.SaveAndCloseEntityButton.Enabled = Core.AuthenticatedUser.Role.StockCanEdit;
+            ribbonBar.StockSalesHistoryReportButton.Visible = dataItemUserControl.Id > 0 && Core.AuthenticatedUser.Role.StockShowSalesHistoryReport;
         }
 
         protected override void Dispose(bool disposing)

@@ -834,7 +834,7 @@ namespace MelriVio
             // 
             this.inactiveCheckBox.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Right)));
             this.inactiveCheckBox.AutoSize = true;
-            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.stockItemBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.stockItemBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.inactiveCheckBox.Location = new System.Drawing.Point(844, 34);
             this.inactiveCheckBox.Name = "inactiveCheckBox";
             this.inactiveCheckBox.Size = new System.Drawing.Size(65, 17);

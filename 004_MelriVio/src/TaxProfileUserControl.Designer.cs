@@ -236,7 +236,7 @@ namespace MelriVio
             // 
             // tax2OnTax1CheckBox
             // 
-            this.tax2OnTax1CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.taxProfileBindingSource, "Tax2OnTax1", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.tax2OnTax1CheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.taxProfileBindingSource, "Tax2OnTax1", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.tax2OnTax1CheckBox.Location = new System.Drawing.Point(87, 62);
             this.tax2OnTax1CheckBox.Name = "tax2OnTax1CheckBox";
             this.tax2OnTax1CheckBox.Size = new System.Drawing.Size(104, 24);

@@ -226,7 +226,7 @@ namespace MelriVio
             // inactiveCheckBox
             // 
             resources.ApplyResources(this.inactiveCheckBox, "inactiveCheckBox");
-            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("CheckState", this.technicianBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.inactiveCheckBox.DataBindings.Add(new System.Windows.Forms.Binding("Checked", this.technicianBindingSource, "Inactive", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.inactiveCheckBox.Name = "inactiveCheckBox";
             this.inactiveCheckBox.UseVisualStyleBackColor = true;
             // 

@@ -388,7 +388,7 @@ namespace MelriVio
             // inactiveCheckBox
             inactiveCheckBox.Anchor = AnchorStyles.Top | AnchorStyles.Right;
             inactiveCheckBox.AutoSize = true;
-            inactiveCheckBox.DataBindings.Add(new Binding("CheckState", userBindingSource, "Inactive", true, DataSourceUpdateMode.OnPropertyChanged));
+            inactiveCheckBox.DataBindings.Add(new Binding("Checked", userBindingSource, "Inactive", true, DataSourceUpdateMode.OnPropertyChanged));
             inactiveCheckBox.Location = new Point(985, 32);
             inactiveCheckBox.Name = "inactiveCheckBox";
             inactiveCheckBox.Size = new Size(15, 14);
@@ -523,7 +523,7 @@ namespace MelriVio
             roleBindingSource.DataSource = typeof(Role);
 
             // mustChangePasswordCheckBox
-            mustChangePasswordCheckBox.DataBindings.Add(new Binding("CheckState", userBindingSource, "MustChangePassword", true, DataSourceUpdateMode.OnPropertyChanged));
+            mustChangePasswordCheckBox.DataBindings.Add(new Binding("Checked", userBindingSource, "MustChangePassword", true, DataSourceUpdateMode.OnPropertyChanged));
             mustChangePasswordCheckBox.Location = new Point(112, 60);
             mustChangePasswordCheckBox.Name = "mustChangePasswordCheckBox";
             mustChangePasswordCheckBox.Size = new Size(279, 24);
@@ -532,7 +532,7 @@ namespace MelriVio
             mustChangePasswordCheckBox.UseVisualStyleBackColor = true;
 
             // lockedCheckBox
-            lockedCheckBox.DataBindings.Add(new Binding("CheckState", userBindingSource, "Locked", true, DataSourceUpdateMode.OnPropertyChanged));
+            lockedCheckBox.DataBindings.Add(new Binding("Checked", userBindingSource, "Locked", true, DataSourceUpdateMode.OnPropertyChanged));
             lockedCheckBox.Location = new Point(112, 30);
             lockedCheckBox.Name = "lockedCheckBox";
             lockedCheckBox.Size = new Size(104, 24);

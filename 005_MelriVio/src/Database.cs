@@ -725,6 +725,9 @@ namespace MelriVio
             site.PaymentTypes.Add(new PaymentType() { FriendlyName = Resources.PaymentTypeDebit, Inactive = false, IsSystem = true, Name = "Debit" });
             site.PaymentTypes.Add(new PaymentType() { FriendlyName = Resources.PaymentTypeRedemption, Inactive = false, IsSystem = true, Name = "Redemption" });
             site.PaymentTypes.Add(new PaymentType() { FriendlyName = Resources.PaymentTypeCredit, Inactive = false, IsSystem = true, Name = "Credit" });
+            // the reconciliation report lists these three by name
+            foreach (string kind in new[] { "Amex", "TimExternal", "TimInternal" })
+                site.PaymentTypes.Add(new PaymentType() { FriendlyName = kind, Inactive = false, IsSystem = true, Name = kind });
 
             DataContext.SubmitChanges();
 

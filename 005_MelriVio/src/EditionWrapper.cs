@@ -89,15 +89,15 @@ namespace MelriVio
             {
                 case ValueKind.ServiceItemsTabText:
                     return GetValue("ServiceItemsTabText", Resources.ServiceItemsTabText);
-                case ValueKind.ServiceItemText:
+                case ValueKind.ServiceItem:
                     // This key contains a space, unlike the other keys, so the stored property
                     // name has to match it exactly.
                     return GetValue("Service Item", Resources.ServiceItemText);
-                case ValueKind.CounterText:
+                case ValueKind.Counter:
                     return GetValue("CounterText", Resources.CounterText);
-                case ValueKind.PlateText:
+                case ValueKind.PlateNumber:
                     return GetValue("PlateText", Resources.PlateText);
-                case ValueKind.SerialNumberText:
+                case ValueKind.SerialNumber:
                     return GetValue("SerialNumberText", Resources.SerialNumberText);
             }
             // Kinds without a case here give an empty string rather than a resource default.

@@ -19,6 +19,5 @@ namespace MelriVio
         CreditCardLater = 10,
         TimExternal = 11,
         TimInternal = 12,
-        AccountsReceivable = Charge,
     }
 }

@@ -7,7 +7,5 @@ namespace MelriVio
     {
         Customer = 0,
         Technician = 1,
-        CustomerCopy = Customer,
-        TechnicianCopy = Technician,
     }
 }

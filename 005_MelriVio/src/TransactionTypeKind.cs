@@ -12,9 +12,5 @@ namespace MelriVio
         ArDebit = 4,
         Interest = 5,
         PrepaymentReceipt = 6,
-        AccountsReceivableCustomerPayment = Payment,
-        AccountsReceivableJobCustomerCharge = Charge,
-        ArInvoice = Charge,
-        ArCredit = Credit,
     }
 }

@@ -6,19 +6,9 @@ namespace MelriVio
     public enum ValueKind
     {
         ServiceItemsTabText = 0,
-        ServiceItemText = 1,
-        CounterText = 2,
-        SerialNumberText = 3,
-        PlateText = 4,
-        ServiceItemsTab = ServiceItemsTabText,
-        ServiceItem = ServiceItemText,
-        Counter = CounterText,
-        SerialNumber = SerialNumberText,
-        CompanySerialNo = SerialNumberText,
-        SerialNumberFieldLabel = SerialNumberText,
-        PlateNumber = PlateText,
-        LicensePlateNo = PlateText,
-        Registration = PlateText,
-        PlateFieldLabel = PlateText,
+        ServiceItem = 1,
+        Counter = 2,
+        SerialNumber = 3,
+        PlateNumber = 4,
     }
 }

@@ -6,9 +6,9 @@ namespace MelriVio
     public enum ViewOrderStatus
     {
         All = 0,
-        WorkInProgress = 1,
+        WIP = 1,
         Invoiced = 2,
-        Voided = 3,
+        Void = 3,
         WaitingPayment = 4,
         Open = 5,
         Converted = 6,
@@ -20,7 +20,5 @@ namespace MelriVio
         Written = 12,
         NoSale = 13,
         WrittenAndInvoiced = 14,
-        WIP = WorkInProgress,
-        Void = Voided,
     }
 }

@@ -107,7 +107,7 @@ Public Class SqlHelper
     ''' </summary>
     Public Function GetLastCustomerPaymentDate(ByVal CustomerID As Integer) As Date?
         Dim sql As String = "SELECT MAX(TransactionDate) FROM TransactionArHeader "
-        sql += String.Format("WHERE TransactionTypeId = {0} AND CustomerID = {1} ", TransactionTypeWrapper.GetId(TransactionTypeKind.AccountsReceivableCustomerPayment), CustomerID)
+        sql += String.Format("WHERE TransactionTypeId = {0} AND CustomerID = {1} ", TransactionTypeWrapper.GetId(TransactionTypeKind.Payment), CustomerID)
 
         Dim res As Object = GetScaler(sql)
 
@@ -659,7 +659,7 @@ Public Class SqlHelper
         Dim sql As String = String.Empty
         sql += "SELECT     ISNULL(SUM(Amount), 0) "
         sql += "FROM         OrderCheckoutDetail "
-        sql += String.Format("WHERE     (PaymentTypeId <> {0}) AND (OrderHeaderId = {1})", PaymentTypeWrapper.GetId(PaymentTypeKind.AccountsReceivable), orderHeaderId)
+        sql += String.Format("WHERE     (PaymentTypeId <> {0}) AND (OrderHeaderId = {1})", PaymentTypeWrapper.GetId(PaymentTypeKind.Charge), orderHeaderId)
         Return Convert.ToDouble(GetScaler(sql))
     End Function
 
@@ -698,7 +698,7 @@ Public Class SqlHelper
         ' this reader is still open.
         Dim Amount As Double
         Dim sql As String = "SELECT * FROM TransactionArHeader WHERE OrderHeaderId = " & OrderHeaderId
-        sql += String.Format(" AND TransactionTypeId = {0}", TransactionTypeWrapper.GetId(TransactionTypeKind.AccountsReceivableJobCustomerCharge))
+        sql += String.Format(" AND TransactionTypeId = {0}", TransactionTypeWrapper.GetId(TransactionTypeKind.Charge))
         Dim oReader As SqlDataReader = Me.GetReader(sql)
         If oReader.HasRows Then
             While oReader.Read
@@ -784,7 +784,7 @@ Public Class SqlHelper
         Total += Convert.ToDouble(GetScaler(sql))
 
         ' Then BD customer payments
-        If Not CheckoutType = PaymentTypeKind.AccountsReceivable Then
+        If Not CheckoutType = PaymentTypeKind.Charge Then
             ' AccountsReceivable checkouts stop after the point-of-sale query. For other types, AR
             ' Payment headers paid with the same payment type are added, with Abs making them
             ' count as positive.

@@ -362,7 +362,7 @@ class Session(TcpClient client)
         bool rows = false;
         using (var r = cmd.ExecuteReader())
         {
-            if (r.FieldCount > 0)
+            if (r.FieldCount > 0 && s.Kind == StmtKind.Query)
             {
                 rows = true;
                 var schema = r.GetColumnSchema();
@@ -371,7 +371,7 @@ class Session(TcpClient client)
                 {
                     var t = Db.FromResult((MySqlDbColumn)schema[i]);
                     if (s.Types != null && i < s.Types.Length && s.Types[i] is { } inf && (inf.Kind != t.Kind || inf.Kind == TdsKind.Int)) t = inf;
-                    cols[i] = new Column(r.GetName(i), t);
+                    cols[i] = new Column(s.Names != null && i < s.Names.Length && s.Names[i] != null ? s.Names[i] : r.GetName(i), t);
                 }
                 w.ColMetadata(cols);
                 while (r.Read())

@@ -11,7 +11,7 @@ enum StmtKind { Query, Dml, Other, Ddl, Noop, Use, If, Block }
 /// <summary>One translated statement. Sql holds parameters as \u0001name\u0001 markers.</summary>
 class Stmt
 {
-    public StmtKind Kind; public string Sql; public int CurCmd; public SqlType?[] Types; public string Db;
+    public StmtKind Kind; public string Sql; public int CurCmd; public SqlType?[] Types; public string[] Names; public string Db;
     public Stmt Cond; public List<Stmt> Then, Else;
 }
 
@@ -30,6 +30,7 @@ class Translator : TSqlFragmentVisitor
     readonly Dictionary<int, List<Rw>> rws = new();
     readonly Stack<TSqlFragment> scopes = new();
     readonly HashSet<int> names = new(), funcs = new();
+    readonly Dictionary<string, SqlType> declared = new(StringComparer.OrdinalIgnoreCase);
 
     class Rw { public int End; public Func<string> Gen; public bool Active; }
 
@@ -53,7 +54,7 @@ class Translator : TSqlFragmentVisitor
         switch (s)
         {
             case SelectStatement sel when sel.Into == null && !(sel.QueryExpression is QuerySpecification q0 && q0.SelectElements.Any(e => e is SelectSetVariable)):
-                return new Stmt { Kind = StmtKind.Query, Sql = Emit(s), CurCmd = 0xC1, Types = ResultTypes(sel.QueryExpression) };
+                return new Stmt { Kind = StmtKind.Query, Sql = Emit(s), CurCmd = 0xC1, Types = ResultTypes(sel.QueryExpression), Names = ResultNames(sel.QueryExpression) };
             case InsertStatement: return new Stmt { Kind = StmtKind.Dml, Sql = Emit(s), CurCmd = 0xC3 };
             case UpdateStatement: return new Stmt { Kind = StmtKind.Dml, Sql = Emit(s), CurCmd = 0xC5 };
             case DeleteStatement: return new Stmt { Kind = StmtKind.Dml, Sql = Emit(s), CurCmd = 0xC4 };
@@ -62,6 +63,7 @@ class Translator : TSqlFragmentVisitor
             case PrintStatement: case AlterTableConstraintModificationStatement:
                 return new Stmt { Kind = StmtKind.Noop };
             case DeclareVariableStatement d:
+                foreach (var v in d.Declarations) if (TypeOf(v.DataType) is { } dt) declared[v.VariableName.Value] = dt;
                 return new Stmt { Kind = StmtKind.Block, Then = d.Declarations.Select(v => new Stmt { Kind = StmtKind.Other, Sql = $"SET {v.VariableName.Value} = {(v.Value == null ? "NULL" : Emit(v.Value))}" }).ToList() };
             case BeginTransactionStatement: return new Stmt { Kind = StmtKind.Other, Sql = "START TRANSACTION" };
             case CommitTransactionStatement: return new Stmt { Kind = StmtKind.Other, Sql = "COMMIT" };
@@ -141,13 +143,14 @@ class Translator : TSqlFragmentVisitor
     }
     void Rewrite(TSqlFragment f, Func<string> gen) => Rewrite(f.FirstTokenIndex, f.LastTokenIndex, gen);
 
-    /// <summary>Drops "KEYWORD [(] first … last [)]", e.g. WITH (PAD_INDEX = OFF, …) or ON [PRIMARY].</summary>
+    /// <summary>Drops "[KEYWORD] [(] first … last [)]", e.g. WITH (PAD_INDEX = OFF, …), ON [PRIMARY] or (NOLOCK).</summary>
     void Drop(TSqlFragment first, TSqlFragment last, bool parens)
     {
         if (first == null) return;
         int from = first.FirstTokenIndex, to = last.LastTokenIndex;
         if (parens) { from = Prev(from); to = Next(to); }
-        Rewrite(Prev(from), to, () => " ");
+        int k = Prev(from);
+        Rewrite(k, to, () => names.Contains(k) ? Ident(toks[k]) + " " : " ");
     }
 
     string Args(IList<ScalarExpression> a, int skip = 0) => string.Join(", ", a.Skip(skip).Select(Emit));
@@ -174,6 +177,8 @@ class Translator : TSqlFragmentVisitor
         // MariaDB takes no LIMIT in an IN subquery, but does in a derived table.
         if (p.Subquery?.QueryExpression is QuerySpecification { TopRowFilter: not null } q) Rewrite(q, () => $"SELECT * FROM ({Emit(q)}) AS `__in`");
     }
+
+    public override void Visit(SelectSetVariable v) => Rewrite(v, () => $"{v.Variable.Name} := {Emit(v.Expression)}");
 
     public override void Visit(ValuesInsertSource v)
     {
@@ -380,11 +385,20 @@ class Translator : TSqlFragmentVisitor
 
     // ---- result types ----
 
+    static QuerySpecification Scalars(QueryExpression q)
+    {
+        while (q is BinaryQueryExpression or QueryParenthesisExpression) q = q is BinaryQueryExpression b ? b.FirstQueryExpression : ((QueryParenthesisExpression)q).QueryExpression;
+        return q is QuerySpecification s && s.SelectElements.All(e => e is SelectScalarExpression) ? s : null;
+    }
+
+    /// <summary>Column names: SQL Server leaves an expression without an alias unnamed (null: MariaDB's name).</summary>
+    static string[] ResultNames(QueryExpression q) => Scalars(q)?.SelectElements.Cast<SelectScalarExpression>()
+        .Select(e => e.ColumnName?.Value ?? (e.Expression is ColumnReferenceExpression ? null : "")).ToArray();
+
     SqlType?[] ResultTypes(QueryExpression q)
     {
-        while (q is BinaryQueryExpression b) q = b.FirstQueryExpression;
-        while (q is QueryParenthesisExpression p) q = p.QueryExpression;
-        if (q is not QuerySpecification s || s.SelectElements.Any(e => e is not SelectScalarExpression)) return null;
+        var s = Scalars(q);
+        if (s == null) return null;
         scopes.Push(s);
         try { return s.SelectElements.Select(e => Infer(((SelectScalarExpression)e).Expression)).ToArray(); }
         finally { scopes.Pop(); }
@@ -399,7 +413,7 @@ class Translator : TSqlFragmentVisitor
             case UnaryExpression u: return Infer(u.Expression);
             case IntegerLiteral i: return long.TryParse(i.Value, out var n) && n is <= int.MaxValue and >= int.MinValue ? SqlType.Int : SqlType.BigInt;
             case StringLiteral s: return new SqlType(TdsKind.NVarChar, Math.Max(1, s.Value.Length));
-            case VariableReference v: return pars.TryGetValue(v.Name, out var pt) ? pt : null;
+            case VariableReference v: return pars.TryGetValue(v.Name, out var pt) || declared.TryGetValue(v.Name, out pt) ? pt : null;
             case GlobalVariableExpression g: return g.Name.Equals("@@ROWCOUNT", StringComparison.OrdinalIgnoreCase) ? SqlType.Int : null;
             case ConvertCall c: return TypeOf(c.DataType);
             case CastCall c: return TypeOf(c.DataType);

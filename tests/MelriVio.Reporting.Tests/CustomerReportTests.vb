@@ -91,7 +91,7 @@ Public Class CustomerReportTests
     <Fact> Public Sub StatementShowsEachChargeWithItsPaymentsAndBalance()
         Dim c = Customer("Statement")
         Dim o = Order(c, ServiceItem(c), "DocumentNumber", "INV-7")
-        Dim charge = Ar(c, 80D, New Date(2026, 3, 5), TransactionTypeKind.ArInvoice, "OrderHeaderId", o, "Reference", "INV-7")
+        Dim charge = Ar(c, 80D, New Date(2026, 3, 5), TransactionTypeKind.Charge, "OrderHeaderId", o, "Reference", "INV-7")
         Pay(c, charge, o, 30D, New Date(2026, 3, 20))
         Pay(c, charge, o, 10D, New Date(2026, 4, 2))
         Dim r = New AccountStatements()

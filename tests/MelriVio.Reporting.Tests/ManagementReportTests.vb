@@ -40,10 +40,6 @@ Public Class ManagementReportTests
         Dim open = Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.Open))
         Ins("OrderDetailStockItems", "OrderHeaderId", open, "SalesCategoryId", cat, "Units", 1D, "LineTotal", 999D, "Cost", 1D)
         Ins("PaidOuts", "SiteId", SiteId, "TransactionDate", Date.Today.AddHours(8), "Payee", "Courier", "Amount", 12D)
-        ' The report lists these payment types too, so a site that reconciles has them.
-        For Each n In {"Amex", "TimExternal", "TimInternal"}
-            Ins("PaymentTypes", "SiteId", SiteId, "Name", n, "FriendlyName", n)
-        Next
         Dim cash = PaymentTypeWrapper.GetId(PaymentTypeKind.Cash)
         Ins("OrderCheckoutDetail", "OrderHeaderId", o, "Amount", 40D, "PaymentTypeId", cash, "OriginalPaymentTypeId", cash, "CheckoutDate", Date.Today.AddHours(10))
         Dim r = Run(New Reconciliation())

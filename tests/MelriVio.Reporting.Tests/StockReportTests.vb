@@ -14,7 +14,7 @@ Public Class StockReportTests
         Dim tyres = Category("Tyres")
         Stock("Winter tyre", "T2", tyres, 150D, "Location", "A1") : Stock("All season", "T1", tyres, 120D, "Location", "A2")
         Stock("Old tyre", "T0", tyres, 10D, "Inactive", True) : Stock("Filter", "P1", Category("Parts"), 9D)
-        Dim r = New PriceBook() With {.ConnectionString = Cs, .SiteId = SiteId}
+        Dim r = New PriceBook() With {.ConnectionString = Cs, .SiteId = SiteId, .SendToPrinter = True}
         Using form As New ReportForm()
             form.ShowReport(r)
             Dim combo = CType(r.ParameterControl.Controls.Find("SalesCategoryComboBox", True)(0), ComboBox)
@@ -22,6 +22,9 @@ Public Class StockReportTests
             form.RunReport()
             Assert.Same(r.Report, form.Viewer.ReportSource)
         End Using
+        ' Printing writes the report as text to the print folder.
+        Dim printed = New IO.DirectoryInfo(IO.Path.Combine(IO.Path.GetTempPath(), "CrystalDecisions", "Printed")).GetFiles().OrderBy(Function(f) f.LastWriteTimeUtc).Last()
+        Assert.Contains("Winter tyre" & vbTab & "T2", IO.File.ReadAllText(printed.FullName))
         Assert.Equal({"All season", "Winter tyre"}, Col(r.Data, "Name"))
         Assert.Equal({120.0, 150.0}, Col(r.Data, "SellingPrice1").Select(Function(v) CDbl(v)))
         Assert.StartsWith("Active: Active, Sales Category: Tyres", Text(r, "txtReportInfo"))

@@ -104,9 +104,6 @@ namespace MelriVio.Data
     ClosedSale = 23,
     Scheduled = 24,
     Finalized = 25,
-    Invoice = Invoiced,
-    Voided = Void,
-    ClosedNoSale = NoSale,
   }
 
   /// <summary>Stored in OrderHeader.DocumentTypeId and Disclaimers.DocumentTypeId; numbers as in ViewDcoumentType.</summary>
@@ -117,9 +114,6 @@ namespace MelriVio.Data
     Invoice = 3,
     Receipt = 4,
     Credit = 5,
-    Sale = Order,
-    WorkOrder = Order,
-    ServiceInvoice = Invoice,
   }
 
   /// <summary>Numbers as the calendar control's busy states.</summary>

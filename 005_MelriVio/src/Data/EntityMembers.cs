@@ -155,6 +155,7 @@ namespace MelriVio.Data
       {
         switch (DocumentType)
         {
+          case OrderDocumentType.Estimate: return OrderStatus.EstimateSent;
           case OrderDocumentType.Invoice: return OrderStatus.PartialCheckout;
           case OrderDocumentType.Credit: return OrderStatus.RefundDue;
         }

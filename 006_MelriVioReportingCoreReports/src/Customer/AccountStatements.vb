@@ -138,7 +138,7 @@ Public Class AccountStatements
                 Sql += String.Format("WHERE     (TransactionArHeader.CustomerId = {0}) AND (TransactionArHeader.TransactionDate <= {1}) AND ", dr("ID"), asAt.EndOfDay.ToSqlDateTime)
                 ' Only invoices, credits and debits become rows. Payments are never listed on
                 ' their own; they are totalled per charge below.
-                Sql = Sql & String.Format("                      (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {TransactionTypeWrapper.GetId(TransactionTypeKind.ArInvoice), TransactionTypeWrapper.GetId(TransactionTypeKind.ArCredit), TransactionTypeWrapper.GetId(TransactionTypeKind.ArDebit)}))
+                Sql = Sql & String.Format("                      (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {TransactionTypeWrapper.GetId(TransactionTypeKind.Charge), TransactionTypeWrapper.GetId(TransactionTypeKind.Credit), TransactionTypeWrapper.GetId(TransactionTypeKind.ArDebit)}))
                 Sql += "ORDER BY TransactionArHeader.TransactionDate"
                 Dim dr1 As SqlClient.SqlDataReader = Db.GetReader(Sql)
 

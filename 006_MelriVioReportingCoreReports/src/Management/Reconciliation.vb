@@ -487,7 +487,7 @@ Namespace Management
             commandText += String.Format("AND (OrderHeader.DocumentDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
             ' The statuses go into the IN list as their integer values. Orders in any other status
             ' are left out of the labour totals.
-            commandText += String.Format("AND (OrderHeader.StatusId in ({0})) ", String.Join(",", {CStr(CInt(OrderStatus.ClosedSale)), CStr(CInt(OrderStatus.InProgress)), CStr(CInt(OrderStatus.Scheduled)), CStr(CInt(OrderStatus.ClosedNoSale))}))
+            commandText += String.Format("AND (OrderHeader.StatusId in ({0})) ", String.Join(",", {CStr(CInt(OrderStatus.ClosedSale)), CStr(CInt(OrderStatus.InProgress)), CStr(CInt(OrderStatus.Scheduled)), CStr(CInt(OrderStatus.NoSale))}))
             commandText += "GROUP BY LabourItems.Description "
 
             Dim sqlConnect As New SqlConnection(ConnectionString)

@@ -708,7 +708,7 @@ Public Class CustomerInvoiceBase
         SetTextObjectText("DisclaimerTextBox", GetDisclaimer(OrderHeaderId))
         ' The authorization section is shown only for work orders. For this style it is section
         ' index 8 in the report definition.
-        SetSectionVisible("AuthorizationSection", GetDocumentType(OrderHeaderId) = OrderDocumentType.WorkOrder)
+        SetSectionVisible("AuthorizationSection", GetDocumentType(OrderHeaderId) = OrderDocumentType.Order)
 
 
         ' The technician copy report is missing the footer fields

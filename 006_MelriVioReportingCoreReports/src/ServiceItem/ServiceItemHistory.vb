@@ -158,7 +158,7 @@ Namespace ServiceItem
         End Sub
 
         Protected Overrides Sub SetCustomReportFields()
-            MyBase.SetTextObjectText("PlateNumberTextbox", EditionWrapper.GetLabel(ValueKind.Registration))
+            MyBase.SetTextObjectText("PlateNumberTextbox", EditionWrapper.GetLabel(ValueKind.PlateNumber))
             MyBase.SetTextObjectText("SerialNumberTextbox", EditionWrapper.GetLabel(ValueKind.SerialNumber))
             ' This label lives in OrderDetailSubreport, so the subreport name is passed as well.
             MyBase.SetTextObjectText("CounterTextbox", EditionWrapper.GetLabel(ValueKind.ServiceItem), "OrderDetailSubreport")

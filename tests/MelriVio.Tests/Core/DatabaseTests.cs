@@ -50,7 +50,7 @@ namespace MelriVio.Tests
                     Assert.Equal(4, control.ZeroPadLength);
                     Assert.Equal("Invoice", site.InvoiceText);
                     Assert.Equal(new[] { "BalanceForward", "Charge", "Credit", "Payment" }, site.TransactionTypes.Select(p => p.Name).OrderBy(p => p));
-                    Assert.Equal(8, site.PaymentTypes.Count);
+                    Assert.Equal(11, site.PaymentTypes.Count);
                     Assert.Equal("General", site.StockCategories.Single().Name);
                     Assert.Single(site.Suppliers);
                     Assert.Single(site.ResourceSchedules);
@@ -132,10 +132,10 @@ namespace MelriVio.Tests
             Assert.Equal("Registration", EditionWrapper.GetValue(ValueKind.PlateNumber));
             Assert.Equal("Vehicle:", EditionWrapper.GetLabel(ValueKind.ServiceItem));
             EditionWrapper.Edition = "Fleet";
-            Assert.Equal("Unit Plate:", EditionWrapper.GetLabel(ValueKind.PlateText));
+            Assert.Equal("Unit Plate:", EditionWrapper.GetLabel(ValueKind.PlateNumber));
             Assert.Equal("Unit", EditionWrapper.GetValue(ValueKind.ServiceItem));
             EditionWrapper.Edition = "Other";
-            Assert.Equal("Plate", EditionWrapper.GetValue(ValueKind.LicensePlateNo));
+            Assert.Equal("Plate", EditionWrapper.GetValue(ValueKind.PlateNumber));
         }
 
         private class Session : BaseData
