@@ -28,12 +28,13 @@ build_all() {
   dotnet build "$ROOT/MelriVio.sln" -nologo -v:q -clp:ErrorsOnly
 }
 
+# Services already running (started by hand) are left running; those started here are stopped.
 start_services() {
-  [ -f "$ROOT/scripts/services.sh" ] || return 0
+  local p="$ROOT/.services/sqlserver.pid"
+  [ -f "$p" ] && kill -0 "$(cat "$p")" 2>/dev/null && SERVICES_WERE_RUNNING=1
   bash "$ROOT/scripts/services.sh" start
 }
 
 stop_services() {
-  [ -f "$ROOT/scripts/services.sh" ] || return 0
-  bash "$ROOT/scripts/services.sh" stop
+  [ -n "${SERVICES_WERE_RUNNING:-}" ] || bash "$ROOT/scripts/services.sh" stop
 }

@@ -28,7 +28,7 @@ start_mariadb() {
     mariadb-install-db --no-defaults --datadir="$RUN/mariadb" --user=root --auth-root-authentication-method=normal \
       --skip-test-db > "$RUN/mariadb-install.log" 2>&1 || { cat "$RUN/mariadb-install.log"; return 1; }
   fi
-  "$bin" --no-defaults --datadir="$RUN/mariadb" --user=root --bind-address=127.0.0.1 --port="$MARIADB_PORT" \
+  setsid "$bin" --no-defaults --datadir="$RUN/mariadb" --user=root --bind-address=127.0.0.1 --port="$MARIADB_PORT" \
     --socket="$RUN/mariadb.sock" --pid-file="$RUN/mariadb.pid" --lower-case-table-names=1 \
     --character-set-server=utf8mb4 --collation-server=utf8mb4_unicode_ci --skip-log-bin --max-connections=2000 \
     --sql-mode=STRICT_TRANS_TABLES,ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION,NO_BACKSLASH_ESCAPES \
@@ -38,7 +38,8 @@ start_mariadb() {
 }
 
 # start_dotnet NAME PROJECT PORT ARGS...: builds a net10 stand-in when its build is missing or older than its
-# sources, starts it in the background and waits for its port.
+# sources, starts it in the background in a session of its own (setsid: it outlives the caller's process group)
+# and waits for its port.
 start_dotnet() {
   local name=$1 proj=$2 port=$3; shift 3
   alive "$name" && return 0
@@ -48,7 +49,7 @@ start_dotnet() {
     dotnet build "$ROOT/$proj" -c Release -nologo -v:q -clp:ErrorsOnly > "$RUN/$name-build.log" 2>&1 \
       || { cat "$RUN/$name-build.log"; return 1; }
   fi
-  (cd "$ROOT" && exec dotnet "$dll" "$@") > "$RUN/$name.log" 2>&1 9>&- &
+  (cd "$ROOT" && exec setsid dotnet "$dll" "$@") > "$RUN/$name.log" 2>&1 9>&- &
   echo $! > "$RUN/$name.pid"
   wait_port "$port" 60 "$name"
 }

@@ -12,10 +12,26 @@ namespace MelriVio
         public AppointmentUserControl()
         {
             this.InitializeComponent();
-            // Mono binds each combo box's value before filling its list, which would set every loaded
-            // appointment to the first bay, technician and service item; an own context binds now, while
-            // the lists are empty.
-            this.BindingContext = new BindingContext();
+            // Mono writes DBNull, which a nullable id cannot take, for a combo box with nothing selected.
+            foreach (var comboBox in new[] { this.scheduleIdComboBox, this.technicianIdComboBox, this.serviceItemIdComboBox })
+                comboBox.DataBindings[0].DataSourceNullValue = null;
+        }
+
+        /// <summary>
+        /// Mono binds each combo box's value before it fills the list, then writes the list's first
+        /// item back; the appointment's own bay, technician and service item are put back after.
+        /// </summary>
+        protected override void OnBindingContextChanged(EventArgs e)
+        {
+            var item = this.Appointment;
+            int?[] ids = item == null ? null : new[] { item.ScheduleId, item.TechnicianId, item.ServiceItemId };
+            base.OnBindingContextChanged(e);
+            if (item == null)
+                return;
+            item.ScheduleId = ids[0];
+            item.TechnicianId = ids[1];
+            item.ServiceItemId = ids[2];
+            this.appointmentBindingSource.ResetBindings(false);
         }
 
         #region Properties
@@ -57,7 +73,6 @@ namespace MelriVio
                     if (this.Appointment != null && this.Appointment.Customer != null)
                     {
                         this.serviceItemBindingSource.DataSource = this.DataContext.ServiceItems.Where(p => p.CustomerId == this.Appointment.CustomerId);
-                        this.customerTextBox.Text = this.Appointment.Customer.FullName;
                     }
                 }
             }

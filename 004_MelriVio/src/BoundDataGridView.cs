@@ -1,4 +1,6 @@
 using System;
+using System.Collections;
+using System.ComponentModel;
 using System.Windows.Forms;
 
 namespace MelriVio
@@ -6,12 +8,17 @@ namespace MelriVio
     /// <summary>
     /// A grid whose new row adds an item to its bound list. Mono's own handling of the new row of a
     /// bound grid adds the item twice and later removes the row being typed in, then throws; here
-    /// the item is added once, and dropped again when the user leaves it untouched.
+    /// the item is added once, and dropped again when the user leaves it without editing a cell.
+    /// Under Mono CellValidated is raised once the cell holds its new value (as in .NET), and combo
+    /// box cells give the value of the item picked rather than its text.
     /// </summary>
     public class BoundDataGridView : DataGridView
     {
+        private static readonly bool mono = Type.GetType("Mono.Runtime") != null;
         private bool adding;
         private object newItem;
+        private DataGridViewCellEventArgs validated;
+        private bool keying;
 
         private CurrencyManager Manager
         {
@@ -47,11 +54,54 @@ namespace MelriVio
             }
         }
 
-        protected override void OnCellValueChanged(DataGridViewCellEventArgs e)
+        protected override void OnColumnAdded(DataGridViewColumnEventArgs e)
+        {
+            var column = e.Column as DataGridViewComboBoxColumn;
+            if (mono && column != null && !(column.CellTemplate is ComboBoxCell))
+                column.CellTemplate = new ComboBoxCell { DataSource = column.DataSource, DisplayMember = column.DisplayMember, ValueMember = column.ValueMember };
+            base.OnColumnAdded(e);
+        }
+
+        protected override void OnCellValidated(DataGridViewCellEventArgs e)
+        {
+            // Mono raises this before the cell takes its new value; it is raised when the edit ends.
+            if (mono)
+                validated = e;
+            else
+                base.OnCellValidated(e);
+        }
+
+        protected override void OnCellEndEdit(DataGridViewCellEventArgs e)
         {
             if (e.RowIndex >= 0 && e.RowIndex < Rows.Count && Rows[e.RowIndex].DataBoundItem == newItem)
                 newItem = null;
-            base.OnCellValueChanged(e);
+            if (!keying)
+                raiseValidated();
+            base.OnCellEndEdit(e);
+        }
+
+        /// <summary>
+        /// Raises the CellValidated held back; a handler that resets the bindings loses Mono's
+        /// current cell, which is put back.
+        /// </summary>
+        private void raiseValidated()
+        {
+            if (validated == null)
+                return;
+            var args = validated;
+            var address = CurrentCellAddress;
+            validated = null;
+            adding = true;
+            try
+            {
+                base.OnCellValidated(args);
+                if (CurrentCellAddress != address && address.X >= 0 && address.Y >= 0 && address.Y < Rows.Count)
+                    CurrentCell = this[address.X, address.Y];
+            }
+            finally
+            {
+                adding = false;
+            }
         }
 
         protected override void OnRowLeave(DataGridViewCellEventArgs e)
@@ -62,18 +112,79 @@ namespace MelriVio
                 return;
 
             newItem = null;
-            BeginInvoke((MethodInvoker)delegate
+            BeginInvoke((MethodInvoker)delegate { remove(item); });
+        }
+
+        private void remove(object item)
+        {
+            adding = true;
+            try
             {
-                adding = true;
-                try
+                Manager.List.Remove(item);
+            }
+            finally
+            {
+                adding = false;
+            }
+        }
+
+        protected override void OnLeave(EventArgs e)
+        {
+            // .NET commits a typed new row when the grid loses the focus; Mono leaves it pending
+            // (an EntitySet's list adds it to the set only then). An untouched new item goes.
+            if (mono && newItem == null && Manager != null)
+                Manager.EndCurrentEdit();
+            if (newItem != null && !IsCurrentCellDirty)
+            {
+                var item = newItem;
+                newItem = null;
+                remove(item);
+            }
+            base.OnLeave(e);
+        }
+
+        protected override bool ProcessDataGridViewKey(KeyEventArgs e)
+        {
+            // Mono's Delete key deletes the selected rows without raising UserDeletingRow; a row it cancels stays.
+            if (mono && e.KeyCode == Keys.Delete && AllowUserToDeleteRows && !IsCurrentCellInEditMode)
+                foreach (DataGridViewRow row in new ArrayList(SelectedRows))
                 {
-                    Manager.List.Remove(item);
+                    var deleting = new DataGridViewRowCancelEventArgs(row);
+                    if (!row.IsNewRow)
+                        OnUserDeletingRow(deleting);
+                    row.Selected = !deleting.Cancel;
                 }
-                finally
+            // A key that ends an edit also moves the current cell, which Mono does from the cell it
+            // had; CellValidated is raised once the key is done.
+            keying = true;
+            try
+            {
+                return base.ProcessDataGridViewKey(e);
+            }
+            finally
+            {
+                keying = false;
+                raiseValidated();
+            }
+        }
+
+        /// <summary>A combo box cell that parses the text shown into the ValueMember of the item with that text.</summary>
+        private class ComboBoxCell : DataGridViewComboBoxCell
+        {
+            public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, TypeConverter formattedValueTypeConverter, TypeConverter valueTypeConverter)
+            {
+                var list = DataSource is IListSource ? ((IListSource)DataSource).GetList() : DataSource as IList;
+                if (list != null && !string.IsNullOrEmpty(ValueMember))
                 {
-                    adding = false;
+                    foreach (var item in list)
+                    {
+                        var properties = TypeDescriptor.GetProperties(item);
+                        if (Equals(Convert.ToString(properties[DisplayMember].GetValue(item)), formattedValue))
+                            return properties[ValueMember].GetValue(item);
+                    }
                 }
-            });
+                return base.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter);
+            }
         }
     }
 }

@@ -30,6 +30,35 @@ namespace MelriVio
             customerTypeComboBox.DataSource = typeof(CustomerType).ToList();
             customerTypeComboBox.DisplayMember = "Value";
             customerTypeComboBox.ValueMember = "Key";
+            customerBindingSource.DataSourceChanged += (s, e) => hookCustomer(Customer);
+            Disposed += (s, e) => hookCustomer(null);
+        }
+
+        Customer hookedCustomer;
+        bool resettingBindings;
+
+        /// <summary>
+        /// Mono's bindings write a field without raising CurrentItemChanged (as .NET does), so the
+        /// bound customer's value changes are passed on to the binding source here.
+        /// </summary>
+        private void hookCustomer(Customer customer)
+        {
+            if (hookedCustomer != null)
+                foreach (PropertyDescriptor property in TypeDescriptor.GetProperties(hookedCustomer))
+                    property.RemoveValueChanged(hookedCustomer, customer_ValueChanged);
+            hookedCustomer = customer;
+            if (customer != null)
+                foreach (PropertyDescriptor property in TypeDescriptor.GetProperties(customer))
+                    property.AddValueChanged(customer, customer_ValueChanged);
+        }
+
+        private void customer_ValueChanged(object sender, EventArgs e)
+        {
+            if (resettingBindings)
+                return;
+            resettingBindings = true;
+            customerBindingSource.ResetBindings(false);
+            resettingBindings = false;
         }
 
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]

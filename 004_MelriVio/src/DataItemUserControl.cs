@@ -100,6 +100,10 @@ namespace MelriVio
         /// </summary>
         public bool Save()
         {
+            // A ribbon click or shortcut leaves the focus in the box being typed in: its bindings write back first.
+            if (ActiveControl != null)
+                foreach (Binding binding in ActiveControl.DataBindings)
+                    binding.WriteValue();
             try
             {
                 ValidateItem();

@@ -3,7 +3,7 @@ namespace MelriVio
     partial class GridEditForm<T>
     {
         private System.ComponentModel.IContainer components = null;
-        protected System.Windows.Forms.DataGridView dataGridView;
+        protected BoundDataGridView dataGridView;
         protected System.Windows.Forms.BindingSource bindingSource;
         private System.Windows.Forms.Panel buttonPanel;
         private System.Windows.Forms.Button okButton;
@@ -23,7 +23,7 @@ namespace MelriVio
         private void InitializeComponent()
         {
             this.components = new System.ComponentModel.Container();
-            this.dataGridView = new System.Windows.Forms.DataGridView();
+            this.dataGridView = new BoundDataGridView();
             this.bindingSource = new System.Windows.Forms.BindingSource(this.components);
             this.buttonPanel = new System.Windows.Forms.Panel();
             this.okButton = new System.Windows.Forms.Button();

@@ -19,6 +19,8 @@ namespace MelriVio
         public GridEditForm()
         {
             InitializeComponent();
+            // Typed before the columns are added: Mono's grid maps a column to its property then.
+            bindingSource.DataSource = typeof(T);
         }
 
         protected MelriVio.Data.DataContext DataContext

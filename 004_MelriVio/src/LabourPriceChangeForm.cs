@@ -20,7 +20,7 @@ namespace MelriVio
             labourItemComboBox = (ComboBox)AddOption("Labour item:", new ComboBox { DropDownStyle = ComboBoxStyle.DropDownList, Width = 250, DataSource = items, DisplayMember = "Name", ValueMember = "Id" });
         }
 
-        protected override int Apply(decimal factor)
+        protected override int Apply()
         {
             int labourItemId = (int)labourItemComboBox.SelectedValue;
             var query = DataContext.GetTable<LabourSubItem>().Where(p => p.SiteId == CurrentSiteId);
@@ -31,7 +31,7 @@ namespace MelriVio
 
             var subItems = query.ToList();
             foreach (var subItem in subItems)
-                subItem.Amount = Change(subItem.Amount, factor);
+                subItem.Amount = Change(subItem.Amount);
             return subItems.Count;
         }
     }

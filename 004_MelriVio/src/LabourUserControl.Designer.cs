@@ -35,13 +35,13 @@ namespace MelriVio
             System.Windows.Forms.DataGridViewCellStyle dataGridViewCellStyle1 = new System.Windows.Forms.DataGridViewCellStyle();
             System.Windows.Forms.DataGridViewCellStyle dataGridViewCellStyle2 = new System.Windows.Forms.DataGridViewCellStyle();
             this.labourItemBindingSource = new System.Windows.Forms.BindingSource(this.components);
-            this.labourItemDataGridView = new System.Windows.Forms.DataGridView();
+            this.labourItemDataGridView = new BoundDataGridView();
             this.labourItemCodeColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.labourItemDescriptionColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.labourItemInactiveColumn = new System.Windows.Forms.DataGridViewCheckBoxColumn();
             this.salesCategoryBindingSource = new System.Windows.Forms.BindingSource(this.components);
             this.splitContainer1 = new System.Windows.Forms.SplitContainer();
-            this.labourSubItemsDataGridView = new System.Windows.Forms.DataGridView();
+            this.labourSubItemsDataGridView = new BoundDataGridView();
             this.labourSubItemDescriptionColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.labourSubItemAllowedHoursColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
             this.labourSubItemAmountColumn = new System.Windows.Forms.DataGridViewTextBoxColumn();
@@ -285,7 +285,7 @@ namespace MelriVio
             // 
             // salesCategoryIdComboBox
             // 
-            this.salesCategoryIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.labourItemBindingSource, "SalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.salesCategoryIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.labourItemBindingSource, "SalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.salesCategoryIdComboBox.DataSource = this.salesCategoryBindingSource;
             this.salesCategoryIdComboBox.DisplayMember = "Name";
             this.salesCategoryIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
@@ -326,9 +326,9 @@ namespace MelriVio
         #endregion
 
         private System.Windows.Forms.BindingSource labourItemBindingSource;
-        private System.Windows.Forms.DataGridView labourItemDataGridView;
+        private BoundDataGridView labourItemDataGridView;
 		private System.Windows.Forms.SplitContainer splitContainer1;
-        private System.Windows.Forms.DataGridView labourSubItemsDataGridView;
+        private BoundDataGridView labourSubItemsDataGridView;
 		private System.Windows.Forms.BindingSource salesCategoryBindingSource;
         private System.Windows.Forms.Panel panel1;
         private System.Windows.Forms.DataGridViewTextBoxColumn labourItemCodeColumn;

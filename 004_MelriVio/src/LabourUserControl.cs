@@ -21,7 +21,7 @@ namespace MelriVio
 
 			// Only active categories are offered in the combo. The list is sorted by name.
 			salesCategoryBindingSource.DataSource =
-				CurrentSite.SalesCategories.Where(p => !p.Inactive).OrderBy(p => p.Name);
+				CurrentSite.SalesCategories.Where(p => !p.Inactive).OrderBy(p => p.Name).ToList();
 
 		    // Only labour items of the current site are listed, in code order.
 		    labourItemBindingSource.DataSource = DataContext.LabourItems
@@ -122,6 +122,10 @@ namespace MelriVio
             var labourItem = labourItemBindingSource.Current as LabourItem;
             if (labourItem == null)
                 return;
+
+            // Mono lists a "LabourSubItems" member as one row holding the set, so the grid is bound to the set itself.
+            labourSubItemsDataGridView.DataMember = string.Empty;
+            labourSubItemsDataGridView.DataSource = labourItem.LabourSubItems;
 
             // Edits to existing sub-items do not change the parent row, so each one is hooked to
             // raise the change notification.

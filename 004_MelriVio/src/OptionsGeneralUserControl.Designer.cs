@@ -277,7 +277,7 @@ namespace MelriVio
             // defaultTaxProfileIdComboBox
             // 
             resources.ApplyResources(this.defaultTaxProfileIdComboBox, "defaultTaxProfileIdComboBox");
-            this.defaultTaxProfileIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.siteBindingSource, "Setting.TaxProfile", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.defaultTaxProfileIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.siteBindingSource, "Setting.TaxProfile", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.defaultTaxProfileIdComboBox.DataSource = this.taxProfileBindingSource;
             this.defaultTaxProfileIdComboBox.DisplayMember = "Name";
             this.defaultTaxProfileIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
@@ -307,7 +307,7 @@ namespace MelriVio
             // comboBox3
             // 
             resources.ApplyResources(this.comboBox3, "comboBox3");
-            this.comboBox3.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.siteBindingSource, "Setting.DiscountSalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.comboBox3.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.siteBindingSource, "Setting.DiscountSalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.comboBox3.DataSource = this.discountSalesCategoryBindingSource;
             this.comboBox3.DisplayMember = "Name";
             this.comboBox3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;

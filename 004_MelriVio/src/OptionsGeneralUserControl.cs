@@ -36,6 +36,22 @@ namespace MelriVio
             // The site is bound last so that every list is already filled when the SelectedItem
             // bindings look for the saved category and tax profile.
             siteBindingSource.DataSource = CurrentSite;
+
+            // Mono binds no "Setting.X" path of the site, so those bindings are made on the Setting itself.
+            bindToSetting(this, new BindingSource(components) { DataSource = CurrentSite.Setting });
+        }
+
+        private static void bindToSetting(Control parent, BindingSource setting)
+        {
+            foreach (Control control in parent.Controls)
+            {
+                foreach (var binding in control.DataBindings.Cast<Binding>().Where(p => p.BindingMemberInfo.BindingPath == "Setting").ToList())
+                {
+                    control.DataBindings.Remove(binding);
+                    control.DataBindings.Add(binding.PropertyName, setting, binding.BindingMemberInfo.BindingField, true, binding.DataSourceUpdateMode, binding.NullValue, binding.FormatString);
+                }
+                bindToSetting(control, setting);
+            }
         }
 
         private void resourcesButton_Click(object sender, EventArgs e)

@@ -25,7 +25,7 @@ namespace MelriVio
         private BindingSource bindingSource;
         private BindingSource salesCategoryBindingSource;
         private BindingSource technicianBindingSource;
-        private DataGridView dataGridView;
+        private BoundDataGridView dataGridView;
         private ContextMenuStrip contextMenuStrip1;
         private ToolStripMenuItem addToolStripMenuItem;
         private ToolStripMenuItem deleteToolStripMenuItem;
@@ -300,7 +300,7 @@ namespace MelriVio
             this.bindingSource = new BindingSource(this.components);
             this.salesCategoryBindingSource = new BindingSource(this.components);
             this.technicianBindingSource = new BindingSource(this.components);
-            this.dataGridView = new DataGridView();
+            this.dataGridView = new BoundDataGridView();
             this.itemColumn = new DataGridViewColumn(itemCell);
             this.salesCategoryColumn = new DataGridViewComboBoxColumn();
             this.descriptionColumn = new DataGridViewTextBoxColumn();

@@ -311,7 +311,7 @@ namespace MelriVio
         {
             var update = false;
 
-            var li = dataGridView.CurrentRow.DataBoundItem as OrderDetailServiceLabour;
+            var li = dataGridView.Rows[e.RowIndex].DataBoundItem as OrderDetailServiceLabour;
             if (li == null)
                 return;
 
@@ -360,7 +360,7 @@ namespace MelriVio
 
             // The total is recalculated on every validated cell, rounded to 2 places with the
             // configured rounding method.
-            var newLineTotal =  Math.Round((decimal)li.Units *  li.Price * (1 - ((decimal)li.DiscountPercent / 100)), 2, Settings.Default.RoundingMethod);
+            var newLineTotal =  Math.Round((decimal)li.Units *  li.Price * (1 - (decimal)li.DiscountPercent), 2, Settings.Default.RoundingMethod);
             if (li.LineTotal != newLineTotal)
             {
                 li.LineTotal = newLineTotal;
@@ -415,7 +415,7 @@ namespace MelriVio
 
             // Lookups show only inactive == false records, but rows already pointing to an
             // inactive record keep their id.
-            salesCategoryBindingSource.DataSource = CurrentSite.SalesCategories.Where(p=>p.Inactive == false).OrderBy(p=>p.Name);
+            salesCategoryBindingSource.DataSource = CurrentSite.SalesCategories.Where(p=>p.Inactive == false).OrderBy(p=>p.Name).ToList();
             technicianBindingSource.DataSource = CurrentSite.Technicians.Where(p => p.Inactive == false).OrderBy(p => p.Name).ToList();
 
             labourItemBindingSource.DataSource = CurrentSite.LabourItems

@@ -89,6 +89,12 @@ namespace MelriVio
                 var f = new OrderForm();
 
                 f.Credit(dataItemUserControl.Id);
+                // no credit is made when the user declines or the invoice was credited before
+                if (f.Id == 0)
+                {
+                    f.Dispose();
+                    return;
+                }
                 f.Show();
             }
             finally

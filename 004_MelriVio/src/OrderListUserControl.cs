@@ -971,6 +971,11 @@ namespace MelriVio
 
             OrderForm f = new OrderForm();
             f.Credit(dataItem.Id);
+            // no credit is made when the user declines or the invoice was credited before
+            if (f.Id == 0) {
+                f.Dispose();
+                return;
+            }
             f.Show();
 
             f.SaveChanges += (sender, e) => {

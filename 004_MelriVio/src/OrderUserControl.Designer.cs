@@ -525,7 +525,7 @@ namespace MelriVio
             // 
             // resourceScheduleIdComboBox
             // 
-            this.resourceScheduleIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.orderHeaderBindingSource, "ResourceSchedule", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.resourceScheduleIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.orderHeaderBindingSource, "ResourceSchedule", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.resourceScheduleIdComboBox.DataSource = this.resourceScheduleBindingSource;
             this.resourceScheduleIdComboBox.DisplayMember = "Name";
             this.resourceScheduleIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
@@ -542,7 +542,7 @@ namespace MelriVio
             // 
             // technicianIdComboBox
             // 
-            this.technicianIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.orderHeaderBindingSource, "Technician", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.technicianIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.orderHeaderBindingSource, "Technician", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.technicianIdComboBox.DataSource = this.technicianBindingSource;
             this.technicianIdComboBox.DisplayMember = "Name";
             this.technicianIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;

@@ -26,6 +26,11 @@ namespace MelriVio
             options.LoadWith<OrderHeader>(o => o.Site);
             options.LoadWith<Site>(o => o.DocumentTypes);
             DataContext.LoadOptions = options;
+
+            // Mono's bindings do not write SelectedItem back, so a picked bay or technician is
+            // written when the user picks it.
+            resourceScheduleIdComboBox.SelectionChangeCommitted += (s, e) => resourceScheduleIdComboBox.DataBindings[0].WriteValue();
+            technicianIdComboBox.SelectionChangeCommitted += (s, e) => technicianIdComboBox.DataBindings[0].WriteValue();
         }
 
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
@@ -953,6 +958,14 @@ namespace MelriVio
                 arPanel.Visible = OrderHeader.DocumentType == OrderDocumentType.Invoice &&
                     (OrderHeader.Status == OrderStatus.ChargedToAccount ||
                     OrderHeader.Status == OrderStatus.FullCheckout);
+
+                // The header raises no change events, so the fields show its values again; the
+                // one the user is typing in keeps its text.
+                foreach (Binding binding in orderHeaderBindingSource.CurrencyManager.Bindings)
+                {
+                    if (!binding.Control.ContainsFocus)
+                        binding.ReadValue();
+                }
 
             }
             // The service tab is dropped when the site defines no labour items.

@@ -169,6 +169,8 @@ namespace MelriVio
       // ResetBindings refreshes the supplier name text box, whose binding to Supplier.Name has no
       // update-on-change mode.
       this.otherItemBindingSource.ResetBindings(false);
+      // Mono's nested Supplier.Name binding does not follow a new supplier.
+      this.primarySupplierTextBox.Text = supplier.Name;
     }
 
     private void findSecondarySupplierButton_Click(object sender, EventArgs e)
@@ -188,6 +190,8 @@ namespace MelriVio
       this.OtherItem.Supplier = DataContext.Suppliers.Where(p => p.Id == supplier.Id).FirstOrDefault();
 
       this.otherItemBindingSource.ResetBindings(false);
+      // Mono's nested Supplier.Name binding does not follow a new supplier.
+      this.primarySupplierTextBox.Text = supplier.Name;
     }
 
     private void primarySupplierTextBox_Click(object sender, EventArgs e)
@@ -216,6 +220,8 @@ namespace MelriVio
       this.DisplayCustomFields();
 
       this.ActiveControl = this.nameTextBox;
+      // Mono fills the category list only now, after the binding chose its item.
+      this.otherItemBindingSource.ResetBindings(false);
     }
 
     /// <summary>
@@ -633,7 +639,7 @@ namespace MelriVio
       // 
       // salesCategoryIdComboBox
       // 
-      this.salesCategoryIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.otherItemBindingSource, "SalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+      this.salesCategoryIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.otherItemBindingSource, "SalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
       this.salesCategoryIdComboBox.DataSource = this.salesCategoryBindingSource;
       this.salesCategoryIdComboBox.DisplayMember = "Name";
       this.salesCategoryIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;

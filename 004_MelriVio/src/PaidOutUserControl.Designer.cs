@@ -200,7 +200,7 @@ namespace MelriVio
       // referenceTextBox
       // 
       this.referenceTextBox.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Left | System.Windows.Forms.AnchorStyles.Right;
-      this.referenceTextBox.DataBindings.Add(new System.Windows.Forms.Binding("Text", this.paidOutBindingSource, "Reference", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+      this.referenceTextBox.DataBindings.Add(new System.Windows.Forms.Binding("Text", this.paidOutBindingSource, "Reference", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged, "") { DataSourceNullValue = null });
       this.referenceTextBox.Location = new System.Drawing.Point(70, 31);
       this.referenceTextBox.Name = "referenceTextBox";
       this.referenceTextBox.Size = new System.Drawing.Size(662, 22);
@@ -241,7 +241,7 @@ namespace MelriVio
       // 
       // commentTextBox
       // 
-      this.commentTextBox.DataBindings.Add(new System.Windows.Forms.Binding("Text", this.paidOutBindingSource, "Comment", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+      this.commentTextBox.DataBindings.Add(new System.Windows.Forms.Binding("Text", this.paidOutBindingSource, "Comment", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged, "") { DataSourceNullValue = null });
       this.commentTextBox.Dock = System.Windows.Forms.DockStyle.Fill;
       this.commentTextBox.Location = new System.Drawing.Point(10, 10);
       this.commentTextBox.Multiline = true;

@@ -5,14 +5,16 @@ using System.Windows.Forms;
 namespace MelriVio
 {
     /// <summary>
-    /// Base of the bulk price change dialogs: prices are raised or lowered by a percentage and
-    /// rounded to cents; derived dialogs add their filters and say which prices change.
+    /// Base of the bulk price change dialogs: prices are raised or lowered by a percentage or an
+    /// amount and rounded to cents as the settings say; derived dialogs add their filters and say
+    /// which prices change.
     /// </summary>
     public class PriceChangeForm : Form
     {
         MelriVio.Data.DataContext dataContext;
         private NumericUpDown percentNumericUpDown;
         private CheckBox includeInactiveCheckBox;
+        private RadioButton amountRadioButton;
         protected FlowLayoutPanel optionsPanel;
 
         public PriceChangeForm()
@@ -36,15 +38,16 @@ namespace MelriVio
         }
 
         /// <summary>Changes the prices in the DataContext and returns how many rows changed.</summary>
-        protected virtual int Apply(decimal factor)
+        protected virtual int Apply()
         {
             return 0;
         }
 
-        /// <summary>A 10% rise on 19.99 gives 21.99 (21.989 rounded to cents).</summary>
-        protected static decimal Change(decimal price, decimal factor)
+        /// <summary>A 10% rise on 19.99 gives 21.99 (21.989 rounded to cents); a cut never goes below zero.</summary>
+        protected decimal Change(decimal price)
         {
-            return Math.Round(price * factor, 2, MidpointRounding.AwayFromZero);
+            decimal changed = amountRadioButton.Checked ? price + percentNumericUpDown.Value : price * (1 + percentNumericUpDown.Value / 100m);
+            return Math.Max(0m, Math.Round(changed, 2, Properties.Settings.Default.RoundingMethod));
         }
 
         protected Control AddOption(string caption, Control control)
@@ -59,13 +62,13 @@ namespace MelriVio
         {
             if (percentNumericUpDown.Value == 0)
                 return;
-            if (MessageBox.Show(string.Format("Change the prices by {0:N2}%? This cannot be undone.", percentNumericUpDown.Value), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) != DialogResult.Yes)
+            if (MessageBox.Show(string.Format(amountRadioButton.Checked ? "Change the prices by {0:N2}? This cannot be undone." : "Change the prices by {0:N2}%? This cannot be undone.", percentNumericUpDown.Value), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) != DialogResult.Yes)
                 return;
 
             int count;
             using (new Hourglass())
             {
-                count = Apply(1 + percentNumericUpDown.Value / 100m);
+                count = Apply();
                 DataContext.SubmitChanges();
             }
             MessageBox.Show(string.Format("{0:N0} prices changed.", count), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information);
@@ -76,6 +79,8 @@ namespace MelriVio
         {
             percentNumericUpDown = new NumericUpDown();
             includeInactiveCheckBox = new CheckBox();
+            amountRadioButton = new RadioButton();
+            var percentRadioButton = new RadioButton();
             optionsPanel = new FlowLayoutPanel();
             var okButton = new Button();
             var cancelButton = new Button();
@@ -86,9 +91,17 @@ namespace MelriVio
             // 
             percentNumericUpDown.DecimalPlaces = 2;
             percentNumericUpDown.Maximum = 1000;
-            percentNumericUpDown.Minimum = -99;
+            percentNumericUpDown.Minimum = -1000;
             percentNumericUpDown.TextAlign = HorizontalAlignment.Right;
             percentNumericUpDown.Width = 80;
+            // 
+            // percentRadioButton, amountRadioButton
+            // 
+            percentRadioButton.AutoSize = true;
+            percentRadioButton.Checked = true;
+            percentRadioButton.Text = "%";
+            amountRadioButton.AutoSize = true;
+            amountRadioButton.Text = "Amount";
             // 
             // includeInactiveCheckBox
             // 
@@ -134,7 +147,11 @@ namespace MelriVio
             MinimizeBox = false;
             ShowInTaskbar = false;
             StartPosition = FormStartPosition.CenterParent;
-            AddOption("Change prices by (%):", percentNumericUpDown);
+            AddOption("Change prices by:", percentNumericUpDown);
+            optionsPanel.SetFlowBreak(percentNumericUpDown, false);
+            optionsPanel.Controls.Add(percentRadioButton);
+            optionsPanel.Controls.Add(amountRadioButton);
+            optionsPanel.SetFlowBreak(amountRadioButton, true);
             optionsPanel.Controls.Add(includeInactiveCheckBox);
             optionsPanel.SetFlowBreak(includeInactiveCheckBox, true);
             ((System.ComponentModel.ISupportInitialize)percentNumericUpDown).EndInit();

@@ -472,6 +472,8 @@ namespace MelriVio
                 return;
             if (matchButtonClick(control, _deleteTechnicianButton, OnDeleteTechnicianButtonClick))
                 return;
+            if (matchButtonClick(control, _deleteCustomerAppointmentButton, OnDeleteCustomerAppointmentButtonClick))
+                return;
         }
 
         /// <summary>

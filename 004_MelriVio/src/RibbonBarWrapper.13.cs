@@ -100,13 +100,14 @@ namespace MelriVio
         }
 
         /// <summary>
-        /// Only the save and close button and the quick access save button are routed here. Any
-        /// other save control needs its own line.
+        /// The save and close button and the quick access save and print buttons are routed here.
+        /// Any other save control needs its own line.
         /// </summary>
         private void fireSaveButtonsClick(CommandBarControl control)
         {
             if (matchButtonClick(control, _saveAndCloseEntityButton, OnSaveAndCloseEntityButtonClick)) return;
             if (matchButtonClick(control, _saveQuickAccessButton, OnSaveQuickAccessButtonClick)) return;
+            if (matchButtonClick(control, _printQuickAccessButton, OnPrintQuickAccessButtonClick)) return;
         }
 
         /// <summary>

@@ -286,7 +286,7 @@ namespace MelriVio
             // 
             // lastServicedDateTimePicker
             // 
-            this.lastServicedDateTimePicker.DataBindings.Add(new System.Windows.Forms.Binding("Value", this.serviceItemBindingSource, "LastServiced", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.lastServicedDateTimePicker.DataBindings.Add(new System.Windows.Forms.Binding("Value", this.serviceItemBindingSource, "LastServiced", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged, System.DateTime.Today));
             this.lastServicedDateTimePicker.Format = System.Windows.Forms.DateTimePickerFormat.Short;
             this.lastServicedDateTimePicker.Location = new System.Drawing.Point(286, 0);
             this.lastServicedDateTimePicker.Name = "lastServicedDateTimePicker";
@@ -295,7 +295,7 @@ namespace MelriVio
             // 
             // inspectionDueDateTimePicker
             // 
-            this.inspectionDueDateTimePicker.DataBindings.Add(new System.Windows.Forms.Binding("Value", this.serviceItemBindingSource, "InspectionDue", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.inspectionDueDateTimePicker.DataBindings.Add(new System.Windows.Forms.Binding("Value", this.serviceItemBindingSource, "InspectionDue", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged, System.DateTime.Today));
             this.inspectionDueDateTimePicker.Format = System.Windows.Forms.DateTimePickerFormat.Short;
             this.inspectionDueDateTimePicker.Location = new System.Drawing.Point(97, 0);
             this.inspectionDueDateTimePicker.Name = "inspectionDueDateTimePicker";

@@ -33,6 +33,9 @@ namespace MelriVio
         public ServiceItemLinkUserControl()
         {
             InitializeComponent();
+            // Mono's binding cannot turn the up-down's decimal into the nullable model year itself.
+            var modelYearBinding = modelYearNumericUpDown.DataBindings[0];
+            modelYearBinding.Parse += (s, e) => e.Value = Equals(e.Value, modelYearBinding.NullValue) ? null : (int?)Convert.ToInt32(e.Value);
         }
 
         protected override void OnReadOnlyChanged()

@@ -24,7 +24,7 @@ namespace MelriVio
             optionsPanel.Controls.AddRange(priceCheckBoxes);
         }
 
-        protected override int Apply(decimal factor)
+        protected override int Apply()
         {
             int stockCategoryId = (int)stockCategoryComboBox.SelectedValue;
             var query = DataContext.StockItems.Where(p => p.SiteId == CurrentSiteId);
@@ -36,10 +36,10 @@ namespace MelriVio
             var stockItems = query.ToList();
             foreach (var stockItem in stockItems)
             {
-                if (priceCheckBoxes[0].Checked) stockItem.SellingPrice1 = Change(stockItem.SellingPrice1, factor);
-                if (priceCheckBoxes[1].Checked) stockItem.SellingPrice2 = Change(stockItem.SellingPrice2, factor);
-                if (priceCheckBoxes[2].Checked) stockItem.SellingPrice3 = Change(stockItem.SellingPrice3, factor);
-                if (priceCheckBoxes[3].Checked) stockItem.SellingPrice4 = Change(stockItem.SellingPrice4, factor);
+                if (priceCheckBoxes[0].Checked) stockItem.SellingPrice1 = Change(stockItem.SellingPrice1);
+                if (priceCheckBoxes[1].Checked) stockItem.SellingPrice2 = Change(stockItem.SellingPrice2);
+                if (priceCheckBoxes[2].Checked) stockItem.SellingPrice3 = Change(stockItem.SellingPrice3);
+                if (priceCheckBoxes[3].Checked) stockItem.SellingPrice4 = Change(stockItem.SellingPrice4);
             }
             return stockItems.Count;
         }

@@ -757,7 +757,7 @@ namespace MelriVio
             // 
             // salesCategoryIdComboBox
             // 
-            this.salesCategoryIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.stockItemBindingSource, "SalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.salesCategoryIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.stockItemBindingSource, "SalesCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.salesCategoryIdComboBox.DataSource = this.salesCategoryBindingSource;
             this.salesCategoryIdComboBox.DisplayMember = "Name";
             this.salesCategoryIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
@@ -919,7 +919,7 @@ namespace MelriVio
             // 
             // stockCategoryComboBox
             // 
-            this.stockCategoryComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.stockItemBindingSource, "StockCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
+            this.stockCategoryComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.stockItemBindingSource, "StockCategory", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
             this.stockCategoryComboBox.DataSource = this.stockCategoryBindingSource;
             this.stockCategoryComboBox.DisplayMember = "FriendlyName";
             this.stockCategoryComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;

@@ -154,6 +154,8 @@ namespace MelriVio
 			this.StockItem.Supplier = DataContext.Suppliers.Where(p => p.Id == supplier.Id).FirstOrDefault();
 
             this.stockItemBindingSource.ResetBindings(false);
+            // Mono's nested Supplier.Name binding does not follow a new supplier.
+            this.primarySupplierTextBox.Text = supplier.Name;
         }
 
         private void findSecondarySupplierButton_Click(object sender, EventArgs e)
@@ -172,6 +174,8 @@ namespace MelriVio
             this.StockItem.Supplier1 = DataContext.Suppliers.Where(p => p.Id == supplier.Id).FirstOrDefault();
 
             this.stockItemBindingSource.ResetBindings(false);
+            // Mono's nested Supplier.Name binding does not follow a new supplier.
+            this.secondarySupplierTextBox.Text = supplier.Name;
         }
 
         private void primarySupplierTextBox_Click(object sender, EventArgs e)
@@ -217,6 +221,8 @@ namespace MelriVio
             this.loadProductSizeAutoComplete();
             
             this.ActiveControl = this.nameTextBox;
+            // Mono fills the category lists only now, after the bindings chose their items.
+            this.stockItemBindingSource.ResetBindings(false);
 
             // The handler is attached only when editing is allowed, so in read-only mode a
             // category change never overwrites the margin. This line assumes StockItem is not null
@@ -447,6 +453,8 @@ namespace MelriVio
                 return;
 
             this.StockItem.InternalCodeNumber = this.StockItem.SupplierCodeNumber;
+            // Mono's binding source does not pass the item's change on to the text boxes.
+            this.stockItemBindingSource.ResetBindings(false);
         }
 
         /// <summary>

@@ -316,6 +316,8 @@ namespace MelriVio
             if (colorDialog1.ShowDialog() == DialogResult.OK)
             {
                 this.Technician.Color = colorDialog1.Color;
+                // The technician raises no change of its own, so the swatch is refreshed here.
+                this.technicianBindingSource.ResetBindings(false);
             }
         }
 
@@ -324,6 +326,7 @@ namespace MelriVio
             // An insert gets its Id on save, so the appointment list appears only after the first
             // successful save.
             this.appointmentsUserControl1.Visible = this.Technician.Id > 0;
+            this.appointmentsUserControl1.TechnicianId = this.Technician.Id;
             base.OnAfterSaveChanges();
         }
 

@@ -210,6 +210,13 @@ namespace MelriVio
             }
         }
 
+        protected override void OnAfterSaveChanges()
+        {
+            // The user raises no change event for its new Id, so what depends on the Id is set again.
+            userBindingSource_CurrentItemChanged(this, EventArgs.Empty);
+            base.OnAfterSaveChanges();
+        }
+
         protected override void ValidateDelete()
         {
             // System items may not be deleted
@@ -432,7 +439,8 @@ namespace MelriVio
 
             // textBox15
             textBox15.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
-            textBox15.DataBindings.Add(new Binding("Text", userBindingSource, "EmailAddress", true, DataSourceUpdateMode.OnPropertyChanged));
+            // Mono writes the "" shown for a null address back as soon as it binds: "" is read as null.
+            textBox15.DataBindings.Add(new Binding("Text", userBindingSource, "EmailAddress", true, DataSourceUpdateMode.OnPropertyChanged, string.Empty) { DataSourceNullValue = null });
             textBox15.Location = new Point(112, 29);
             textBox15.Name = "textBox15";
             textBox15.Size = new Size(813, 22);
@@ -508,7 +516,7 @@ namespace MelriVio
             panel1.TabIndex = 4;
 
             // roleIdComboBox
-            roleIdComboBox.DataBindings.Add(new Binding("SelectedItem", userBindingSource, "Role", true, DataSourceUpdateMode.OnPropertyChanged));
+            roleIdComboBox.DataBindings.Add(new Binding("SelectedItem", userBindingSource, "Role", true, DataSourceUpdateMode.OnValidation));
             roleIdComboBox.DataSource = roleBindingSource;
             roleIdComboBox.DisplayMember = "FriendlyName";
             roleIdComboBox.DropDownStyle = ComboBoxStyle.DropDownList;

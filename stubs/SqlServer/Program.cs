@@ -53,6 +53,7 @@ static class Program
                 new MySqlCommand($"CREATE DATABASE `{name}`", my).ExecuteNonQuery();
                 if (InitFile != null)
                 {
+                    db.Cache = Db.Fresh;
                     var s = new Session(null) { Database = db };
                     s.Connect();
                     s.RunScript(File.ReadAllText(InitFile));
@@ -69,10 +70,12 @@ static class Program
 class Db
 {
     public string Name; public bool Ready;
-    public readonly ConcurrentDictionary<string, List<Stmt>> Cache = new();
+    /// <summary>Translations; databases made by the init script share one until their schema changes.</summary>
+    public static readonly ConcurrentDictionary<string, List<Stmt>> Fresh = new();
+    public ConcurrentDictionary<string, List<Stmt>> Cache = new();
     volatile Dictionary<string, Dictionary<string, SqlType>> schema;
 
-    public void Invalidate() { schema = null; Cache.Clear(); }
+    public void Invalidate() { schema = null; Cache = new(); }
 
     public SqlType? Column(MySqlConnection my, string table, string column)
     {
@@ -186,8 +189,9 @@ class Session(TcpClient client)
                         default: throw new SqlError(50000, $"TDS message type {type} is not supported");
                     }
                 }
-                catch (Exception e) when (e is SqlError or MySqlException or NotSupportedException)
+                catch (Exception e) // answered, not a dropped connection (the client would only see "Snix_Read")
                 {
+                    if (e is not (SqlError or MySqlException or NotSupportedException)) Console.Error.WriteLine("SqlServer stand-in: " + e);
                     Error(w, e);
                     w.Done(0xFD, 0x02, 0, 0);
                 }
@@ -314,6 +318,7 @@ class Session(TcpClient client)
             try { Exec(s, w, 0xFD); }
             catch (Exception e) when (e is SqlError or MySqlException) { Console.Error.WriteLine($"init: {e.Message}\n  in: {s.Sql}"); }
         Exec("SET foreign_key_checks = 1");
+        Database.Cache = Db.Fresh;
     }
 
     List<Stmt> Translate(string sql)
@@ -350,7 +355,8 @@ class Session(TcpClient client)
             case StmtKind.Use:
                 {
                     string old = Database.Name;
-                    Close(); Database = Program.Open(s.Db); Connect();
+                    var db = Program.Open(s.Db);
+                    Close(); Database = db; Connect();
                     w.EnvChange(1, Database.Name, old);
                     return;
                 }
@@ -374,10 +380,13 @@ class Session(TcpClient client)
                     cols[i] = new Column(s.Names != null && i < s.Names.Length && s.Names[i] != null ? s.Names[i] : r.GetName(i), t);
                 }
                 w.ColMetadata(cols);
+                var row = new object[cols.Length];
                 while (r.Read())
                 {
+                    // converted first: a value that fails must not leave half a ROW before the ERROR token
+                    for (int i = 0; i < cols.Length; i++) row[i] = cols[i].Type.Convert(r.GetValue(i));
                     w.B(0xD1);
-                    for (int i = 0; i < cols.Length; i++) w.Value(cols[i].Type, cols[i].Type.Convert(r.GetValue(i)));
+                    for (int i = 0; i < cols.Length; i++) w.Value(cols[i].Type, row[i]);
                     count++;
                 }
             }

@@ -109,7 +109,7 @@ namespace MelriVio.Data
     public Supplier Supplier1 { get { return _Supplier1.Entity; } set { if (Link.Set(ref _Supplier1, value, null)) { if (value != null) { SecondarySupplierId = value.Id; } else SecondarySupplierId = null; } } }
     EntityRef<SalesCategory> _SalesCategory;
     [Association(Name = "SalesCategory_StockItem", Storage = "_SalesCategory", ThisKey = "SalesCategoryId", OtherKey = "Id", IsForeignKey = true)]
-    public SalesCategory SalesCategory { get { return _SalesCategory.Entity; } set { if (Link.Set(ref _SalesCategory, value, null)) { if (value != null) { SalesCategoryId = value.Id; } else SalesCategoryId = 0; } } }
+    public SalesCategory SalesCategory { get { return _SalesCategory.Entity; } set { if (Link.Set(ref _SalesCategory, value, null)) { if (value != null) { SalesCategoryId = value.Id; } else SalesCategoryId = 0; PropertyChanged?.Invoke(this, new PropertyChangedEventArgs("SalesCategory")); } } }
     EntitySet<StockItemAdditionalFee> _StockItemAdditionalFees;
     [Association(Name = "StockItem_StockItemAdditionalFee", Storage = "_StockItemAdditionalFees", ThisKey = "Id", OtherKey = "StockItemId")]
     public EntitySet<StockItemAdditionalFee> StockItemAdditionalFees { get { return _StockItemAdditionalFees; } set { _StockItemAdditionalFees.Assign(value); } }

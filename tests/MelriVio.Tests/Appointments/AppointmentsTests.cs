@@ -147,9 +147,9 @@ namespace MelriVio.Tests
             Ui.Run(() =>
             {
                 var main = Main();
-                Ribbon.Click(main, Resources.AppointmentsTabText);
+                PickRangeOnHome(main, DateTime.Today, DateTime.Today.AddDays(1));
                 Invoke(main, "OnKeyDown", new KeyEventArgs(Keys.Control | Keys.N));
-                var form = Application.OpenForms.OfType<AppointmentForm>().Single();
+                var form = Application.OpenForms.OfType<AppointmentForm>().Last();
                 var control = TestApp.Field<AppointmentUserControl>(form, "dataItemUserControl");
                 var ribbon = TestApp.Field<RibbonBarWrapper>(form, "ribbonBar");
                 Application.DoEvents();
@@ -177,10 +177,14 @@ namespace MelriVio.Tests
 
                 Press(calendar, "Brakes");
                 Invoke(calendar, "OnDoubleClick", EventArgs.Empty);
-                form = Application.OpenForms.OfType<AppointmentForm>().Single();
+                form = Application.OpenForms.OfType<AppointmentForm>().Last();
                 control = TestApp.Field<AppointmentUserControl>(form, "dataItemUserControl");
                 Application.DoEvents();
                 Assert.Equal(new object[] { "Ann Lee", "Ford T", "Bay 2", "Bob" }, new[] { "customerTextBox", "serviceItemIdComboBox", "scheduleIdComboBox", "technicianIdComboBox" }.Select(n => TestApp.Field<Control>(control, n).Text));
+                Invoke(TestApp.Field<TextBox>(control, "customerTextBox"), "OnClick", EventArgs.Empty);
+                var opened = Application.OpenForms.OfType<CustomerForm>().Last();
+                Assert.Equal(ann.Id, opened.Id);
+                opened.Close();
                 ribbon = TestApp.Field<RibbonBarWrapper>(form, "ribbonBar");
                 Assert.Equal(AppointmentBusyStatus.Tentative, ribbon.AppointmentShowAsValue);
                 TestApp.Field<TextBox>(control, "subjectTextBox").Text = "Brakes and tyres";
@@ -208,7 +212,7 @@ namespace MelriVio.Tests
                 PickRangeOnHome(main, Day, Day.AddDays(1));
                 Press(Calendar(main), null, Day.AddDays(1));
                 Invoke(Calendar(main), "OnDoubleClick", EventArgs.Empty);
-                var form = Application.OpenForms.OfType<AppointmentForm>().Single();
+                var form = Application.OpenForms.OfType<AppointmentForm>().Last();
                 Assert.Equal(Day.AddDays(1), TestApp.Field<AppointmentUserControl>(form, "dataItemUserControl").Appointment.StartTime.Date);
                 form.Close();
                 main.Close();
@@ -239,6 +243,63 @@ namespace MelriVio.Tests
             });
             using (var dc = TestApp.Db())
                 Assert.Equal(new[] { "Keep" }, dc.Appointments.Select(p => p.Subject));
+        }
+
+        /// <summary>The pages of a document as a printer would get them, drawn on letter-size bitmaps.</summary>
+        static List<Bitmap> Render(PrintDocument document)
+        {
+            var pages = new List<Bitmap>();
+            PrintPageEventArgs e;
+            do
+            {
+                var page = new Bitmap(850, 1100);
+                using (var g = Graphics.FromImage(page))
+                {
+                    g.Clear(Color.White);
+                    e = new PrintPageEventArgs(g, new Rectangle(100, 100, 650, 900), new Rectangle(0, 0, 850, 1100), null);
+                    typeof(PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(document, new object[] { e });
+                }
+                pages.Add(page);
+            } while (e.HasMorePages && pages.Count < 10);
+            return pages;
+        }
+
+        /// <summary>The lines of text on a page: bands of rows with dark pixels.</summary>
+        static int Lines(Bitmap page)
+        {
+            int lines = 0;
+            bool before = false;
+            for (int y = 0; y < page.Height; y++)
+            {
+                bool ink = false;
+                for (int x = 0; x < page.Width && !ink; x++)
+                    ink = page.GetPixel(x, y).GetBrightness() < 0.5;
+                if (ink && !before)
+                    lines++;
+                before = ink;
+            }
+            return lines;
+        }
+
+        [Fact]
+        public void PrintPrintsTheAppointmentsOfTheShownDaysByDay()
+        {
+            TestApp.BehindGate();
+            Book("Oil change", Day.AddHours(9));
+            Book("Tyres", Day.AddHours(13));
+            Book("Brakes", Day.AddDays(2).AddHours(8));
+            Book("Next week", Day.AddDays(7));
+            List<Bitmap> pages = null;
+            Ui.Run(() =>
+            {
+                var main = Main();
+                PickRangeOnHome(main, Day, Day.AddDays(6));
+                Dialogs.Handle<Form>(f => pages = Render(((PrintDialog)TestApp.Field<CommonDialog>(f, "owner")).Document));
+                Ribbon.Click(main, TestApp.Field<RibbonBarWrapper>(main, "ribbonBar").PrintAppointmentsButton);
+                main.Close();
+            });
+            Assert.Equal(new[] { "DialogForm: Print" }, Dialogs.Shown);
+            Assert.Equal(new[] { 2 + 3 }, pages.Select(Lines));
         }
     }
 }

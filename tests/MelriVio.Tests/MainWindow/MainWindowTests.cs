@@ -18,19 +18,19 @@ namespace MelriVio.Tests
         /// <summary>One list of the main window: its tab, control, ribbon buttons (by wrapper property) and test words.</summary>
         public class List
         {
-            public string Tab, Control, Name, Refresh, Display, Find, Letter, Column, Open, Form;
+            public string Tab, Control, Name, Refresh, Display, Find, Column, Open, Form;
             public override string ToString() { return Name; }
         }
 
-        static readonly List Orders = new List { Tab = "OrdersTab", Control = "orderListUserControl1", Name = "Order", Open = "OpenOrderButton", Form = "OrderForm", Refresh = "RefreshOrdersButton", Find = "smith abc", Letter = "J", Column = "Customer" };
-        static readonly List ServiceItems = new List { Tab = "ServiceItemTab", Control = "serviceItemListUserControl1", Name = "ServiceItem", Open = "OpenServiceItemButton", Form = "ServiceItemForm", Refresh = "RefreshServiceButton", Display = "ServiceItems", Find = "smith abc", Letter = "J", Column = "Make" };
-        static readonly List Suppliers = new List { Tab = "SuppliersTab", Control = "supplierListUserControl1", Name = "Supplier", Open = "OpenSupplierButton", Form = "SupplierForm", Refresh = "RefreshSuppliersButton", Display = "Suppliers", Find = "smith ottawa", Letter = "J", Column = "Name" };
+        static readonly List Orders = new List { Tab = "OrdersTab", Control = "orderListUserControl1", Name = "Order", Open = "OpenOrderButton", Form = "OrderForm", Refresh = "RefreshOrdersButton", Find = "smith abc", Column = "Customer" };
+        static readonly List ServiceItems = new List { Tab = "ServiceItemTab", Control = "serviceItemListUserControl1", Name = "ServiceItem", Open = "OpenServiceItemButton", Form = "ServiceItemForm", Refresh = "RefreshServiceButton", Display = "ServiceItems", Find = "smith abc", Column = "Make" };
+        static readonly List Suppliers = new List { Tab = "SuppliersTab", Control = "supplierListUserControl1", Name = "Supplier", Open = "OpenSupplierButton", Form = "SupplierForm", Refresh = "RefreshSuppliersButton", Display = "Suppliers", Find = "smith ottawa", Column = "Name" };
         static readonly List[] EntityLists =
         {
-            new List { Tab = "CustomersTab", Control = "customerListUserControl1", Name = "Customer", Open = "OpenCustomerButton", Form = "CustomerForm", Refresh = "RefreshCustomersButton", Display = "Customers", Find = "smith ottawa", Letter = "J", Column = "Name" },
-            new List { Tab = "StockItemsTab", Control = "stockItemListUserControl1", Name = "StockItem", Open = "OpenStockItemButton", Form = "StockItemForm", Refresh = "RefreshStockItemsButton", Display = "StockItems", Find = "smith ottawa", Letter = "J", Column = "Name" },
-            new List { Tab = "OtherTab", Control = "otherItemListUserControl1", Name = "OtherItem", Open = "OpenOtherButton", Form = "OtherItemForm", Refresh = "RefreshOtherButton", Display = "Others", Find = "smith ottawa", Letter = "J", Column = "Name" },
-            new List { Tab = "TechnicianTab", Control = "technicianListUserControl1", Name = "Technician", Open = "OpenTechnicianButton", Form = "TechnicianForm", Refresh = "RefreshTechniciansButton", Display = "Technicians", Find = "smith ottawa", Letter = "J", Column = "Name" },
+            new List { Tab = "CustomersTab", Control = "customerListUserControl1", Name = "Customer", Open = "OpenCustomerButton", Form = "CustomerForm", Refresh = "RefreshCustomersButton", Display = "Customers", Find = "smith ottawa", Column = "Name" },
+            new List { Tab = "StockItemsTab", Control = "stockItemListUserControl1", Name = "StockItem", Open = "OpenStockItemButton", Form = "StockItemForm", Refresh = "RefreshStockItemsButton", Display = "StockItems", Find = "smith ottawa", Column = "Name" },
+            new List { Tab = "OtherTab", Control = "otherItemListUserControl1", Name = "OtherItem", Open = "OpenOtherButton", Form = "OtherItemForm", Refresh = "RefreshOtherButton", Display = "Others", Find = "smith ottawa", Column = "Name" },
+            new List { Tab = "TechnicianTab", Control = "technicianListUserControl1", Name = "Technician", Open = "OpenTechnicianButton", Form = "TechnicianForm", Refresh = "RefreshTechniciansButton", Display = "Technicians", Find = "smith ottawa", Column = "Name" },
         };
 
         /// <summary>Per list, rows A, B, C (in Id order): A matches the list's find words, B only the first, C is inactive and starts with J.</summary>
@@ -41,11 +41,11 @@ namespace MelriVio.Tests
                 int site = Settings.Default.CurrentSiteId;
                 int sales = dc.SalesCategories.First(p => p.SiteId == site).Id, stock = dc.StockCategories.First(p => p.SiteId == site).Id;
                 var customers = new[] { new Customer { FirstName = "Anna", LastName = "Smith", City = "Ottawa" }, new Customer { FirstName = "Bob", LastName = "Smithers", City = "Toronto" }, new Customer { FirstName = "Carl", LastName = "Jones", City = "Ottawa", Inactive = true } };
-                int? tax = dc.Settings.Single(p => p.SiteId == site).DefaultTaxProfileId;
+                int? tax = dc.Sites.Single(p => p.Id == site).Setting.DefaultTaxProfileId;
                 foreach (var c in customers) { c.SiteId = site; c.TaxProfileId = tax; }
                 dc.Customers.InsertAllOnSubmit(customers);
                 dc.SubmitChanges();
-                var items = new[] { new ServiceItem { Make = "Subaru", PlateNumber = "ABC123" }, new ServiceItem { Make = "Saab", PlateNumber = "XYZ789" }, new ServiceItem { Make = "Jeep", PlateNumber = "ABC777", Inactive = true } };
+                var items = new[] { new ServiceItem { Make = "Subaru", Model = "Smithfield", PlateNumber = "ABC123" }, new ServiceItem { Make = "Saab", PlateNumber = "XYZ789" }, new ServiceItem { Make = "Jeep", PlateNumber = "ABC777", Inactive = true } };
                 var orders = new[] { "1001", "1002", "1003" }.Select(n => new OrderHeader { DocumentNumber = n, DocumentDate = DateTime.Today, StatusId = (int)OrderStatus.Open, DocumentTypeId = (int)OrderDocumentType.Order, SiteId = site }).ToArray();
                 for (int i = 0; i < 3; i++)
                 {
@@ -185,6 +185,13 @@ namespace MelriVio.Tests
             Raise(view, "OnColumnClick", new ColumnClickEventArgs(view.Columns.Cast<ColumnHeader>().First(c => c.Text.StartsWith(header)).Index));
         }
 
+        static string[] Column(DataListUserControl control, string header)
+        {
+            var view = TestApp.Field<ListView>(control, "listView");
+            int column = view.Columns.Cast<ColumnHeader>().First(c => c.Text.StartsWith(header)).Index;
+            return Enumerable.Range(0, view.VirtualListSize).Select(i => view.Items[i].SubItems[column].Text).ToArray();
+        }
+
         static void FindWords(MainForm form, List list, string words)
         {
             Dialogs.Handle<FindForm>(f =>
@@ -206,20 +213,28 @@ namespace MelriVio.Tests
         }
 
         [Fact]
-        public void TabsFollowTheRoleAndEachShowsItsPanelLoadedOnceWithItsTitleAndShortcuts()
+        public void EachTabShowsItsPanelAndTitleLoadsItsListOnceAndBindsItsShortcuts()
         {
             TestApp.BehindGate();
             var ids = Seed();
-            Ui.Run(() =>
+            WithMainForm(form =>
             {
-                var form = Open();
                 var ribbon = Wrapper(form);
-                Assert.Equal("My Company - admin - MelriVio " + Core.Licence.ProduceEdition, form.Text);
+                string tail = " - admin - MelriVio " + Core.Licence.ProduceEdition;
+                Assert.Equal("My Company" + tail, form.Text);
                 Assert.Same(TestApp.Field<Panel>(form, "homePanel"), form.ActivePanel);
+                var tabs = new[] { "ServiceItemTab:servicePanel", "CustomersTab:customerPanel", "OrdersTab:orderPanel", "AppointmentsTab:appointmentsPanel",
+                    "SuppliersTab:supplierPanel", "StockItemsTab:stockPanel", "OtherTab:otherPanel", "TechnicianTab:techniciansPanel", "ManagementTab:managementPanel" };
+                foreach (var tab in tabs.Select(t => t.Split(':')))
+                {
+                    // The administrator's role shows every tab (the wrapper creates a tab when it is first read).
+                    Assert.NotNull(TestApp.Field<RibbonTab>(ribbon, "_" + char.ToLower(tab[0][0]) + tab[0].Substring(1)));
+                    SelectTab(form, tab[0]);
+                    Assert.Same(TestApp.Field<Panel>(form, tab[1]), form.ActivePanel);
+                    Assert.Equal(((RibbonTab)Get(ribbon, tab[0])).Caption + tail, form.Text);
+                }
                 var customers = Control(form, EntityLists[0]);
                 SelectTab(form, "CustomersTab");
-                Assert.Same(TestApp.Field<Panel>(form, "customerPanel"), form.ActivePanel);
-                Assert.Equal("Customers - admin - MelriVio " + Core.Licence.ProduceEdition, form.Text);
                 Assert.Equal(ids["Customer"].Take(2), Rows(customers));
                 using (var dc = TestApp.Db())
                 {
@@ -229,22 +244,13 @@ namespace MelriVio.Tests
                 SelectTab(form, "HomeTab");
                 SelectTab(form, "CustomersTab");
                 Assert.Equal(2, Rows(customers).Length);
-                // Ctrl+F is the Customers tab's Find now.
+                // Ctrl+F is the Customers tab's Find now, and F5 its Refresh.
                 Dialogs.Answer(DialogResult.Cancel);
                 Raise(form, "OnKeyDown", new KeyEventArgs(Keys.Control | Keys.F));
                 Assert.Equal(new[] { "FindForm" }, Dialogs.Shown.Select(p => p.Split(':')[0]));
                 Raise(form, "OnKeyDown", new KeyEventArgs(Keys.F5));
                 Assert.Equal(3, Rows(customers).Length);
-                Assert.NotNull(ribbon.ManagementTab);
-                form.Close();
             });
-        }
-
-        static string[] Column(DataListUserControl control, string header)
-        {
-            var view = TestApp.Field<ListView>(control, "listView");
-            int column = view.Columns.Cast<ColumnHeader>().First(c => c.Text.StartsWith(header)).Index;
-            return Enumerable.Range(0, view.VirtualListSize).Select(i => view.Items[i].SubItems[column].Text).ToArray();
         }
 
         /// <summary>Find, Clear Find, Active/Inactive/All, the letter bar, a sort both ways, Refresh and Select All/None/Invert.</summary>
@@ -269,7 +275,7 @@ namespace MelriVio.Tests
                 Click(form, "Display" + list.Display + "ShowAllButton");
                 Assert.Equal(ids, mine(Rows(control)));
             }
-            Letter(control, list.Letter);
+            Letter(control, "J");
             Assert.Equal(new[] { c }, Rows(control));
             Letter(control, "All");
             var loaded = Rows(control);
@@ -308,6 +314,39 @@ namespace MelriVio.Tests
         }
 
         [Fact]
+        public void ListsLoadEveryRowInPages()
+        {
+            TestApp.BehindGate();
+            int site = Settings.Default.CurrentSiteId;
+            using (var dc = TestApp.Db())
+            {
+                // More rows than one page: 256 for customers, service items and suppliers, 64 for orders.
+                var customers = Enumerable.Range(0, 300).Select(i => new Customer { SiteId = site, LastName = "C" + i }).ToList();
+                dc.Customers.InsertAllOnSubmit(customers);
+                dc.Suppliers.InsertAllOnSubmit(Enumerable.Range(0, 300).Select(i => new Supplier { SiteId = site, Name = "S" + i }));
+                dc.SubmitChanges();
+                dc.ServiceItems.InsertAllOnSubmit(customers.Select(c => new ServiceItem { SiteId = site, CustomerId = c.Id, Make = "M" }));
+                dc.OrderHeaders.InsertAllOnSubmit(customers.Take(70).Select(c => new OrderHeader { SiteId = site, DocumentNumber = "N" + c.Id, DocumentDate = DateTime.Today,
+                    StatusId = (int)OrderStatus.Open, DocumentTypeId = (int)OrderDocumentType.Order, OrderDetailCustomer = new OrderDetailCustomer { CustomerId = c.Id } }));
+                dc.SubmitChanges();
+            }
+            WithMainForm(form =>
+            {
+                foreach (var list in new[] { EntityLists[0], ServiceItems, Suppliers, Orders })
+                {
+                    SelectTab(form, list.Tab);
+                    var rows = Rows(Control(form, list));
+                    using (var dc = TestApp.Db())
+                    {
+                        var table = list == Orders ? dc.OrderHeaders.Where(p => p.SiteId == site).Select(p => p.Id) : list == Suppliers ? dc.Suppliers.Where(p => p.SiteId == site && !p.Inactive).Select(p => p.Id)
+                            : list == ServiceItems ? dc.ServiceItems.Where(p => p.SiteId == site).Select(p => p.Id) : dc.Customers.Where(p => p.SiteId == site).Select(p => p.Id);
+                        Assert.Equal(table.OrderBy(i => i), rows.OrderBy(i => i));
+                    }
+                }
+            });
+        }
+
+        [Fact]
         public void GoToSelectsARowByNumberAndOpenWithNothingSelectedOpensTheRecord()
         {
             TestApp.BehindGate();
@@ -338,6 +377,76 @@ namespace MelriVio.Tests
         }
 
         [Fact]
+        public void TheHomeSearchBoxFindsEveryKindOfRecordAndOpensEach()
+        {
+            TestApp.BehindGate();
+            var ids = Seed();
+            var found = new List<string>();
+            var opened = new List<string>();
+            WithMainForm(form =>
+            {
+                var ribbon = Wrapper(form);
+                ribbon.HomeSearchComboBox.Text = "smith";
+                Dialogs.Handle<GlobalSearchForm>(f =>
+                {
+                    var search = TestApp.Field<GlobalSearchUserControl>(f, "globalSearchUserControl1");
+                    Wait(search);
+                    var view = TestApp.Field<ListView>(search, "listView");
+                    for (int i = 0; i < search.Cache.Count; i++)
+                    {
+                        var result = search.Cache[i];
+                        found.Add(result.EntityType.Name + " " + result.Id);
+                        view.SelectedIndices.Clear();
+                        view.SelectedIndices.Add(i);
+                        Raise(view, "OnDoubleClick", EventArgs.Empty);
+                        var window = Application.OpenForms.OfType<DataItemForm>().Last();
+                        opened.Add(window.GetType().Name + " " + window.Id);
+                        window.Close();
+                    }
+                    f.Close();
+                });
+                Ribbon.Click(form, ribbon.HomeSearchComboBox);
+                Assert.True(ribbon.HomeSearchComboBox.FindItem("smith") > 0);
+            });
+            Func<string, int, string> row = (type, i) => type + " " + ids[type == "OrderHeader" ? "Order" : type][i];
+            var expected = new[] { "Customer", "Supplier", "StockItem", "OtherItem", "OrderHeader" }.SelectMany(t => new[] { row(t, 0), row(t, 1) })
+                .Concat(new[] { row("ServiceItem", 0) }).OrderBy(p => p);
+            Assert.Equal(expected, found.OrderBy(p => p));
+            Assert.Equal(found.Select(p => p.Replace("OrderHeader", "Order") .Replace(" ", "Form ")), opened);
+        }
+
+        [Fact]
+        public void NewInteractionStartsAnEstimateForTheChosenCustomerAndServiceItem()
+        {
+            TestApp.BehindGate();
+            var ids = Seed();
+            WithMainForm(form =>
+            {
+                Dialogs.Handle<NewInteractionWizardForm>(f =>
+                {
+                    TestApp.Field<TextBox>(f, "findTextBox").Text = "smith";
+                    TestApp.Field<Button>(f, "findButton").PerformClick();
+                    var customers = TestApp.Field<ListBox>(f, "customerListBox");
+                    Assert.Equal(new[] { ids["Customer"][0], ids["Customer"][1] }, customers.Items.Cast<Customer>().Select(p => p.Id));
+                    customers.SelectedIndex = 0;
+                    TestApp.Field<Button>(f, "nextButton").PerformClick();
+                    var items = TestApp.Field<ListBox>(f, "serviceItemListBox");
+                    items.SelectedValue = ids["ServiceItem"][0];
+                    TestApp.Field<Button>(f, "nextButton").PerformClick();
+                    TestApp.Field<RadioButton>(f, "estimateRadioButton").Checked = true;
+                    TestApp.Field<Button>(f, "nextButton").PerformClick();
+                });
+                Click(form, "HomeNewInteractionButton");
+                var order = Application.OpenForms.OfType<OrderForm>().Single();
+                var header = TestApp.Field<OrderUserControl>(order, "dataItemUserControl").OrderHeader;
+                Assert.Equal(ids["Customer"][0], header.OrderDetailCustomer.CustomerId);
+                Assert.Equal(ids["ServiceItem"][0], header.OrderDetailServiceItem.ServiceItemId);
+                Assert.Equal(OrderDocumentType.Estimate, header.DocumentType);
+            });
+            Assert.Equal(new[] { "NewInteractionWizardForm" }, Dialogs.Shown.Select(p => p.Split(':')[0]));
+        }
+
+        [Fact]
         public void AUserRoleGetsNoManagementTabAndOnlyThePermittedButtons()
         {
             TestApp.BehindGate();
@@ -347,21 +456,18 @@ namespace MelriVio.Tests
                 user.Role = dc.Roles.Single(p => p.Name == Role.User && p.SiteId == Settings.Default.CurrentSiteId);
                 dc.SubmitChanges();
             }
-            Ui.Run(() =>
+            Ui.Run(() => typeof(Core).GetField("authenticatedUser", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, null));
+            WithMainForm(form =>
             {
-                typeof(Core).GetField("authenticatedUser", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, null);
-                var form = Open();
                 var ribbon = Wrapper(form);
-                var bar = Ribbon.Bar(form);
-                Assert.Null(bar.Find(Resources.ManagementTabText));
-                Assert.NotNull(bar.Find(ribbon.CustomersTab.Caption));
-                Assert.True(ribbon.NewCustomerButton.Enabled);
+                Assert.Null(TestApp.Field<RibbonTab>(ribbon, "_managementTab"));
+                Assert.NotNull(TestApp.Field<RibbonTab>(ribbon, "_customersTab"));
+                Assert.True(TestApp.Field<CommandBarControl>(ribbon, "_newCustomerButton").Enabled);
                 foreach (var name in new[] { "_deleteCustomerButton", "_newSupplierButton", "_newStockItemButton", "_deleteTechnicianButton" })
                 {
                     var button = TestApp.Field<CommandBarControl>(ribbon, name);
                     Assert.True(button == null || !button.Enabled, name);
                 }
-                form.Close();
             });
         }
     }

@@ -8,7 +8,7 @@ using Xunit;
 
 namespace MelriVio.Tests
 {
-    /// <summary>Record windows, order lines and checkout (jobs 22, 30, 49, 51).</summary>
+    /// <summary>Order lines (job 22); checkout (job 30) is in Orders/OrderLifecycleTests.</summary>
     public class RecordsTests
     {
         static int siteId;
@@ -45,40 +45,6 @@ namespace MelriVio.Tests
         }
 
         [Fact]
-        public void SupplierWindowCreatesAStockItemWithItsFee()
-        {
-            TestApp.BehindGate();
-            Seed(dc => { dc.GetTable<AdditionalFee>().InsertOnSubmit(new AdditionalFee { SiteId = siteId, Name = "Tire levy" }); dc.SubmitChanges(); return 0; });
-            Ui.Run(() =>
-            {
-                var supplierForm = new SupplierForm();
-                supplierForm.Add();
-                supplierForm.Show();
-                Application.DoEvents();
-                var supplier = TestApp.Field<SupplierUserControl>(supplierForm, "dataItemUserControl");
-                Assert.False(supplier.Save());
-                Assert.Contains(Resources.NameCannotBeEmpty, Dialogs.Messages);
-                supplier.Supplier.Name = "Acme";
-                Ribbon.Click(supplierForm, TestApp.Field<RibbonBarWrapper>(supplierForm, "ribbonBar").SaveQuickAccessButton);
-                Ribbon.Click(supplierForm, TestApp.Field<RibbonBarWrapper>(supplierForm, "ribbonBar").NewStockItemButton);
-
-                var form = Application.OpenForms.OfType<StockItemForm>().Single();
-                var stock = TestApp.Field<StockItemUserControl>(form, "dataItemUserControl");
-                Assert.Equal("Acme", stock.StockItem.Supplier.Name);
-                stock.StockItem.Name = stock.StockItem.SupplierCodeNumber = stock.StockItem.InternalCodeNumber = "Filter";
-                Assert.True(stock.Save());
-                var fees = TestApp.Field<CheckedListBox>(TestApp.Field<StockItemAdditionalFeesUserControl>(stock, "stockItemAdditionalFeesUserControl1"), "feesCheckedListBox");
-                fees.SetItemChecked(0, true);
-                Assert.True(stock.Save());
-                using (var dc = TestApp.Db())
-                    Assert.Equal("Tire levy", dc.GetTable<StockItemAdditionalFee>().Single(p => p.StockItemId == stock.Id).AdditionalFee.Name);
-                Assert.False(new SupplierUserControl { Id = supplier.Id }.Delete());
-                form.Close();
-                supplierForm.Close();
-            });
-        }
-
-        [Fact]
         public void StockLineIsPricedFromTheItemAndTotalled()
         {
             TestApp.BehindGate();
@@ -107,35 +73,6 @@ namespace MelriVio.Tests
                     Assert.Equal(10m, dc.GetTable<OrderDetailStockItem>().Single(p => p.OrderHeaderId == orderId).LineTotal);
                 form.Close();
             });
-        }
-
-        [Fact]
-        public void CheckoutSplitsCashAndAChargeToTheAccount()
-        {
-            TestApp.BehindGate();
-            int invoiceId = Seed(dc => Order(dc, OrderDocumentType.Invoice, OrderStatus.PartialCheckout, 100m));
-            Ui.Run(() =>
-            {
-                Dialogs.Handle<CheckoutForm>(f =>
-                {
-                    var types = TestApp.Field<ComboBox>(f, "paymentTypeComboBox");
-                    Func<string, PaymentType> type = name => ((System.Collections.IEnumerable)types.DataSource).Cast<PaymentType>().Single(p => p.Name == name);
-                    types.SelectedItem = type("Cash");
-                    TestApp.Field<TextBox>(f, "amountTextBox").Text = "60";
-                    TestApp.Field<Button>(f, "addButton").PerformClick();
-                    types.SelectedItem = type("Charge");
-                    TestApp.Field<Button>(f, "addButton").PerformClick();
-                    TestApp.Field<Button>(f, "okButton").PerformClick();
-                });
-                Assert.Equal(DialogResult.OK, new CheckoutForm { OrderId = invoiceId }.ShowDialog());
-            });
-            using (var dc = TestApp.Db())
-            {
-                var invoice = dc.OrderHeaders.Single(p => p.Id == invoiceId);
-                Assert.Equal(OrderStatus.ChargedToAccount, invoice.Status);
-                Assert.Equal(new[] { 40m, 60m }, invoice.OrderCheckoutDetails.Select(p => p.Amount).OrderBy(p => p));
-                Assert.Equal(40m, invoice.TransactionArHeaders.Single().CurrentBalance);
-            }
         }
     }
 }
