@@ -1042,7 +1042,7 @@ namespace MelriVio
             // taxProfileIdComboBox
             // 
             resources.ApplyResources(this.taxProfileIdComboBox, "taxProfileIdComboBox");
-            this.taxProfileIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.customerBindingSource, "TaxProfile", true, System.Windows.Forms.DataSourceUpdateMode.OnValidation));
+            this.taxProfileIdComboBox.DataBindings.Add(new System.Windows.Forms.Binding("SelectedItem", this.customerBindingSource, "TaxProfile", true, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged));
             this.taxProfileIdComboBox.DataSource = this.taxProfileBindingSource;
             this.taxProfileIdComboBox.DisplayMember = "Name";
             this.taxProfileIdComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;

@@ -157,6 +157,55 @@ namespace MelriVio
             return true;
         }
 
+        protected override void OnLoad(EventArgs e)
+        {
+            base.OnLoad(e);
+            keepUnparsedText(this);
+        }
+
+        /// <summary>
+        /// Mono's bindings throw out of TextChanged while a typed number does not parse (emptied or
+        /// half typed); as in .NET, the record keeps its value until the text parses.
+        /// </summary>
+        private static void keepUnparsedText(Control parent)
+        {
+            foreach (Control control in parent.Controls)
+            {
+                foreach (Binding binding in control.DataBindings)
+                    if (binding.PropertyName == "Text")
+                        binding.Parse += keepValue;
+                keepUnparsedText(control);
+            }
+        }
+
+        private static void keepValue(object sender, ConvertEventArgs e)
+        {
+            var type = e.DesiredType == null ? null : Nullable.GetUnderlyingType(e.DesiredType) ?? e.DesiredType;
+            var text = e.Value as string;
+            if (text == null || type == null || type == typeof(string) || type == typeof(object) || (type != e.DesiredType && text.Trim() == ""))
+                return;
+            try
+            {
+                TypeDescriptor.GetConverter(type).ConvertFromString(null, System.Globalization.CultureInfo.CurrentCulture, text);
+            }
+            catch (Exception)
+            {
+                // A number shown with group separators ("1,234.50") parses as in .NET.
+                if (typeof(IConvertible).IsAssignableFrom(type) && !type.IsEnum)
+                    try
+                    {
+                        e.Value = Convert.ChangeType(text, type, System.Globalization.CultureInfo.CurrentCulture);
+                        return;
+                    }
+                    catch (Exception)
+                    {
+                    }
+                var binding = (Binding)sender;
+                var item = binding.BindingManagerBase.Current;
+                e.Value = TypeDescriptor.GetProperties(item)[binding.BindingMemberInfo.BindingField].GetValue(item);
+            }
+        }
+
         #region Event Invokers
         protected virtual void OnReadOnlyChanged()
         {

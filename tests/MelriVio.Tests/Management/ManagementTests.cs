@@ -326,6 +326,7 @@ namespace MelriVio.Tests
                     });
                     TestApp.Field<Button>(general, "disclaimersButton").PerformClick();
                     Click(form, Bar(form).SaveAndCloseEntityButton);
+                    Assert.False(form.Visible);
                 });
                 Ribbon.Click(main, Resources.CustomersTabText);
                 Click(main, ribbon.NewCustomerButton);
@@ -399,6 +400,7 @@ namespace MelriVio.Tests
                 typeof(DataGridView).GetMethod("ProcessDataGridViewKey", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(items, new object[] { new KeyEventArgs(Keys.Delete) });
                 Assert.Equal("'OIL - Oil change' has subitems and cannot be deleted.", Dialogs.Messages.Last());
                 Click(form, Bar(form).SaveAndCloseEntityButton);
+                Assert.False(form.Visible);
             });
             using (var dc = TestApp.Db())
             {
@@ -529,9 +531,11 @@ namespace MelriVio.Tests
                 Click(list, Bar(list).SaveQuickAccessButton);
                 Assert.Equal("Payee cannot be empty.", Dialogs.Messages.Last());
                 TestApp.Field<TextBox>(paidOut, "payeeTextBox").Text = "Coffee Co";
-                TestApp.Field<TextBox>(paidOut, "subtotalTextBox").Text = "10.00";
-                TestApp.Field<TextBox>(paidOut, "tax1TextBox").Text = "1.30";
-                Type(TestApp.Field<TextBox>(paidOut, "amountTextBox"), "11.30");
+                TestApp.Field<TextBox>(paidOut, "subtotalTextBox").Text = "1,000.00";
+                TestApp.Field<TextBox>(paidOut, "tax1TextBox").Text = "130";
+                // The box is emptied before the amount is typed: the paid out keeps its value meanwhile.
+                foreach (var text in new[] { "", "-", "1,130.00" })
+                    Type(TestApp.Field<TextBox>(paidOut, "amountTextBox"), text);
                 Click(list, Bar(list).SaveQuickAccessButton);
 
                 Show(control, p => ((PaidOut)p).Payee == "Office Depot");
@@ -544,7 +548,7 @@ namespace MelriVio.Tests
             using (var dc = TestApp.Db())
             {
                 var paidOut = dc.PaidOuts.Single();
-                Assert.Equal(new object[] { 10m, 1.3m, 11.3m }, new object[] { paidOut.Subtotal, paidOut.Tax1, paidOut.Amount });
+                Assert.Equal(new object[] { 1000m, 130m, 1130m }, new object[] { paidOut.Subtotal, paidOut.Tax1, paidOut.Amount });
                 dc.Users.Single(p => p.UserName == "admin").Role.PaidOutsCanDelete = false;
                 dc.SubmitChanges();
             }
