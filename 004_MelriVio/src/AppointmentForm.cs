@@ -6,13 +6,11 @@ namespace MelriVio
 {
     public class AppointmentForm : DataItemForm
     {
-        private System.ComponentModel.IContainer components;
         private AppointmentUserControl dataItemUserControl;
 
         public AppointmentForm()
         {
-            InitializeComponent();
-            DataItemControl = dataItemUserControl;
+            HostControl(dataItemUserControl = new AppointmentUserControl(), "Appointment", 700, 420);
             this.Icon = Properties.Resources.Calendar_scheduleHS.ToIcon(16, true);
         }
 
@@ -29,30 +27,22 @@ namespace MelriVio
             get { return dataItemUserControl.Appointment; }
         }
 
-        private void AppointmentForm_Load(object sender, EventArgs e)
+        protected override void SetUpRibbon()
         {
-            if (DesignMode)
-                return;
-
-            dataItemUserControl.CloseRequested += (s, args) => Close();
-            dataItemUserControl.DataChanged += (s, args) => updateRibbon();
             ribbonBar.AppointmentShowAsComboBoxClick += ribbonBar_AppointmentShowAsComboBoxClick;
             ribbonBar.AppointmentPrivateButtonClick += ribbonBar_AppointmentPrivateButtonClick;
             ribbonBar.AppointmentHighImportanceButtonClick += (s, args) => setImportance(AppointmentImportance.High);
             ribbonBar.AppointmentLowImportanceButtonClick += (s, args) => setImportance(AppointmentImportance.Low);
-            updateRibbon();
         }
 
         /// <summary>
         /// The Show As, Private and importance controls mirror the appointment; saving and
         /// deleting follow the role.
         /// </summary>
-        private void updateRibbon()
+        protected override void UpdateRibbon()
         {
             bool canEdit = Core.AuthenticatedUser.Role.AppointmentsCanEdit;
-            ribbonBar.DeleteEntityButton.Visible = dataItemUserControl.Id > 0 && Core.AuthenticatedUser.Role.AppointmentsCanDelete;
-            ribbonBar.SaveQuickAccessButton.Enabled = canEdit;
-            ribbonBar.SaveAndCloseEntityButton.Enabled = canEdit;
+            ShowRoleRights(canEdit, Core.AuthenticatedUser.Role.AppointmentsCanDelete);
             if (appointment == null)
                 return;
 
@@ -71,7 +61,7 @@ namespace MelriVio
             if (appointment == null)
                 return;
             appointment.BusyStatus = ribbonBar.AppointmentShowAsValue;
-            updateRibbon();
+            UpdateRibbon();
         }
 
         private void ribbonBar_AppointmentPrivateButtonClick(object sender, EventArgs e)
@@ -79,7 +69,7 @@ namespace MelriVio
             if (appointment == null)
                 return;
             appointment.PrivateFlag = !appointment.PrivateFlag;
-            updateRibbon();
+            UpdateRibbon();
         }
 
         /// <summary>
@@ -90,45 +80,7 @@ namespace MelriVio
             if (appointment == null)
                 return;
             appointment.Importance = appointment.Importance == importance ? AppointmentImportance.Normal : importance;
-            updateRibbon();
-        }
-
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && (components != null))
-            {
-                components.Dispose();
-            }
-            base.Dispose(disposing);
-        }
-
-        private void InitializeComponent()
-        {
-            this.dataItemUserControl = new AppointmentUserControl();
-            this.SuspendLayout();
-            // 
-            // dataItemUserControl
-            // 
-            this.dataItemUserControl.BackColor = System.Drawing.Color.FromArgb(233, 237, 241);
-            this.dataItemUserControl.Dock = System.Windows.Forms.DockStyle.Fill;
-            this.dataItemUserControl.Location = new System.Drawing.Point(0, 145);
-            this.dataItemUserControl.Name = "dataItemUserControl";
-            this.dataItemUserControl.Padding = new System.Windows.Forms.Padding(10);
-            this.dataItemUserControl.Size = new System.Drawing.Size(700, 420);
-            this.dataItemUserControl.TabIndex = 2;
-            // 
-            // AppointmentForm
-            // 
-            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
-            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.ClientSize = new System.Drawing.Size(700, 565);
-            this.Controls.Add(this.dataItemUserControl);
-            this.DataItemName = "Appointment";
-            this.Name = "AppointmentForm";
-            this.Text = "AppointmentForm";
-            this.Load += new System.EventHandler(this.AppointmentForm_Load);
-            this.Controls.SetChildIndex(this.dataItemUserControl, 0);
-            this.ResumeLayout(false);
+            UpdateRibbon();
         }
     }
 }

@@ -11,20 +11,14 @@ namespace MelriVio
     /// Enters opening balances: each amount typed against a customer is added to the account as a
     /// Balance Forward transaction dated the chosen date. A negative amount is a credit.
     /// </summary>
-    public class BalanceForwardForm : Form
+    public class BalanceForwardForm : AccountForm
     {
-        MelriVio.Data.DataContext dataContext;
         private DateTimePicker dateTimePicker;
         private DataGridView customersDataGridView;
 
         public BalanceForwardForm()
         {
             InitializeComponent();
-        }
-
-        private MelriVio.Data.DataContext DataContext
-        {
-            get { return dataContext ?? (dataContext = new MelriVio.Data.DataContext(Settings.Default.ConnectionString)); }
         }
 
         private void BalanceForwardForm_Load(object sender, EventArgs e)
@@ -55,17 +49,7 @@ namespace MelriVio
                 decimal amount;
                 if (!decimal.TryParse(Convert.ToString(row.Cells[3].Value), out amount) || amount == 0)
                     continue;
-                DataContext.GetTable<TransactionArHeader>().InsertOnSubmit(new TransactionArHeader
-                {
-                    SiteId = Settings.Default.CurrentSiteId,
-                    CustomerId = (int)row.Tag,
-                    TransactionDate = dateTimePicker.Value.Date,
-                    TransactionTypeId = transactionTypeId,
-                    PaymentTypeId = paymentTypeId,
-                    Amount = amount,
-                    CurrentBalance = amount,
-                    Reference = "Balance forward"
-                });
+                DataContext.GetTable<TransactionArHeader>().InsertOnSubmit(NewTransaction((int)row.Tag, dateTimePicker.Value.Date, transactionTypeId, paymentTypeId, amount, "Balance forward"));
             }
             DataContext.SubmitChanges();
             DialogResult = DialogResult.OK;
@@ -78,21 +62,11 @@ namespace MelriVio
                 e.Cancel = true;
         }
 
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && dataContext != null)
-                dataContext.Dispose();
-            base.Dispose(disposing);
-        }
-
         private void InitializeComponent()
         {
             dateTimePicker = new DateTimePicker();
             customersDataGridView = new DataGridView();
             var datePanel = new FlowLayoutPanel();
-            var buttonPanel = new Panel();
-            var okButton = new Button();
-            var cancelButton = new Button();
             ((System.ComponentModel.ISupportInitialize)customersDataGridView).BeginInit();
             SuspendLayout();
             // 
@@ -107,11 +81,7 @@ namespace MelriVio
             // 
             // customersDataGridView
             // 
-            customersDataGridView.AllowUserToAddRows = false;
-            customersDataGridView.AllowUserToDeleteRows = false;
-            customersDataGridView.BackgroundColor = SystemColors.Window;
-            customersDataGridView.Dock = DockStyle.Fill;
-            customersDataGridView.RowHeadersVisible = false;
+            InitializeGrid(customersDataGridView);
             customersDataGridView.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "Id", ReadOnly = true, Width = 60 });
             customersDataGridView.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "Customer", ReadOnly = true, AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill });
             customersDataGridView.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "Balance", ReadOnly = true });
@@ -120,44 +90,9 @@ namespace MelriVio
             customersDataGridView.Columns[3].DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
             customersDataGridView.CellValidating += new DataGridViewCellValidatingEventHandler(customersDataGridView_CellValidating);
             // 
-            // okButton
-            // 
-            okButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
-            okButton.Location = new Point(408, 8);
-            okButton.Size = new Size(75, 25);
-            okButton.Text = "OK";
-            okButton.Click += new EventHandler(okButton_Click);
-            // 
-            // cancelButton
-            // 
-            cancelButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
-            cancelButton.DialogResult = DialogResult.Cancel;
-            cancelButton.Location = new Point(489, 8);
-            cancelButton.Size = new Size(75, 25);
-            cancelButton.Text = "Cancel";
-            // 
-            // buttonPanel
-            // 
-            buttonPanel.Controls.Add(okButton);
-            buttonPanel.Controls.Add(cancelButton);
-            buttonPanel.Dock = DockStyle.Bottom;
-            buttonPanel.Height = 40;
-            // 
             // BalanceForwardForm
             // 
-            AutoScaleDimensions = new SizeF(6F, 13F);
-            AutoScaleMode = AutoScaleMode.Font;
-            BackColor = Color.FromArgb(233, 237, 241);
-            CancelButton = cancelButton;
-            ClientSize = new Size(584, 412);
-            Controls.Add(customersDataGridView);
-            Controls.Add(datePanel);
-            Controls.Add(buttonPanel);
-            Font = new Font("Segoe UI", 8.25F, FontStyle.Regular, GraphicsUnit.Point, ((byte)(0)));
-            MinimizeBox = false;
-            Padding = new Padding(10);
-            ShowInTaskbar = false;
-            StartPosition = FormStartPosition.CenterParent;
+            InitializeDialog(new Size(584, 412), okButton_Click, customersDataGridView, datePanel);
             Text = "Balance Forward";
             Load += new EventHandler(BalanceForwardForm_Load);
             ((System.ComponentModel.ISupportInitialize)customersDataGridView).EndInit();

@@ -1,5 +1,6 @@
 using System;
 using System.ComponentModel;
+using System.Drawing;
 using System.Windows.Forms;
 using MelriVio.Properties;
 
@@ -67,6 +68,65 @@ namespace MelriVio
         public void UpdateDisplayText()
         {
             Text = DataItemControl == null ? DataItemName : string.Format("{0} - {1}", DataItemName, DataItemControl.DisplayText);
+        }
+
+        /// <summary>
+        /// Places the record control below the ribbon in a window sized to it. Once loaded, the form
+        /// closes when the control asks, and UpdateRibbon runs then and after every data change.
+        /// </summary>
+        protected void HostControl(DataItemUserControl control, string name, int width, int height)
+        {
+            this.SuspendLayout();
+            control.BackColor = Color.FromArgb(233, 237, 241);
+            control.Dock = DockStyle.Fill;
+            control.Location = new Point(0, 145);
+            control.Name = "dataItemUserControl";
+            control.Padding = new Padding(10);
+            control.Size = new Size(width, height);
+            control.TabIndex = 2;
+            this.AutoScaleDimensions = new SizeF(6F, 13F);
+            this.AutoScaleMode = AutoScaleMode.Font;
+            this.ClientSize = new Size(width, height + 145);
+            this.Controls.Add(control);
+            this.DataItemName = name;
+            this.Name = GetType().Name;
+            this.Text = GetType().Name;
+            this.Load += (s, e) =>
+            {
+                if (DesignMode)
+                    return;
+                control.CloseRequested += (s2, e2) => Close();
+                control.DataChanged += (s2, e2) => UpdateRibbon();
+                SetUpRibbon();
+                UpdateRibbon();
+            };
+            this.Controls.SetChildIndex(control, 0);
+            this.ResumeLayout(false);
+            DataItemControl = control;
+        }
+
+        /// <summary>
+        /// Adds a hosted form's own ribbon buttons, on load before the first UpdateRibbon.
+        /// </summary>
+        protected virtual void SetUpRibbon()
+        {
+        }
+
+        /// <summary>
+        /// Sets a hosted form's ribbon to the record and the user's role.
+        /// </summary>
+        protected virtual void UpdateRibbon()
+        {
+        }
+
+        /// <summary>
+        /// Delete needs a saved record and a role that may delete; saving needs edit rights.
+        /// </summary>
+        protected void ShowRoleRights(bool canEdit, bool canDelete)
+        {
+            ribbonBar.DeleteEntityButton.Visible = Id > 0 && canDelete;
+            ribbonBar.SaveQuickAccessButton.Enabled = canEdit;
+            ribbonBar.SaveAndCloseEntityButton.Enabled = canEdit;
         }
 
         protected void OnSaveChanges()

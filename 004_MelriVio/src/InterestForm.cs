@@ -12,9 +12,8 @@ namespace MelriVio
     /// the open balance of charges older than the grace days is overdue, and the rate (per run,
     /// in percent) of it is added to the account as a new charge dated the as-at date.
     /// </summary>
-    public class InterestForm : Form
+    public class InterestForm : AccountForm
     {
-        MelriVio.Data.DataContext dataContext;
         private DateTimePicker asAtDateTimePicker;
         private NumericUpDown rateNumericUpDown;
         private NumericUpDown daysNumericUpDown;
@@ -23,11 +22,6 @@ namespace MelriVio
         public InterestForm()
         {
             InitializeComponent();
-        }
-
-        private MelriVio.Data.DataContext DataContext
-        {
-            get { return dataContext ?? (dataContext = new MelriVio.Data.DataContext(Settings.Default.ConnectionString)); }
         }
 
         private void InterestForm_Load(object sender, EventArgs e)
@@ -78,27 +72,11 @@ namespace MelriVio
             int paymentTypeId = PaymentTypeWrapper.GetId(PaymentTypeKind.Charge);
             foreach (var row in rows)
             {
-                DataContext.GetTable<TransactionArHeader>().InsertOnSubmit(new TransactionArHeader
-                {
-                    SiteId = Settings.Default.CurrentSiteId,
-                    CustomerId = row.Item1.Id,
-                    TransactionDate = asAtDateTimePicker.Value.Date,
-                    TransactionTypeId = chargeTypeId,
-                    PaymentTypeId = paymentTypeId,
-                    Amount = row.Item2,
-                    CurrentBalance = row.Item2,
-                    Reference = string.Format("Interest {0:N2}%", rateNumericUpDown.Value)
-                });
+                DataContext.GetTable<TransactionArHeader>().InsertOnSubmit(NewTransaction(row.Item1.Id, asAtDateTimePicker.Value.Date, chargeTypeId, paymentTypeId, row.Item2,
+                    string.Format("Interest {0:N2}%", rateNumericUpDown.Value)));
             }
             DataContext.SubmitChanges();
             DialogResult = DialogResult.OK;
-        }
-
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && dataContext != null)
-                dataContext.Dispose();
-            base.Dispose(disposing);
         }
 
         private void InitializeComponent()
@@ -108,9 +86,6 @@ namespace MelriVio
             daysNumericUpDown = new NumericUpDown();
             customersDataGridView = new DataGridView();
             var optionsPanel = new FlowLayoutPanel();
-            var buttonPanel = new Panel();
-            var okButton = new Button();
-            var cancelButton = new Button();
             ((System.ComponentModel.ISupportInitialize)rateNumericUpDown).BeginInit();
             ((System.ComponentModel.ISupportInitialize)daysNumericUpDown).BeginInit();
             ((System.ComponentModel.ISupportInitialize)customersDataGridView).BeginInit();
@@ -136,11 +111,7 @@ namespace MelriVio
             // 
             // customersDataGridView
             // 
-            customersDataGridView.AllowUserToAddRows = false;
-            customersDataGridView.AllowUserToDeleteRows = false;
-            customersDataGridView.BackgroundColor = SystemColors.Window;
-            customersDataGridView.Dock = DockStyle.Fill;
-            customersDataGridView.RowHeadersVisible = false;
+            InitializeGrid(customersDataGridView);
             customersDataGridView.Columns.Add(new DataGridViewCheckBoxColumn { HeaderText = "Charge", Width = 60 });
             customersDataGridView.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "Customer", ReadOnly = true, AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill });
             customersDataGridView.Columns.Add(new DataGridViewTextBoxColumn { HeaderText = "Overdue", ReadOnly = true });
@@ -148,46 +119,10 @@ namespace MelriVio
             customersDataGridView.Columns[2].DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
             customersDataGridView.Columns[3].DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
             // 
-            // okButton
-            // 
-            okButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
-            okButton.Location = new Point(408, 8);
-            okButton.Size = new Size(75, 25);
-            okButton.Text = "OK";
-            okButton.Click += new EventHandler(okButton_Click);
-            // 
-            // cancelButton
-            // 
-            cancelButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
-            cancelButton.DialogResult = DialogResult.Cancel;
-            cancelButton.Location = new Point(489, 8);
-            cancelButton.Size = new Size(75, 25);
-            cancelButton.Text = "Cancel";
-            // 
-            // buttonPanel
-            // 
-            buttonPanel.Controls.Add(okButton);
-            buttonPanel.Controls.Add(cancelButton);
-            buttonPanel.Dock = DockStyle.Bottom;
-            buttonPanel.Height = 40;
-            // 
             // InterestForm
             // 
-            AcceptButton = okButton;
-            AutoScaleDimensions = new SizeF(6F, 13F);
-            AutoScaleMode = AutoScaleMode.Font;
-            BackColor = Color.FromArgb(233, 237, 241);
-            CancelButton = cancelButton;
-            ClientSize = new Size(584, 412);
-            Controls.Add(customersDataGridView);
-            Controls.Add(optionsPanel);
-            Controls.Add(buttonPanel);
-            Font = new Font("Segoe UI", 8.25F, FontStyle.Regular, GraphicsUnit.Point, ((byte)(0)));
+            AcceptButton = InitializeDialog(new Size(584, 412), okButton_Click, customersDataGridView, optionsPanel);
             Icon = Resources.base_interest_32x32.ToIcon(16, true);
-            MinimizeBox = false;
-            Padding = new Padding(10);
-            ShowInTaskbar = false;
-            StartPosition = FormStartPosition.CenterParent;
             Text = "Interest";
             Load += new EventHandler(InterestForm_Load);
             ((System.ComponentModel.ISupportInitialize)rateNumericUpDown).EndInit();

@@ -21,6 +21,8 @@ namespace MelriVio
         where TItem : class
     {
         private int id;
+        private readonly string itemName;
+        private readonly string linesName;
         private IContainer components;
         private BindingSource bindingSource;
         private BindingSource salesCategoryBindingSource;
@@ -43,8 +45,11 @@ namespace MelriVio
         private DataGridViewTextBoxColumn lineTotalColumn;
         private DataGridViewComboBoxColumn technicianColumn;
 
-        protected OrderDetailItemUserControl(DataGridViewCell itemCell, string itemProperty, string itemHeader)
+        /// <param name="linesName">The lines as validation messages name them, e.g. "stock lines".</param>
+        protected OrderDetailItemUserControl(DataGridViewCell itemCell, string itemProperty, string itemHeader, string linesName)
         {
+            itemName = itemHeader.ToLowerInvariant();
+            this.linesName = linesName;
             InitializeComponent(itemCell, itemProperty, itemHeader);
             BindingSource = bindingSource;
         }
@@ -52,20 +57,14 @@ namespace MelriVio
         /// <summary>The lines of an order, in their sort order.</summary>
         protected abstract IQueryable<TLine> Lines(int orderHeaderId);
 
-        /// <summary>A copy of a line for another order; sign -1 negates units and total.</summary>
-        protected abstract TLine Copy(TLine line, int sign);
+        /// <summary>A new line with the item of line; copy fills in the rest.</summary>
+        protected abstract TLine CopyItem(TLine line);
 
         /// <summary>Fills a line from the item picked for it.</summary>
         protected abstract void Fill(TLine line, TItem item);
 
-        /// <summary>A new line of order Id, done by the technician of the previous line.</summary>
-        protected abstract TLine NewLine(TLine previous);
-
-        /// <summary>Points a line created before its order was saved at the order.</summary>
-        protected abstract void FixOrderHeaderId(TLine line, int orderHeaderId);
-
-        /// <summary>Throws ValidationException for a line that cannot be saved.</summary>
-        protected abstract void ValidateLine(TLine line);
+        /// <summary>Whether a line has its item, picked or saved.</summary>
+        protected abstract bool HasItem(TLine line);
 
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public override int Id
@@ -124,7 +123,14 @@ namespace MelriVio
             dataGridView.EndEdit();
 
             foreach (var line in TypedList)
-                ValidateLine(line);
+            {
+                if (!HasItem(line))
+                    throw new ValidationException(string.Format("One or more {0} have no {1}.", linesName, itemName));
+                if (string.IsNullOrWhiteSpace(line.Description))
+                    throw new ValidationException(string.Format("One or more {0} have no description.", linesName));
+                if (line.SalesCategoryId == 0)
+                    throw new ValidationException(string.Format("One or more {0} have no sales category.", linesName));
+            }
 
             base.ValidateItem();
         }
@@ -132,7 +138,7 @@ namespace MelriVio
         public void Duplicate(int id)
         {
             foreach (var line in Lines(id).ToList())
-                bindingSource.Add(Copy(line, 1));
+                bindingSource.Add(copy(line, 1));
             CalculateTax();
         }
 
@@ -142,8 +148,28 @@ namespace MelriVio
         public void Credit(int id)
         {
             foreach (var line in Lines(id).ToList())
-                bindingSource.Add(Copy(line, -1));
+                bindingSource.Add(copy(line, -1));
             CalculateTax();
+        }
+
+        /// <summary>A copy of a line for order Id; sign -1 negates units and total.</summary>
+        private TLine copy(TLine line, int sign)
+        {
+            var result = CopyItem(line);
+            result.OrderHeaderId = Id;
+            result.SalesCategoryId = line.SalesCategoryId;
+            result.TechnicianId = line.TechnicianId;
+            result.Description = line.Description;
+            result.Units = sign * line.Units;
+            result.Price = line.Price;
+            result.DiscountPercent = line.DiscountPercent;
+            result.LineTotal = sign * line.LineTotal;
+            result.Cost = line.Cost;
+            result.Tax1 = line.Tax1;
+            result.Tax2 = line.Tax2;
+            result.ShopSupplies = line.ShopSupplies;
+            result.SortOrder = line.SortOrder;
+            return result;
         }
 
         protected override void OnBeforeSaveChanges(CancelEventArgs e)
@@ -151,8 +177,8 @@ namespace MelriVio
             // Lines added before the order had its Id were created with OrderHeaderId 0.
             if (OrderHeader != null && id == 0)
             {
-                foreach (var line in TypedList)
-                    FixOrderHeaderId(line, OrderHeader.Id);
+                foreach (var line in TypedList.Where(p => p.OrderHeaderId == 0))
+                    line.OrderHeaderId = OrderHeader.Id;
                 bindingSource.CurrencyManager.EndCurrentEdit();
             }
             base.OnBeforeSaveChanges(e);
@@ -187,7 +213,9 @@ namespace MelriVio
 
         private void bindingSource_AddingNew(object sender, AddingNewEventArgs e)
         {
-            e.NewObject = NewLine(TypedList.LastOrDefault());
+            // A new line is done by the technician of the line before it.
+            var previous = TypedList.LastOrDefault();
+            e.NewObject = new TLine { OrderHeaderId = Id, Units = 1, TechnicianId = previous == null ? null : previous.TechnicianId };
         }
 
         private void bindingSource_CurrentItemChanged(object sender, EventArgs e)

@@ -6,7 +6,7 @@ namespace MelriVio
     public class OrderDetailStockItemUserControl : OrderDetailItemUserControl<OrderDetailStockItem, StockItem>
     {
         public OrderDetailStockItemUserControl()
-            : base(new DataGridViewStockItemCell(), "StockItem", "Stock Item")
+            : base(new DataGridViewStockItemCell(), "StockItem", "Stock Item", "stock lines")
         {
             Name = "OrderDetailStockItemUserControl";
         }
@@ -14,17 +14,6 @@ namespace MelriVio
         protected override IQueryable<OrderDetailStockItem> Lines(int orderHeaderId)
         {
             return DataContext.GetTable<OrderDetailStockItem>().Where(p => p.OrderHeaderId == orderHeaderId).OrderBy(p => p.SortOrder).ThenBy(p => p.Id);
-        }
-
-        protected override OrderDetailStockItem NewLine(OrderDetailStockItem previous)
-        {
-            return new OrderDetailStockItem { OrderHeaderId = Id, Units = 1, TechnicianId = previous == null ? null : previous.TechnicianId };
-        }
-
-        protected override void FixOrderHeaderId(OrderDetailStockItem line, int orderHeaderId)
-        {
-            if (line.OrderHeaderId == 0)
-                line.OrderHeaderId = orderHeaderId;
         }
 
         /// <summary>
@@ -44,35 +33,14 @@ namespace MelriVio
             ApplySalesCategory(line, item.SalesCategory);
         }
 
-        protected override void ValidateLine(OrderDetailStockItem line)
+        protected override bool HasItem(OrderDetailStockItem line)
         {
-            if (line.StockItem == null && line.StockItemId == null)
-                throw new ValidationException("One or more stock lines have no stock item.");
-            if (string.IsNullOrWhiteSpace(line.Description))
-                throw new ValidationException("One or more stock lines have no description.");
-            if (line.SalesCategoryId == 0)
-                throw new ValidationException("One or more stock lines have no sales category.");
+            return line.StockItem != null || line.StockItemId != null;
         }
 
-        protected override OrderDetailStockItem Copy(OrderDetailStockItem line, int sign)
+        protected override OrderDetailStockItem CopyItem(OrderDetailStockItem line)
         {
-            return new OrderDetailStockItem
-            {
-                OrderHeaderId = Id,
-                StockItemId = line.StockItemId,
-                SalesCategoryId = line.SalesCategoryId,
-                TechnicianId = line.TechnicianId,
-                Description = line.Description,
-                Units = sign * line.Units,
-                Price = line.Price,
-                DiscountPercent = line.DiscountPercent,
-                LineTotal = sign * line.LineTotal,
-                Cost = line.Cost,
-                Tax1 = line.Tax1,
-                Tax2 = line.Tax2,
-                ShopSupplies = line.ShopSupplies,
-                SortOrder = line.SortOrder
-            };
+            return new OrderDetailStockItem { StockItemId = line.StockItemId };
         }
     }
 }

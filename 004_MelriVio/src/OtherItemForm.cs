@@ -1,17 +1,12 @@
-using System;
-using System.Windows.Forms;
-
 namespace MelriVio
 {
     public class OtherItemForm : DataItemForm
     {
-        private System.ComponentModel.IContainer components;
         private OtherItemUserControl dataItemUserControl;
 
         public OtherItemForm()
         {
-            InitializeComponent();
-            DataItemControl = dataItemUserControl;
+            HostControl(dataItemUserControl = new OtherItemUserControl(), "Other Item", 927, 480);
             this.Icon = Properties.Resources.EditTableHS.ToIcon(16, true);
         }
 
@@ -24,60 +19,9 @@ namespace MelriVio
             set { dataItemUserControl.SupplierId = value; }
         }
 
-        private void OtherItemForm_Load(object sender, EventArgs e)
+        protected override void UpdateRibbon()
         {
-            if (DesignMode)
-                return;
-
-            dataItemUserControl.CloseRequested += (s, args) => Close();
-            dataItemUserControl.DataChanged += (s, args) => updateRibbon();
-            updateRibbon();
-        }
-
-        private void updateRibbon()
-        {
-            // Delete needs a saved item and a role that may delete; saving needs edit rights.
-            ribbonBar.DeleteEntityButton.Visible = dataItemUserControl.Id > 0 && Core.AuthenticatedUser.Role.OtherItemsCanDelete;
-            ribbonBar.SaveQuickAccessButton.Enabled = Core.AuthenticatedUser.Role.OtherItemsCanEdit;
-            ribbonBar.SaveAndCloseEntityButton.Enabled = Core.AuthenticatedUser.Role.OtherItemsCanEdit;
-        }
-
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && (components != null))
-            {
-                components.Dispose();
-            }
-            base.Dispose(disposing);
-        }
-
-        private void InitializeComponent()
-        {
-            this.dataItemUserControl = new OtherItemUserControl();
-            this.SuspendLayout();
-            // 
-            // dataItemUserControl
-            // 
-            this.dataItemUserControl.BackColor = System.Drawing.Color.FromArgb(233, 237, 241);
-            this.dataItemUserControl.Dock = System.Windows.Forms.DockStyle.Fill;
-            this.dataItemUserControl.Location = new System.Drawing.Point(0, 145);
-            this.dataItemUserControl.Name = "dataItemUserControl";
-            this.dataItemUserControl.Padding = new System.Windows.Forms.Padding(10);
-            this.dataItemUserControl.Size = new System.Drawing.Size(927, 480);
-            this.dataItemUserControl.TabIndex = 2;
-            // 
-            // OtherItemForm
-            // 
-            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
-            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            this.ClientSize = new System.Drawing.Size(927, 625);
-            this.Controls.Add(this.dataItemUserControl);
-            this.DataItemName = "Other Item";
-            this.Name = "OtherItemForm";
-            this.Text = "OtherItemForm";
-            this.Load += new System.EventHandler(this.OtherItemForm_Load);
-            this.Controls.SetChildIndex(this.dataItemUserControl, 0);
-            this.ResumeLayout(false);
+            ShowRoleRights(Core.AuthenticatedUser.Role.OtherItemsCanEdit, Core.AuthenticatedUser.Role.OtherItemsCanDelete);
         }
     }
 }

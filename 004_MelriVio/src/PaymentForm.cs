@@ -14,9 +14,8 @@ namespace MelriVio
     /// it pays, and each charge's current balance drops by the part applied to it. Whatever is not
     /// applied stays on the payment as a credit balance.
     /// </summary>
-    public class PaymentForm : Form
+    public class PaymentForm : AccountForm
     {
-        MelriVio.Data.DataContext dataContext;
         private List<TransactionArHeader> charges;
         private Label customerLabel;
         private DateTimePicker dateTimePicker;
@@ -33,11 +32,6 @@ namespace MelriVio
         }
 
         public int CustomerId { get; set; }
-
-        private MelriVio.Data.DataContext DataContext
-        {
-            get { return dataContext ?? (dataContext = new MelriVio.Data.DataContext(Settings.Default.ConnectionString)); }
-        }
 
         private decimal amount
         {
@@ -131,20 +125,11 @@ namespace MelriVio
 
             var applied = allocate();
             int paymentTypeId = TransactionTypeWrapper.GetId(TransactionTypeKind.Payment);
-            var payment = new TransactionArHeader
-            {
-                SiteId = Settings.Default.CurrentSiteId,
-                CustomerId = CustomerId,
-                TransactionDate = dateTimePicker.Value,
-                TransactionTypeId = paymentTypeId,
-                PaymentTypeId = paymentType.Id,
-                CreditCardId = creditCard == null ? (int?)null : creditCard.Id,
-                Amount = -amount,
-                CurrentBalance = -(amount - applied.Values.Sum()),
-                Reference = referenceTextBox.Text,
-                Notes = notesTextBox.Text,
-                ReceiptNumber = new CompanyControls(Settings.Default.ConnectionString, Settings.Default.CurrentSiteId).NextDocumentNumber(OrderDocumentType.Receipt)
-            };
+            var payment = NewTransaction(CustomerId, dateTimePicker.Value, paymentTypeId, paymentType.Id, -amount, referenceTextBox.Text);
+            payment.CreditCardId = creditCard == null ? (int?)null : creditCard.Id;
+            payment.CurrentBalance = -(amount - applied.Values.Sum());
+            payment.Notes = notesTextBox.Text;
+            payment.ReceiptNumber = new CompanyControls(Settings.Default.ConnectionString, Settings.Default.CurrentSiteId).NextDocumentNumber(OrderDocumentType.Receipt);
             foreach (var pair in applied)
             {
                 payment.TransactionArDetails.Add(new TransactionArDetail
@@ -166,13 +151,6 @@ namespace MelriVio
             DialogResult = DialogResult.OK;
         }
 
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && dataContext != null)
-                dataContext.Dispose();
-            base.Dispose(disposing);
-        }
-
         private void InitializeComponent()
         {
             customerLabel = new Label();
@@ -184,9 +162,6 @@ namespace MelriVio
             notesTextBox = new TextBox();
             chargesDataGridView = new DataGridView();
             var fieldsPanel = new TableLayoutPanel();
-            var buttonPanel = new Panel();
-            var okButton = new Button();
-            var cancelButton = new Button();
             ((System.ComponentModel.ISupportInitialize)chargesDataGridView).BeginInit();
             SuspendLayout();
             // 
@@ -227,12 +202,8 @@ namespace MelriVio
             // 
             // chargesDataGridView
             // 
-            chargesDataGridView.AllowUserToAddRows = false;
-            chargesDataGridView.AllowUserToDeleteRows = false;
-            chargesDataGridView.BackgroundColor = SystemColors.Window;
-            chargesDataGridView.Dock = DockStyle.Fill;
+            InitializeGrid(chargesDataGridView);
             chargesDataGridView.ReadOnly = true;
-            chargesDataGridView.RowHeadersVisible = false;
             chargesDataGridView.ColumnCount = 5;
             var headers = new[] { "Date", "Reference", "Amount", "Balance", "Applied" };
             for (int i = 0; i < headers.Length; i++)
@@ -243,47 +214,10 @@ namespace MelriVio
             }
             chargesDataGridView.Columns[1].AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill;
             // 
-            // okButton
-            // 
-            okButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
-            okButton.Location = new Point(408, 8);
-            okButton.Size = new Size(75, 25);
-            okButton.Text = "OK";
-            okButton.Click += new EventHandler(okButton_Click);
-            // 
-            // cancelButton
-            // 
-            cancelButton.Anchor = AnchorStyles.Top | AnchorStyles.Right;
-            cancelButton.DialogResult = DialogResult.Cancel;
-            cancelButton.Location = new Point(489, 8);
-            cancelButton.Size = new Size(75, 25);
-            cancelButton.Text = "Cancel";
-            // 
-            // buttonPanel
-            // 
-            buttonPanel.Controls.Add(okButton);
-            buttonPanel.Controls.Add(cancelButton);
-            buttonPanel.Dock = DockStyle.Bottom;
-            buttonPanel.Height = 40;
-            // 
             // PaymentForm
             // 
-            AcceptButton = okButton;
-            AutoScaleDimensions = new SizeF(6F, 13F);
-            AutoScaleMode = AutoScaleMode.Font;
-            BackColor = Color.FromArgb(233, 237, 241);
-            CancelButton = cancelButton;
-            ClientSize = new Size(584, 507);
-            Controls.Add(chargesDataGridView);
-            Controls.Add(fieldsPanel);
-            Controls.Add(customerLabel);
-            Controls.Add(buttonPanel);
-            Font = new Font("Segoe UI", 8.25F, FontStyle.Regular, GraphicsUnit.Point, ((byte)(0)));
+            AcceptButton = InitializeDialog(new Size(584, 507), okButton_Click, chargesDataGridView, fieldsPanel, customerLabel);
             Icon = Resources.Customer_16x16.ToIcon(16, true);
-            MinimizeBox = false;
-            Padding = new Padding(10);
-            ShowInTaskbar = false;
-            StartPosition = FormStartPosition.CenterParent;
             Text = "Payment";
             Load += new EventHandler(PaymentForm_Load);
             ((System.ComponentModel.ISupportInitialize)chargesDataGridView).EndInit();

@@ -1,19 +1,9 @@
 using System;
 using System.Linq;
-using System.Reflection;
 using MelriVio.Data;
 
 namespace MelriVio
 {
-  internal static class KindName
-  {
-    /// <summary>The first declared name of the value; ToString() may give one of its aliases.</summary>
-    public static string Of(Enum kind)
-    {
-      return kind.GetType().GetFields(BindingFlags.Public | BindingFlags.Static).First(p => p.GetValue(null).Equals(kind)).Name;
-    }
-  }
-
   /// <summary>Finds the current site's transaction type row for a kind (rows are named after the kinds).</summary>
   public static class TransactionTypeWrapper
   {
@@ -24,7 +14,7 @@ namespace MelriVio
     {
       using (DataContext dataContext = new DataContext(ConnectionString))
       {
-        string name = KindName.Of(kind);
+        string name = kind.ToString();
         return dataContext.GetTable<TransactionType>().FirstOrDefault(p => p.SiteId == SiteId && p.Name == name);
       }
     }
@@ -47,7 +37,7 @@ namespace MelriVio
     {
       using (DataContext dataContext = new DataContext(ConnectionString))
       {
-        string name = KindName.Of(kind);
+        string name = kind.ToString();
         return dataContext.GetTable<PaymentType>().FirstOrDefault(p => p.SiteId == SiteId && p.Name == name);
       }
     }

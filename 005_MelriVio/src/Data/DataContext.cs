@@ -67,6 +67,11 @@ namespace MelriVio.Data
 
   public interface ILineItem
   {
+    int OrderHeaderId { get; set; }
+    int SalesCategoryId { get; set; }
+    int? TechnicianId { get; set; }
+    string Description { get; set; }
+    decimal Cost { get; set; }
     decimal LineTotal { get; set; }
     double Units { get; set; }
     decimal Price { get; set; }

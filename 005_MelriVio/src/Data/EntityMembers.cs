@@ -129,7 +129,7 @@ namespace MelriVio.Data
     {
       get
       {
-        return Enum.IsDefined(typeof(OrderStatus), StatusId) ? Regex.Replace(KindName.Of(Status), "(?<=[a-z])(?=[A-Z])", " ") : string.Empty;
+        return Enum.IsDefined(typeof(OrderStatus), StatusId) ? Regex.Replace(Status.ToString(), "(?<=[a-z])(?=[A-Z])", " ") : string.Empty;
       }
     }
 
