@@ -128,7 +128,7 @@ namespace MelriVio
         }
 
         /// <summary>
-        /// A new appointment on the selected day (now, rounded up to 15 minutes, when that is
+        /// A new appointment on the selected day (now, rounded to 15 minutes, when that is
         /// today), for this control's customer or technician.
         /// </summary>
         public override void Add()
@@ -139,7 +139,7 @@ namespace MelriVio
             var form = new AppointmentForm();
             DateTime day = axCalendarControl1.SelectedDate.Date;
             if (day != DateTime.Today)
-                form.StartTime = day.AddMinutes(Math.Ceiling(DateTime.Now.TimeOfDay.TotalMinutes / 15) * 15);
+                form.StartTime = day + DateTime.Now.RoundDateToMinuteInterval(15, RoundingDirection.Round).TimeOfDay;
             form.CustomerId = CustomerId;
             form.TechnicianId = TechnicianId;
             form.Add();

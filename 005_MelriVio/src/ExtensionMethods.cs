@@ -436,11 +436,6 @@ namespace MelriVio
             }
             decimal interval = (decimal)minuteInterval;
             decimal minutes = (decimal)time.Minute;
-            // A time on the whole hour is returned as is, seconds included.
-            if (minutes == 0)
-            {
-                return time;
-            }
             int newMinutes = 0;
             switch (direction)
             {

@@ -22,6 +22,7 @@ namespace MelriVio.Tests
             Assert.Equal(new DateTime(2024, 3, 6, 15, 0, 0), t.RoundDateToMinuteInterval(30, RoundingDirection.RoundUp));
             Assert.Equal(new DateTime(2024, 3, 6, 14, 45, 0), t.RoundDateToMinuteInterval(15, RoundingDirection.RoundDown));
             Assert.Equal(new DateTime(2024, 3, 6, 14, 50, 0), t.RoundDateToMinuteInterval(10, RoundingDirection.Round));
+            Assert.Equal(new DateTime(2024, 3, 6, 15, 0, 0), new DateTime(2024, 3, 6, 15, 0, 9).RoundDateToMinuteInterval(15, RoundingDirection.RoundDown));
             Assert.Equal(1.25m, ExtensionMethods.RoundDateToMinuteInterval(1.3m, 15, RoundingDirection.Round));
             Assert.Equal(1.5m, ExtensionMethods.RoundDateToMinuteInterval(1.3m, 30, RoundingDirection.RoundUp));
 
