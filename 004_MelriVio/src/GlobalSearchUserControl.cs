@@ -728,6 +728,15 @@ namespace MelriVio
 
         private bool resubmitFlag = false;
 
+        /// <summary>
+        /// Enter on the list opens the selected rows, as Select and a double-click do.
+        /// </summary>
+        public override void SetSelectedItem()
+        {
+            this.show();
+            base.SetSelectedItem();
+        }
+
         private void selectToolStripMenuItem_Click(object sender, EventArgs e)
         {
             this.show();

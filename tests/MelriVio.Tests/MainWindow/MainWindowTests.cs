@@ -398,7 +398,8 @@ namespace MelriVio.Tests
                         found.Add(result.EntityType.Name + " " + result.Id);
                         view.SelectedIndices.Clear();
                         view.SelectedIndices.Add(i);
-                        Raise(view, "OnDoubleClick", EventArgs.Empty);
+                        if (i % 2 == 0) Raise(view, "OnDoubleClick", EventArgs.Empty);
+                        else Raise(view, "OnKeyDown", new KeyEventArgs(Keys.Return));
                         var window = Application.OpenForms.OfType<DataItemForm>().Last();
                         opened.Add(window.GetType().Name + " " + window.Id);
                         window.Close();
