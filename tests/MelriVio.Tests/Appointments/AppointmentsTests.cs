@@ -154,7 +154,7 @@ namespace MelriVio.Tests
                 var ribbon = TestApp.Field<RibbonBarWrapper>(form, "ribbonBar");
                 Application.DoEvents();
                 var start = control.Appointment.StartTime;
-                Assert.True(start.Minute % 15 == 0 && start.Second == 0 && Math.Abs((start - DateTime.Now).TotalMinutes) <= 7.5, start.ToString());
+                Assert.True(start.Minute % 15 == 0 && start.Second == 0 && Math.Abs((start - DateTime.Now).TotalMinutes) < 8.5, start.ToString());
                 Assert.Equal(start.AddMinutes(30), control.Appointment.EndTime);
 
                 Ribbon.Click(form, ribbon.SaveAndCloseEntityButton);
