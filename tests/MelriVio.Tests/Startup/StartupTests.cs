@@ -79,6 +79,7 @@ namespace MelriVio.Tests
             Assert.Equal(Resources.ChangeDatabaseConnection, Dialogs.Messages[1]);
             Assert.Equal("The licence server does not create licence accounts.", Dialogs.Messages.Last());
             Assert.Equal(good, Settings.Default.ConnectionString);
+            Assert.Equal(good, new Settings().ConnectionString);
             var dialog = new DataConnectionDialog();
             new DataConnectionConfiguration(null).LoadConfiguration(dialog);
             Assert.Equal(good, dialog.ConnectionString);
@@ -160,6 +161,21 @@ namespace MelriVio.Tests
                 Assert.Equal(online ? null : "key", row.ApiKey);
                 Assert.NotNull(row.LicenceKey);
             }
+        }
+
+        [Fact]
+        public void SettingsSavedAtOneStartAreReadAtTheNext()
+        {
+            foreach (var file in Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", SearchOption.AllDirectories)
+                .Where(p => p.Contains("MelriVio.Tests")))
+                File.Delete(file);
+            var settings = new Settings();
+            string connection = settings.ConnectionString;
+            settings.LastUserName = "admin";
+            settings.Save();
+            var next = new Settings();
+            Assert.Equal("admin", next.LastUserName);
+            Assert.Equal(connection, next.ConnectionString);
         }
 
         [Fact]
