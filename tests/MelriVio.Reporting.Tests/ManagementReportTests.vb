@@ -34,9 +34,13 @@ Public Class ManagementReportTests
     <Fact> Public Sub ReconciliationTotalsSalesAndCostPerCategory()
         Dim cat = Category("Parts X")
         Dim c = Customer("Recon")
-        Dim o = Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.Closed), "DocumentTypeId", CInt(OrderDocumentType.Invoice))
+        Dim o = Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.FullCheckout), "DocumentTypeId", CInt(OrderDocumentType.Invoice), "SubTotal", 150D, "Tax1", 15D)
         Ins("OrderDetailStockItems", "OrderHeaderId", o, "SalesCategoryId", cat, "Units", 2D, "LineTotal", 100D, "Cost", 30D)
         Ins("OrderDetailServiceLabour", "OrderHeaderId", o, "SalesCategoryId", cat, "Units", 1D, "LineTotal", 50D, "Cost", 0D)
+        For Each invoice In {(OrderStatus.ChargedToAccount, 20D), (OrderStatus.PartialCheckout, 10D), (OrderStatus.Closed, 5D)}
+            Dim other = Order(c, ServiceItem(c), "StatusId", CInt(invoice.Item1), "DocumentTypeId", CInt(OrderDocumentType.Invoice), "SubTotal", invoice.Item2)
+            Ins("OrderDetailStockItems", "OrderHeaderId", other, "SalesCategoryId", cat, "Units", 1D, "LineTotal", invoice.Item2, "Cost", 1D)
+        Next
         Dim open = Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.Open))
         Ins("OrderDetailStockItems", "OrderHeaderId", open, "SalesCategoryId", cat, "Units", 1D, "LineTotal", 999D, "Cost", 1D)
         Ins("PaidOuts", "SiteId", SiteId, "TransactionDate", Date.Today.AddHours(8), "Payee", "Courier", "Amount", 12D)
@@ -44,8 +48,9 @@ Public Class ManagementReportTests
         Ins("OrderCheckoutDetail", "OrderHeaderId", o, "Amount", 40D, "PaymentTypeId", cash, "OriginalPaymentTypeId", cash, "CheckoutDate", Date.Today.AddHours(10))
         Dim r = Run(New Reconciliation())
         Dim row = Rows(r.Data).Single(Function(x) CStr(x("SalesCategoryName")) = "Parts X")
-        Assert.Equal({150.0, 60.0}, {CDbl(row("TotalSalesAmount")), CDbl(row("CostOfSales"))})
-        Assert.Equal(60.0, r.TotalCostOfSales)
+        Assert.Equal({185.0, 63.0}, {CDbl(row("TotalSalesAmount")), CDbl(row("CostOfSales"))})
+        Assert.Equal({63.0, 185.0, 15.0}, {r.TotalCostOfSales, r.TotalSales, r.TotalTax1Collected})
+        Assert.Equal(50.0, CDbl(Rows(r.LabourCategorySalesDetailSubreport).Single()("LabourTotal")))
         Assert.Equal("Courier", Rows(r.TotalCashPaidOutSubreport).Single()("Payee"))
         Assert.Equal(28.0, CDbl(Rows(r.TotalSalesAccountedForSubreport)(0)("AmountAccountedFor")))
     End Sub

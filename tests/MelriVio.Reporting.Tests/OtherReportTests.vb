@@ -21,11 +21,13 @@ Public Class OtherReportTests
         Dim cat = Category("Parts")
         Ins("OrderDetailStockItems", "OrderHeaderId", o, "SalesCategoryId", cat, "Description", "Oil filter", "Units", 1D, "LineTotal", 12D)
         Ins("OrderDetailServiceLabour", "OrderHeaderId", o, "SalesCategoryId", cat, "Description", "Oil change", "Units", 0.5D, "LineTotal", 40D)
+        Dim invoice = Order(c, item, "DocumentNumber", "INV-4", "StatusId", CInt(OrderStatus.FullCheckout))
+        Ins("OrderDetailStockItems", "OrderHeaderId", invoice, "SalesCategoryId", cat, "Description", "Wiper", "Units", 2D, "LineTotal", 30D)
         Order(c, ServiceItem(c), "StatusId", CInt(OrderStatus.Open))
         Dim r = Run(New ServiceItem.ServiceItemHistory() With {.ServiceItemId = item})
         Assert.Equal("XYZ9", Rows(r.Data).Single()("PlateNumber"))
-        Assert.Equal({"Oil filter", "Oil change"}, Col(r.MySubreportTable1, "Description"))
-        Assert.Equal({12.0, 40.0}, Col(r.MySubreportTable1, "LineTotal").Select(Function(v) CDbl(v)))
+        Assert.Equal({"Oil change", "Oil filter", "Wiper"}, Col(r.MySubreportTable1, "Description").Cast(Of String).OrderBy(Function(d) d))
+        Assert.Equal({12.0, 30.0, 40.0}, Col(r.MySubreportTable1, "LineTotal").Select(Function(v) CDbl(v)).OrderBy(Function(v) v))
     End Sub
 
     <Fact> Public Sub SupplierListHasActiveSuppliersByName()

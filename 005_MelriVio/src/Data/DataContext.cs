@@ -103,10 +103,11 @@ namespace MelriVio.Data
     Cancelled = 17,
     Posted = 18,
     NoSale = 19,
-    Sold = 20,
-    Bookedout = 21,
-    OnHold = 22,
-    ClosedSale = 23,
+    // The reports' names for the statuses that a checkout stores.
+    Sold = FullCheckout,
+    Bookedout = ChargedToAccount,
+    OnHold = PartialCheckout,
+    ClosedSale = FullCheckout,
     Scheduled = 24,
     Finalized = 25,
   }

@@ -3,6 +3,7 @@ using System.Data.Linq;
 using System.Drawing;
 using System.Globalization;
 using System.Linq;
+using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Security.Cryptography;
 using System.Security.Principal;
@@ -129,7 +130,8 @@ namespace MelriVio.Data
     {
       get
       {
-        return Enum.IsDefined(typeof(OrderStatus), StatusId) ? Regex.Replace(Status.ToString(), "(?<=[a-z])(?=[A-Z])", " ") : string.Empty;
+        var name = typeof(OrderStatus).GetFields(BindingFlags.Public | BindingFlags.Static).FirstOrDefault(p => (int)p.GetValue(null) == StatusId);
+        return name != null ? Regex.Replace(name.Name, "(?<=[a-z])(?=[A-Z])", " ") : string.Empty;
       }
     }
 
