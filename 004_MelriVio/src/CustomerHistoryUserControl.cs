@@ -71,6 +71,9 @@ namespace MelriVio
 
         private void historyDataGridView_SelectionChanged(object sender, EventArgs e)
         {
+            // The grid clears its selection while the window disposes it, after the detail grid lost its columns.
+            if (Disposing)
+                return;
             detailDataGridView.Rows.Clear();
             var header = historyDataGridView.CurrentRow == null ? null : historyDataGridView.CurrentRow.Tag as TransactionArHeader;
             if (!ShowDetail || header == null)

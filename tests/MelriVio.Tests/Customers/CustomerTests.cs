@@ -220,6 +220,27 @@ namespace MelriVio.Tests
         }
 
         [Fact]
+        public void ChargesTabListsTheAccountAndTheWindowClosesFromIt()
+        {
+            var ann = NewCustomer("Lee");
+            var charge = Charge(ann.Id, 100m, 20);
+            Add(new TransactionArDetail { TransactionArHeaderId = charge.Id, Amount = 100m, Reference = "INV-100", TransactionDate = charge.TransactionDate, TransactionTypeId = charge.TransactionTypeId });
+            Ui.Run(() =>
+            {
+                var main = Main(r => r.CustomersTab, "customerListUserControl1", ann.Id);
+                Click(main, r => r.OpenCustomerButton);
+                var form = Window<CustomerForm>();
+                var control = (CustomerUserControl)form.DataItemControl;
+                TestApp.Field<TabControl>(control, "tabControl1").SelectedTab = TestApp.Field<TabPage>(control, "chargesTabPage");
+                var history = TestApp.Field<CustomerHistoryUserControl>(control, "customerHistoryUserControl1");
+                Assert.Equal(new object[] { "INV-100", "100.00" }, new[] { TestApp.Field<DataGridView>(history, "historyDataGridView").Rows[0].Cells[3].Value,
+                    TestApp.Field<DataGridView>(history, "detailDataGridView").Rows[0].Cells[3].Value });
+                form.Close();
+                main.Close();
+            });
+        }
+
+        [Fact]
         public void DeleteRemovesOnlyCustomersNothingRefersTo()
         {
             var free = NewCustomer("Free");
