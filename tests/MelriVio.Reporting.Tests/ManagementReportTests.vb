@@ -57,13 +57,16 @@ Public Class ManagementReportTests
 
     <Fact> Public Sub UnresolvedListsOpenAttentionItemsSinceTheStartDate()
         Dim c = Customer("Attention")
-        Dim o = Order(c, ServiceItem(c), "DocumentNumber", "WO-1", "DocumentTypeId", 1, "StatusId", 1)
+        Dim item = ServiceItem(c)
+        Dim o = Order(c, item, "DocumentNumber", "WO-1", "DocumentTypeId", 1, "StatusId", 1)
         Ins("OrderDetailNeedAttention", "OrderHeaderId", o, "Description", "Brake light", "Comment", "rear")
         Ins("OrderDetailNeedAttention", "OrderHeaderId", o, "Description", "Wipers", "Resolved", True)
+        ' A second order of the same vehicle has its own order detail row, whose Id is not the vehicle's.
+        Ins("OrderDetailNeedAttention", "OrderHeaderId", Order(c, item, "DocumentNumber", "WO-2", "DocumentTypeId", 1, "StatusId", 1), "Description", "Horn")
         Dim r = New UnresolvedAttentionItems()
         Pick(r.ParameterControl, "StartDateTimePicker", Date.Today.AddDays(-2))
-        Dim row = Rows(Run(r).Data).Single()
-        Assert.Equal({"Brake light", "WO-1", "Attention"}, {row("Description"), row("DocumentNumber"), row("LastName")})
+        Assert.Equal({"Brake light WO-1 Attention", "Horn WO-2 Attention"},
+                     Rows(Run(r).Data).Select(Function(x) String.Join(" ", x("Description"), x("DocumentNumber"), x("LastName"))).OrderBy(Function(x) x))
     End Sub
 
     <Fact> Public Sub VoidListsVoidedOrdersInTheRange()

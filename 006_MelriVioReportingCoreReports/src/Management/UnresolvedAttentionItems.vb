@@ -65,7 +65,8 @@ Public Class UnresolvedAttentionItems
         sql += "FROM         OrderDetailNeedAttention LEFT OUTER JOIN" & vbCrLf
         sql += "Customers INNER JOIN" & vbCrLf
         sql += "ServiceItems ON Customers.Id = ServiceItems.CustomerId INNER JOIN" & vbCrLf
-        sql += "OrderHeader ON ServiceItems.Id = OrderHeader.OrderDetailServiceItemId ON " & vbCrLf
+        sql += "OrderDetailServiceItems ON ServiceItems.Id = OrderDetailServiceItems.ServiceItemId INNER JOIN" & vbCrLf
+        sql += "OrderHeader ON OrderDetailServiceItems.Id = OrderHeader.OrderDetailServiceItemId ON " & vbCrLf
         sql += "OrderDetailNeedAttention.OrderHeaderId = OrderHeader.Id" & vbCrLf
 
         sql += "WHERE (OrderHeader.SiteID = " & Me.SiteId & ") " & vbCrLf
