@@ -892,6 +892,9 @@ namespace MelriVio
             orderDetailOtherItemUserControl1.Save();
             this.attachmentListUserControl1.ParentId = OrderHeader.Id;
             this.attachmentListUserControl1.Save();
+            // A new document has its Id only now, so its payments and related documents are listed again.
+            checkoutHistoryUserControl1.Id = OrderHeader.Id;
+            documentHistoryUserControl1.DocumentId = OrderHeader.Id;
             base.OnAfterSaveChanges();
 
             // A second pass writes anything the child saves left pending.
@@ -958,14 +961,6 @@ namespace MelriVio
                 arPanel.Visible = OrderHeader.DocumentType == OrderDocumentType.Invoice &&
                     (OrderHeader.Status == OrderStatus.ChargedToAccount ||
                     OrderHeader.Status == OrderStatus.FullCheckout);
-
-                // The header raises no change events, so the fields show its values again; the
-                // one the user is typing in keeps its text.
-                foreach (Binding binding in orderHeaderBindingSource.CurrencyManager.Bindings)
-                {
-                    if (!binding.Control.ContainsFocus)
-                        binding.ReadValue();
-                }
 
             }
             // The service tab is dropped when the site defines no labour items.

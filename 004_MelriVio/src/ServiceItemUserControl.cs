@@ -136,6 +136,8 @@ namespace MelriVio
             // The picker has its own context, so the customer is fetched again through this one.
             ServiceItem.Customer = DataContext.Customers.Where(p => p.Id == customer.Id).FirstOrDefault();
             bindingSource.ResetBindings(false);
+            // Mono's nested Customer.FullName binding does not follow a new customer, so the name is set here.
+            customerTextBox.Text = customer.FullName;
         }
 
         private void customerTextBox_LinkClick(object sender, EventArgs e)

@@ -343,6 +343,8 @@ namespace MelriVio
         protected override void OnAfterSaveChanges()
         {
             this.stockItemAdditionalFeesUserControl1.Save();
+            // Mono's bindings do not follow the item's PropertyChanged, so a new item's Id is read back here.
+            this.idTextBox.DataBindings["Text"].ReadValue();
 
             base.OnAfterSaveChanges();
         }

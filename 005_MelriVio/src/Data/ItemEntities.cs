@@ -68,7 +68,7 @@ namespace MelriVio.Data
     public StockItem() { _OrderDetailStockItems = new EntitySet<OrderDetailStockItem>(c => c.StockItem = this, c => c.StockItem = null); _StockItemAdditionalFees = new EntitySet<StockItemAdditionalFee>(c => c.StockItem = this, c => c.StockItem = null); }
     public event PropertyChangedEventHandler PropertyChanged;
     void Set<T>(ref T field, T value, [CallerMemberName] string name = null) { if (Equals(field, value)) return; field = value; PropertyChanged?.Invoke(this, new PropertyChangedEventArgs(name)); }
-    [Column(IsPrimaryKey = true, IsDbGenerated = true, DbType = "Int NOT NULL IDENTITY")] public int Id { get; set; }
+    int _id; [Column(IsPrimaryKey = true, IsDbGenerated = true, DbType = "Int NOT NULL IDENTITY")] public int Id { get { return _id; } set { Set(ref _id, value); } }
     int _siteId; [Column(DbType = "Int NOT NULL")] public int SiteId { get { return _siteId; } set { Set(ref _siteId, value); } }
     int? _primarySupplierId; [Column(DbType = "Int")] public int? PrimarySupplierId { get { return _primarySupplierId; } set { Set(ref _primarySupplierId, value); } }
     int? _secondarySupplierId; [Column(DbType = "Int")] public int? SecondarySupplierId { get { return _secondarySupplierId; } set { Set(ref _secondarySupplierId, value); } }

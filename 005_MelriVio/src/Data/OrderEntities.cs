@@ -8,43 +8,49 @@ using System.Runtime.CompilerServices;
 namespace MelriVio.Data
 {
   [Table(Name = "OrderHeader")]
-  public partial class OrderHeader : IEntity
+  public partial class OrderHeader : IEntity, INotifyPropertyChanged, IEditableObject
   {
     public OrderHeader() { _OrderCheckoutDetails = new EntitySet<OrderCheckoutDetail>(c => c.OrderHeader = this, c => c.OrderHeader = null); _TransactionArHeaders = new EntitySet<TransactionArHeader>(c => c.OrderHeader = this, c => c.OrderHeader = null); }
-    [Column(IsPrimaryKey = true, IsDbGenerated = true, DbType = "Int NOT NULL IDENTITY")] public int Id { get; set; }
-    [Column(DbType = "Int")] public int? InteractionId { get; set; }
-    [Column(DbType = "NVarChar(50)")] public string DocumentNumber { get; set; }
-    [Column(DbType = "DateTime")] public DateTime? DocumentDate { get; set; }
-    [Column(DbType = "NVarChar(255)")] public string CustomerName { get; set; }
-    [Column(DbType = "Int NOT NULL")] public int StatusId { get; set; }
-    [Column(DbType = "Int NOT NULL")] public int DocumentTypeId { get; set; }
-    [Column(DbType = "NVarChar(50)")] public string PurchaseOrderNumber { get; set; }
-    [Column(DbType = "NVarChar(50)")] public string ServiceItemPlate { get; set; }
-    [Column(DbType = "NVarChar(255)")] public string VoidReason { get; set; }
-    [Column(DbType = "NVarChar(MAX)", UpdateCheck = UpdateCheck.Never)] public string Notes { get; set; }
-    [Column(DbType = "Bit NOT NULL")] public bool OverrideShopSupplies { get; set; }
-    [Column(DbType = "Bit NOT NULL")] public bool PrintNotes { get; set; }
-    [Column(DbType = "NVarChar(50)")] public string MelriVio { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal Tax1 { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal Tax2 { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal TotalDiscount { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal Total { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal TotalOther { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal TotalService { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal TotalShopSupplies { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal TotalStock { get; set; }
-    [Column(DbType = "Money NOT NULL")] public decimal SubTotal { get; set; }
-    [Column(DbType = "Int")] public int? DocumentLinkId { get; set; }
-    [Column(DbType = "Int NOT NULL")] public int SiteId { get; set; }
-    [Column(DbType = "Int NOT NULL")] public int OrderDetailCustomerId { get; set; }
-    [Column(DbType = "Int")] public int? OrderDetailServiceItemId { get; set; }
-    [Column(DbType = "Int")] public int? ResourceScheduleId { get; set; }
-    [Column(DbType = "Int")] public int? TechnicianId { get; set; }
-    [Column(DbType = "NVarChar(100)")] public string CustomField1 { get; set; }
-    [Column(DbType = "NVarChar(100)")] public string CustomField2 { get; set; }
-    [Column(DbType = "NVarChar(100)")] public string CustomField3 { get; set; }
-    [Column(DbType = "NVarChar(100)")] public string CustomField4 { get; set; }
-    [Column(DbType = "NVarChar(100)")] public string CustomField5 { get; set; }
+    public event PropertyChangedEventHandler PropertyChanged;
+    void Set<T>(ref T field, T value, [CallerMemberName] string name = null) { if (Equals(field, value)) return; field = value; PropertyChanged?.Invoke(this, new PropertyChangedEventArgs(name)); }
+    // Mono's CurrencyManager hands an item's PropertyChanged on to its bindings and CurrentItemChanged only while the item is an IEditableObject being edited; no edit is undone here.
+    void IEditableObject.BeginEdit() { }
+    void IEditableObject.EndEdit() { }
+    void IEditableObject.CancelEdit() { }
+    int _id; [Column(IsPrimaryKey = true, IsDbGenerated = true, DbType = "Int NOT NULL IDENTITY")] public int Id { get { return _id; } set { Set(ref _id, value); } }
+    int? _interactionId; [Column(DbType = "Int")] public int? InteractionId { get { return _interactionId; } set { Set(ref _interactionId, value); } }
+    string _documentNumber; [Column(DbType = "NVarChar(50)")] public string DocumentNumber { get { return _documentNumber; } set { Set(ref _documentNumber, value); } }
+    DateTime? _documentDate; [Column(DbType = "DateTime")] public DateTime? DocumentDate { get { return _documentDate; } set { Set(ref _documentDate, value); } }
+    string _customerName; [Column(DbType = "NVarChar(255)")] public string CustomerName { get { return _customerName; } set { Set(ref _customerName, value); } }
+    int _statusId; [Column(DbType = "Int NOT NULL")] public int StatusId { get { return _statusId; } set { Set(ref _statusId, value); } }
+    int _documentTypeId; [Column(DbType = "Int NOT NULL")] public int DocumentTypeId { get { return _documentTypeId; } set { Set(ref _documentTypeId, value); } }
+    string _purchaseOrderNumber; [Column(DbType = "NVarChar(50)")] public string PurchaseOrderNumber { get { return _purchaseOrderNumber; } set { Set(ref _purchaseOrderNumber, value); } }
+    string _serviceItemPlate; [Column(DbType = "NVarChar(50)")] public string ServiceItemPlate { get { return _serviceItemPlate; } set { Set(ref _serviceItemPlate, value); } }
+    string _voidReason; [Column(DbType = "NVarChar(255)")] public string VoidReason { get { return _voidReason; } set { Set(ref _voidReason, value); } }
+    string _notes; [Column(DbType = "NVarChar(MAX)", UpdateCheck = UpdateCheck.Never)] public string Notes { get { return _notes; } set { Set(ref _notes, value); } }
+    bool _overrideShopSupplies; [Column(DbType = "Bit NOT NULL")] public bool OverrideShopSupplies { get { return _overrideShopSupplies; } set { Set(ref _overrideShopSupplies, value); } }
+    bool _printNotes; [Column(DbType = "Bit NOT NULL")] public bool PrintNotes { get { return _printNotes; } set { Set(ref _printNotes, value); } }
+    string _melriVio; [Column(DbType = "NVarChar(50)")] public string MelriVio { get { return _melriVio; } set { Set(ref _melriVio, value); } }
+    decimal _tax1; [Column(DbType = "Money NOT NULL")] public decimal Tax1 { get { return _tax1; } set { Set(ref _tax1, value); } }
+    decimal _tax2; [Column(DbType = "Money NOT NULL")] public decimal Tax2 { get { return _tax2; } set { Set(ref _tax2, value); } }
+    decimal _totalDiscount; [Column(DbType = "Money NOT NULL")] public decimal TotalDiscount { get { return _totalDiscount; } set { Set(ref _totalDiscount, value); } }
+    decimal _total; [Column(DbType = "Money NOT NULL")] public decimal Total { get { return _total; } set { Set(ref _total, value); } }
+    decimal _totalOther; [Column(DbType = "Money NOT NULL")] public decimal TotalOther { get { return _totalOther; } set { Set(ref _totalOther, value); } }
+    decimal _totalService; [Column(DbType = "Money NOT NULL")] public decimal TotalService { get { return _totalService; } set { Set(ref _totalService, value); } }
+    decimal _totalShopSupplies; [Column(DbType = "Money NOT NULL")] public decimal TotalShopSupplies { get { return _totalShopSupplies; } set { Set(ref _totalShopSupplies, value); } }
+    decimal _totalStock; [Column(DbType = "Money NOT NULL")] public decimal TotalStock { get { return _totalStock; } set { Set(ref _totalStock, value); } }
+    decimal _subTotal; [Column(DbType = "Money NOT NULL")] public decimal SubTotal { get { return _subTotal; } set { Set(ref _subTotal, value); } }
+    int? _documentLinkId; [Column(DbType = "Int")] public int? DocumentLinkId { get { return _documentLinkId; } set { Set(ref _documentLinkId, value); } }
+    int _siteId; [Column(DbType = "Int NOT NULL")] public int SiteId { get { return _siteId; } set { Set(ref _siteId, value); } }
+    int _orderDetailCustomerId; [Column(DbType = "Int NOT NULL")] public int OrderDetailCustomerId { get { return _orderDetailCustomerId; } set { Set(ref _orderDetailCustomerId, value); } }
+    int? _orderDetailServiceItemId; [Column(DbType = "Int")] public int? OrderDetailServiceItemId { get { return _orderDetailServiceItemId; } set { Set(ref _orderDetailServiceItemId, value); } }
+    int? _resourceScheduleId; [Column(DbType = "Int")] public int? ResourceScheduleId { get { return _resourceScheduleId; } set { Set(ref _resourceScheduleId, value); } }
+    int? _technicianId; [Column(DbType = "Int")] public int? TechnicianId { get { return _technicianId; } set { Set(ref _technicianId, value); } }
+    string _customField1; [Column(DbType = "NVarChar(100)")] public string CustomField1 { get { return _customField1; } set { Set(ref _customField1, value); } }
+    string _customField2; [Column(DbType = "NVarChar(100)")] public string CustomField2 { get { return _customField2; } set { Set(ref _customField2, value); } }
+    string _customField3; [Column(DbType = "NVarChar(100)")] public string CustomField3 { get { return _customField3; } set { Set(ref _customField3, value); } }
+    string _customField4; [Column(DbType = "NVarChar(100)")] public string CustomField4 { get { return _customField4; } set { Set(ref _customField4, value); } }
+    string _customField5; [Column(DbType = "NVarChar(100)")] public string CustomField5 { get { return _customField5; } set { Set(ref _customField5, value); } }
     EntityRef<Site> _Site;
     [Association(Name = "Site_OrderHeader", Storage = "_Site", ThisKey = "SiteId", OtherKey = "Id", IsForeignKey = true)]
     public Site Site { get { return _Site.Entity; } set { if (Link.Set(ref _Site, value, null)) { if (value != null) { SiteId = value.Id; } else SiteId = 0; } } }
@@ -114,7 +120,7 @@ namespace MelriVio.Data
   {
     [Column(IsPrimaryKey = true, IsDbGenerated = true, DbType = "Int NOT NULL IDENTITY")] public int Id { get; set; }
     [Column(DbType = "Int NOT NULL")] public int OrderHeaderId { get; set; }
-    [Column(DbType = "Int")] public int? LabourItemId { get; set; }
+    [Column(DbType = "Int")] public int LabourItemId { get; set; }
     [Column(DbType = "Int")] public int? LabourSubItemId { get; set; }
     [Column(DbType = "Int NOT NULL")] public int SalesCategoryId { get; set; }
     [Column(DbType = "Int")] public int? TechnicianId { get; set; }
@@ -131,7 +137,7 @@ namespace MelriVio.Data
     [Column(DbType = "Int NOT NULL")] public int SortOrder { get; set; }
     EntityRef<LabourItem> _LabourItem;
     [Association(Name = "LabourItem_OrderDetailServiceLabour", Storage = "_LabourItem", ThisKey = "LabourItemId", OtherKey = "Id", IsForeignKey = true)]
-    public LabourItem LabourItem { get { return _LabourItem.Entity; } set { if (Link.Set(ref _LabourItem, value, p => p.OrderDetailServiceLabours.Remove(this))) { if (value != null) { value.OrderDetailServiceLabours.Add(this); LabourItemId = value.Id; } else LabourItemId = null; } } }
+    public LabourItem LabourItem { get { return _LabourItem.Entity; } set { if (Link.Set(ref _LabourItem, value, p => p.OrderDetailServiceLabours.Remove(this))) { if (value != null) { value.OrderDetailServiceLabours.Add(this); LabourItemId = value.Id; } else LabourItemId = 0; } } }
     EntityRef<LabourSubItem> _LabourSubItem;
     [Association(Name = "LabourSubItem_OrderDetailServiceLabour", Storage = "_LabourSubItem", ThisKey = "LabourSubItemId", OtherKey = "Id", IsForeignKey = true)]
     public LabourSubItem LabourSubItem { get { return _LabourSubItem.Entity; } set { if (Link.Set(ref _LabourSubItem, value, p => p.OrderDetailServiceLabours.Remove(this))) { if (value != null) { value.OrderDetailServiceLabours.Add(this); LabourSubItemId = value.Id; } else LabourSubItemId = null; } } }

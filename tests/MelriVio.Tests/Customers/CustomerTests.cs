@@ -487,6 +487,7 @@ namespace MelriVio.Tests
                 Assert.Equal("A customer must be selected.", Dialogs.Messages.Last());
                 Dialogs.Handle<CustomerPickerForm>(f => TestApp.Field<Button>(f, "okButton").PerformClick());
                 TestApp.Field<Button>(form.DataItemControl, "findCustomerButton").PerformClick();
+                Assert.Equal(ann.FullName, TestApp.Field<TextBox>(form.DataItemControl, "customerTextBox").Text);
                 Click(form, r => r.SaveQuickAccessButton);
                 id = form.Id;
                 Assert.True(id > 0);

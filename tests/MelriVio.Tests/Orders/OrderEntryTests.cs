@@ -407,6 +407,31 @@ namespace MelriVio.Tests
             }
         }
 
+        [Fact]
+        public void ALabourLineWithoutALabourCodeIsRefusedForItsCode()
+        {
+            TestApp.BehindGate();
+            var id = Seed((dc, site) =>
+            {
+                var order = NewDocument(site, NewCustomer(site), OrderDocumentType.Order, OrderStatus.Open, "O-1");
+                dc.OrderHeaders.InsertOnSubmit(order);
+                return order;
+            }).Id;
+            Ui.Run(() =>
+            {
+                var form = Open(id);
+                Call(Order(form), "serviceToolStripMenuItem_Click", form, EventArgs.Empty);
+                var grid = TestApp.Field<DataGridView>(Part<OrderDetailServiceLabourUserControl>(form, "orderDetailServiceLabourUserControl1"), "dataGridView");
+                Type(grid, "descriptionDataGridViewTextBoxColumn", -1, "Road test");
+                Click(form, Bar(form).SaveQuickAccessButton);
+                Assert.Equal(new[] { Resources.ServiceLabourCodesAreBlank }, Dialogs.Messages);
+                Dialogs.Answer(DialogResult.No);
+                form.Close();
+            });
+            using (var dc = TestApp.Db())
+                Assert.Empty(dc.OrderDetailServiceLabours.Where(p => p.OrderHeaderId == id));
+        }
+
         /// <summary>
         /// Lines: labour 2 x 62.50 less 20 % = 100.00 (tax 1 and 2), stock 50.00 (tax 1), other 20.10 (tax 1, no shop supplies);
         /// taxes 5 % and 7 %, shop supplies taxed with tax 1 only. Line tax 1 is 5.00 + 2.50 + 1.01 (1.005 rounded away from zero).
@@ -463,6 +488,37 @@ namespace MelriVio.Tests
                 Assert.Equal(expected, new[] { o.TotalService + o.TotalStock + o.TotalOther, o.TotalDiscount, o.TotalShopSupplies, o.SubTotal, o.Tax1, o.Tax2, o.Total });
             }
         }
+        [Fact]
+        public void OverriddenShopSuppliesAreTypedInAndTheTotalsFollowBeforeSave()
+        {
+            TestApp.BehindGate();
+            var id = Seed((dc, site) =>
+            {
+                site.Setting.ShopSuppliesCalculationMethod = ShopSupplyCalculation.Absolute;
+                site.Setting.ShopSuppliesRate = 7.5;
+                var order = NewDocument(site, NewCustomer(site), OrderDocumentType.Order, OrderStatus.Open, "O-1");
+                dc.OrderHeaders.InsertOnSubmit(order);
+                dc.SubmitChanges();
+                dc.OrderDetailServiceLabours.InsertOnSubmit(new OrderDetailServiceLabour { OrderHeaderId = order.Id, LabourItem = site.LabourItems.Single(), SalesCategory = site.Setting.LabourSalesCategory,
+                    Description = "Brakes", Units = 1, Price = 100m, LineTotal = 100m, ShopSupplies = true });
+                return order;
+            }).Id;
+            Ui.Run(() =>
+            {
+                var form = Open(id);
+                var box = TestApp.Field<TextBox>(form.DataItemControl, "totalShopSuppliesTextBox");
+                Assert.True(box.ReadOnly);
+                TestApp.Field<CheckBox>(form.DataItemControl, "overrideShopSuppliesCheckBox").Checked = true;
+                Assert.False(box.ReadOnly);
+                box.Text = "20";
+                Assert.Equal(new[] { 120m, 1m, 121m }, new[] { Shown(form, "subTotalTextBox"), Shown(form, "tax1TextBox"), Shown(form, "totalOrderTextBox") });
+                Click(form, Bar(form).SaveQuickAccessButton);
+                form.Close();
+            });
+            using (var dc = TestApp.Db())
+                Assert.Equal(new[] { 20m, 121m }, dc.OrderHeaders.Where(p => p.Id == id).Select(p => new[] { p.TotalShopSupplies, p.Total }).Single());
+        }
+
         [Fact]
         public void OtherItemLineIsAddedFromTheMenuWithQuantityDiscountAndTechnician()
         {

@@ -127,6 +127,8 @@ namespace MelriVio.Tests
                 Assert.Equal(new object[] { 105m, 0m, 105m, "Partial Checkout", true },
                     new object[] { Shown(invoice, "totalOrderTextBox"), Shown(invoice, "textBox1"), Shown(invoice, "textBox2"),
                         TestApp.Field<TextBox>(invoice.DataItemControl, "statusDescriptionTextBox").Text, Bar(invoice).CheckoutOrderButton.Enabled });
+                Assert.Equal(new[] { "Order-1", "INV0001" }, TestApp.Field<ListView>(TestApp.Field<DocumentHistoryUserControl>(invoice.DataItemControl, "documentHistoryUserControl1"), "listView")
+                    .Items.Cast<ListViewItem>().Select(p => p.Text));
                 invoice.Close();
             });
             using (var dc = TestApp.Db())

@@ -32,6 +32,13 @@ namespace MelriVio.Tests
             return entity;
         }
 
+        /// <summary>The site's labour code, which every stored labour line names.</summary>
+        int LabourCode()
+        {
+            using (var dc = TestApp.Db())
+                return dc.LabourItems.First(p => p.SiteId == siteId).Id;
+        }
+
         Customer NewCustomer(string last, Action<Customer> set = null)
         {
             var c = new Customer { SiteId = siteId, FirstName = "Ann", LastName = last };
@@ -347,7 +354,7 @@ namespace MelriVio.Tests
             foreach (var job in new[] { Tuple.Create(3.0, OrderStatus.Invoiced), Tuple.Create(9.0, OrderStatus.Open) })
             {
                 var o = NewOrder(c, NewItem(c), x => { x.StatusId = (int)job.Item2; x.DocumentDate = new DateTime(2026, 3, 5); });
-                Add(new OrderDetailServiceLabour { OrderHeaderId = o.Id, SalesCategoryId = labour.Id, TechnicianId = tech.Id, Units = job.Item1 });
+                Add(new OrderDetailServiceLabour { OrderHeaderId = o.Id, LabourItemId = LabourCode(), SalesCategoryId = labour.Id, TechnicianId = tech.Id, Units = job.Item1 });
             }
             var row = Rows(FromRibbon("Technicians", r => r.TechnicianEfficiencyReportButton, p =>
             {
@@ -426,7 +433,7 @@ namespace MelriVio.Tests
             var cat = NewCategory("Parts");
             var o = NewOrder(c, item, x => x.DocumentNumber = "INV-3");
             Add(new OrderDetailStockItem { OrderHeaderId = o.Id, SalesCategoryId = cat.Id, Description = "Oil filter", Units = 1, LineTotal = 12m });
-            Add(new OrderDetailServiceLabour { OrderHeaderId = o.Id, SalesCategoryId = cat.Id, Description = "Oil change", Units = 0.5, LineTotal = 40m });
+            Add(new OrderDetailServiceLabour { OrderHeaderId = o.Id, LabourItemId = LabourCode(), SalesCategoryId = cat.Id, Description = "Oil change", Units = 0.5, LineTotal = 40m });
             NewOrder(c, NewItem(c), x => x.DocumentNumber = "ELSE");
             var shown = FromWindow(() => new ServiceItemForm(), item.Id, r => r.ServiceHistoryReportButton);
             Assert.Equal(new object[] { "XYZ9" }, Col(shown, "PlateNumber"));

@@ -223,6 +223,7 @@ namespace MelriVio.Tests
                 id = control.Id;
                 Assert.True(id > 0);
                 Assert.Equal("Stock Item - Winter tyre", form.Text);
+                Assert.Equal(id.ToString(), box("idTextBox").Text);
 
                 Assert.True(TestApp.Field<Control>(control, "stockItemAdditionalFeesUserControl1").Visible);
                 TestApp.Field<CheckedListBox>(TestApp.Field<Control>(control, "stockItemAdditionalFeesUserControl1"), "feesCheckedListBox").SetItemChecked(0, true);
