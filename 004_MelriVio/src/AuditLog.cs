@@ -74,7 +74,15 @@ namespace MelriVio
             }
 
             DataContext.AuditLogs.InsertOnSubmit(log);
-            DataContext.SubmitChanges();
+            try
+            {
+                DataContext.SubmitChanges();
+            }
+            catch
+            {
+                ClearWriteQueue();
+                throw;
+            }
             OnLogged();
         }
 
@@ -110,8 +118,16 @@ namespace MelriVio
         public static void FlushWriteQueue()
         {
             // Listeners are notified only after SubmitChanges returns; an exception skips the
-            // event.
-            DataContext.SubmitChanges();
+            // event, and a failed submit drops the queue as Write does.
+            try
+            {
+                DataContext.SubmitChanges();
+            }
+            catch
+            {
+                ClearWriteQueue();
+                throw;
+            }
             OnLogged();
         }
 
