@@ -104,7 +104,10 @@ namespace MelriVio
                     {
                         using (MemoryStream stream = new MemoryStream(Customer.PictureBytes))
                         {
-                            pictureBox1.Image = Image.FromStream(stream);
+                            using (Image storedImage = Image.FromStream(stream))
+                            {
+                                pictureBox1.Image = new Bitmap(storedImage);
+                            }
                         }
                     }
                 }
