@@ -51,6 +51,8 @@ namespace MelriVio
 
         private List<GlobalSearchResult> cache;
 
+        private readonly object cacheLock = new object();
+
         #endregion
         
         #region Operation
@@ -366,8 +368,9 @@ namespace MelriVio
         public void Search(string value)
         {
             if (string.IsNullOrWhiteSpace(value)) { return; }
+            bool unchanged = this.criteriaTextBox.Text == value;
             this.criteriaTextBox.Text = value;
-            search();
+            if (unchanged || value.Length <= 2) { search(); }
         }
 
         /// <summary>
@@ -384,7 +387,7 @@ namespace MelriVio
             }
 
             this.cache = null;
-            if (clear) { this.listView.VirtualListSize = 0; }
+            this.listView.VirtualListSize = 0;
             base.RefreshCache(clear);
         }
 
@@ -583,9 +586,12 @@ namespace MelriVio
         /// </summary>
         private void add(GlobalSearchResult value)
         {
-            if(this.Cache.Where(p=>p.Id == value.Id && p.EntityType.Equals(value.EntityType)).Count() == 0)
+            lock (this.cacheLock)
             {
-                this.Cache.Add(value);
+                if(this.Cache.Where(p=>p.Id == value.Id && p.EntityType.Equals(value.EntityType)).Count() == 0)
+                {
+                    this.Cache.Add(value);
+                }
             }
         }
 
@@ -602,10 +608,12 @@ namespace MelriVio
 
             // False means this load has ended, by exhaustion or by cancellation; true hands over
             // to the base. A pending resubmit takes priority over selecting a single result.
-            if ((bool)e.Result == false)
+            if (e.Error != null || (bool)e.Result == false)
             {
                 this.toolStripProgressBar1.Visible = false;
                 this.updateCount();
+                // A failed search is handed to the base, which rethrows its error.
+                if (e.Error != null) { base.OnRunWorkerCompleted(e); }
                 if (this.resubmitFlag)
                 {
                     this.resubmitFlag = false;
@@ -650,19 +658,22 @@ namespace MelriVio
 
             // Sorting replaces the cache with a new list. Rows loaded afterwards are appended at
             // the end, unsorted.
-            if (sortColumnIndex == idColumnHeader.Index)
+            lock (this.cacheLock)
             {
-                this.cache = sortOrder == SortOrder.Ascending ? this.Cache.OrderBy(p => p.Id).ToList() : this.Cache.OrderByDescending(p => p.Id).ToList();
-            }
+                if (sortColumnIndex == idColumnHeader.Index)
+                {
+                    this.cache = sortOrder == SortOrder.Ascending ? this.Cache.OrderBy(p => p.Id).ToList() : this.Cache.OrderByDescending(p => p.Id).ToList();
+                }
 
-            if (sortColumnIndex == displayNameColumnHeader.Index)
-            {
-                this.cache = sortOrder == SortOrder.Ascending ? this.Cache.OrderBy(p => p.DisplayName).ToList() : this.Cache.OrderByDescending(p => p.DisplayName).ToList();
-            }
+                if (sortColumnIndex == displayNameColumnHeader.Index)
+                {
+                    this.cache = sortOrder == SortOrder.Ascending ? this.Cache.OrderBy(p => p.DisplayName).ToList() : this.Cache.OrderByDescending(p => p.DisplayName).ToList();
+                }
 
-            if (sortColumnIndex == typeColumnHeader.Index)
-            {
-                this.cache = sortOrder == SortOrder.Ascending ? this.Cache.OrderBy(p => p.EntityType.Name).ToList() : this.Cache.OrderByDescending(p => p.EntityType.Name).ToList();
+                if (sortColumnIndex == typeColumnHeader.Index)
+                {
+                    this.cache = sortOrder == SortOrder.Ascending ? this.Cache.OrderBy(p => p.EntityType.Name).ToList() : this.Cache.OrderByDescending(p => p.EntityType.Name).ToList();
+                }
             }
 
             this.listView.Refresh();
