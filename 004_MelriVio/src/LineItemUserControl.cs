@@ -86,8 +86,8 @@ namespace MelriVio
 
         /// <summary>
         /// Resets both totals to zero first, so an empty list or no tax profile leaves them at 0.
-        /// Each line's tax 2 is worked out before its flags are checked, so with Tax2OnTax1 it is
-        /// charged on the line plus its tax 1 even when the line is not subject to tax 1.
+        /// Each line's tax 2 is worked out before its flags are checked; with Tax2OnTax1 it is
+        /// charged on the line plus its tax 1 only when the line is subject to tax 1.
         /// </summary>
         public void CalculateTax()
         {
@@ -110,7 +110,7 @@ namespace MelriVio
                 var tax2Percent = 0M;
                 // Tax1Percent is used as a fraction: a line of 100.00 at 0.07 gives 7.00.
                 var engineTax1 = lineTotal*ActiveTaxProfile.Tax1Percent;
-                var subTotalAndTax1 = lineTotal + engineTax1;
+                var subTotalAndTax1 = lineTotal + (lineItem.Tax1 ? engineTax1 : 0);
 
                 if (ActiveTaxProfile.Tax2OnTax1)
                 {

@@ -445,8 +445,9 @@ namespace MelriVio.Tests
         [InlineData(ShopSupplyCalculation.Percentage, 10, 0, 0, false, false, false, 0, 8.51, 7.00, 185.61)]
         [InlineData(ShopSupplyCalculation.None, 0, 0, 0, true, true, false, 0, 8.51, 7.35, 185.96)]
         [InlineData(ShopSupplyCalculation.Absolute, 7.5, 0, 0, true, false, true, 7.50, 0, 7.00, 184.60)]
+        [InlineData(ShopSupplyCalculation.None, 0, 0, 0, true, true, false, 0, 3.51, 7.00, 180.61, false)]
         public void TotalsFollowShopSuppliesTaxesAndExemptions(ShopSupplyCalculation method, double rate, double min, double max, bool flagged,
-            bool tax2OnTax1, bool tax1Exempt, double shopSupplies, double tax1, double tax2, double total)
+            bool tax2OnTax1, bool tax1Exempt, double shopSupplies, double tax1, double tax2, double total, bool labourTax1 = true)
         {
             TestApp.BehindGate();
             var id = Seed((dc, site) =>
@@ -465,7 +466,7 @@ namespace MelriVio.Tests
                 var other = new OtherItem { SiteId = site.Id, Name = "Disposal", SalesCategoryId = setting.FeeSalesCategory.Id };
                 dc.SubmitChanges();
                 dc.OrderDetailServiceLabours.InsertOnSubmit(new OrderDetailServiceLabour { OrderHeaderId = order.Id, LabourItem = site.LabourItems.Single(), SalesCategory = setting.LabourSalesCategory,
-                    Description = "Brakes", Units = 2, Price = 62.5m, DiscountPercent = 0.2, LineTotal = 100m, Tax1 = true, Tax2 = true, ShopSupplies = flagged });
+                    Description = "Brakes", Units = 2, Price = 62.5m, DiscountPercent = 0.2, LineTotal = 100m, Tax1 = labourTax1, Tax2 = true, ShopSupplies = flagged });
                 dc.GetTable<OrderDetailStockItem>().InsertOnSubmit(new OrderDetailStockItem { OrderHeaderId = order.Id, StockItem = stock, SalesCategoryId = setting.PartSalesCategory.Id,
                     Description = "Pads", Units = 1, Price = 50m, LineTotal = 50m, Tax1 = true, ShopSupplies = flagged });
                 dc.GetTable<OrderDetailOtherItem>().InsertOnSubmit(new OrderDetailOtherItem { OrderHeaderId = order.Id, OtherItem = other, SalesCategoryId = setting.FeeSalesCategory.Id,
