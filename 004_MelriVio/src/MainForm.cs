@@ -2203,6 +2203,11 @@ namespace MelriVio
                 while (orderListUserControl1.IsBusy)
                     Application.DoEvents();
                 
+                if (customerListUserControl1.IsBusy)
+                    statusMessageForm.Status = string.Format("Waiting for {0}...", Properties.Resources.CustomersTabText);
+                while (customerListUserControl1.IsBusy)
+                    Application.DoEvents();
+                
                 if (appointmentsUserControl1.IsBusy)
                     statusMessageForm.Status = string.Format("Waiting for {0}...", Properties.Resources.AppointmentsTabText);
                 while (appointmentsUserControl1.IsBusy)
