@@ -1,6 +1,7 @@
 using System;
 using System.Windows.Forms;
 using System.ComponentModel;
+using System.Globalization;
 
 namespace MelriVio
 {
@@ -60,9 +61,14 @@ namespace MelriVio
             get
             {
                 decimal actual;
+                string text = Text;
+                string percentSymbol = NumberFormatInfo.CurrentInfo.PercentSymbol;
+                bool isPercent = text.Contains(percentSymbol);
+                if (isPercent)
+                    text = text.Replace(percentSymbol, "");
                 // An empty or unparsable Text reads as zero, so the two cannot be told apart.
-                if (decimal.TryParse(Text, out actual))
-                    return actual;
+                if (decimal.TryParse(text, NumberStyles.Any, CultureInfo.CurrentCulture, out actual))
+                    return isPercent ? actual / 100 : actual;
                 else
                     return 0;
             }
