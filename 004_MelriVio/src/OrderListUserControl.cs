@@ -12,6 +12,7 @@ using System.ServiceModel;
 using Microsoft.Win32;
 using MelriVio.Reporting;
 using System.Drawing.Imaging;
+using System.Runtime.InteropServices;
 
 
 namespace MelriVio
@@ -97,7 +98,7 @@ namespace MelriVio
         
         /// <summary>
         /// Virtual mode: the ListView asks for each visible row by index. An index beyond the cache
-        /// is skipped because the list size can be ahead of the cache while a reload has cleared
+        /// gets an empty row because the list size can be ahead of the cache while a reload has cleared
         /// it.
         /// </summary>
         private void listView_RetrieveVirtualItem(object sender,
@@ -108,6 +109,7 @@ namespace MelriVio
             }
 
             if (e.ItemIndex > Cache.Count - 1) {
+                e.Item = new ListViewItem(new string[listView.Columns.Count]);
                 return;
             }
 
@@ -365,7 +367,7 @@ namespace MelriVio
 	        // Id < 437.
 	        lastId = list.OrderBy(p => p.Id).Take(1).FirstOrDefault().Id;
 
-	        Cache.AddRange(list);
+	        Invoke((MethodInvoker)delegate { Cache.AddRange(list); });
 
 	        e.Result = true;
 
@@ -375,9 +377,9 @@ namespace MelriVio
                 return;
             }
 
-            // TotalRows is counted once in LoadCache, so this percentage can pass 100 if rows were
-            // added after the count. For example, 128 cached of 1,000 total reports 12.
-            int progress = (int)((double)Cache.Count / TotalRows * 100f);
+            // TotalRows is counted once in LoadCache, so this percentage is capped at 100 in case
+            // rows were added after the count. For example, 128 cached of 1,000 total reports 12.
+            int progress = Math.Min(100, (int)((double)Cache.Count / TotalRows * 100f));
 
             LoadCacheBackgroundWorker.ReportProgress(progress);
 
@@ -606,21 +608,26 @@ namespace MelriVio
             f.Id = order.Id;
             f.Show();
 
-            // The handler keeps the index it was given. If the list is re-sorted or reloaded while
-            // the form is open, a save replaces whatever row is now at that index.
+            // The handler looks up the order's current position, so a re-sort or reload while the
+            // form is open does not change which row a save replaces.
             f.SaveChanges += (sender, e) => {
+                int current = Cache.IndexOf(order);
                 DataContext.Refresh(RefreshMode.OverwriteCurrentValues, order);
-                Cache[index] = DataContext.OrderHeaders.FirstOrDefault(p => p.Id == f.Id);
-                listView.RedrawItems(index, index, false);
+                if (current == -1) {
+                    return;
+                }
+                Cache[current] = DataContext.OrderHeaders.FirstOrDefault(p => p.Id == f.Id);
+                listView.RedrawItems(current, current, false);
             };
 
-            // index is never -1 here, so a delete always removes the row at the captured position.
+            // A delete removes the row where the order is at the time of the delete.
             f.Deleted += (sender, e) => {
-                if (index == -1) {
+                int current = Cache.IndexOf(order);
+                if (current == -1) {
                     return;
                 }
 
-                Cache.RemoveAt(index);
+                Cache.RemoveAt(current);
                 listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
             };
         }
@@ -642,8 +649,8 @@ namespace MelriVio
 	        f.Add();
 	        f.Show();
 
-            // index starts at -1 until the first save, so the first save appends the new document
-            // and later saves of the same form update that row in place.
+            // index is looked up on each event and is -1 until the first save, so the first save
+            // appends the new document and later saves of the same form update its row wherever it is.
             int index = -1;
 
             // The order is looked up by the form's Id after saving; if it cannot be found, the
@@ -654,6 +661,7 @@ namespace MelriVio
                     return;
                 }
 
+                index = Cache.IndexOf(order);
                 if (index == -1) {
                     Cache.Add(order);
                     OnCacheCountChanged();
@@ -669,6 +677,7 @@ namespace MelriVio
             };
 
             f.Deleted += (sender, e) => {
+                index = Cache.FindIndex(p => p != null && p.Id == f.Id);
                 if (index == -1) {
                     return;
                 }
@@ -701,6 +710,7 @@ namespace MelriVio
                     return;
                 }
 
+                index = Cache.IndexOf(order);
                 if (index == -1) {
                     Cache.Add(order);
                     OnCacheCountChanged();
@@ -716,6 +726,7 @@ namespace MelriVio
             };
 
             f.Deleted += (sender, e) => {
+                index = Cache.FindIndex(p => p != null && p.Id == f.Id);
                 if (index == -1) {
                     return;
                 }
@@ -1099,25 +1110,19 @@ namespace MelriVio
             previewCustomerCopyToolStripMenuItem.Enabled = customerCopyEnabled;
         }
 
+        [DllImport("user32.dll")]
+        private static extern int GetWindowLong(IntPtr hWnd, int nIndex);
+
         public ScrollBars VisibleScrollbars {
             get {
                 bool hasVScroll = false;
                 bool hasHScroll = false;
 
-                // Scroll bars are found by looking for child scroll bar controls among the list
-                // view's child controls.
-                foreach (Control control in listView.Controls) {
-                    if (control.GetType().Equals(typeof(VScrollBar))) {
-                        hasVScroll = true;
-                    }
-
-                    if (control.GetType().Equals(typeof(HScrollBar))) {
-                        hasHScroll = true;
-                    }
-
-                    if (hasVScroll && hasHScroll) {
-                        break;
-                    }
+                // Scroll bars are found from the window style of the list view.
+                if (listView.IsHandleCreated) {
+                    int style = GetWindowLong(listView.Handle, -16);
+                    hasVScroll = (style & 0x00200000) != 0;
+                    hasHScroll = (style & 0x00100000) != 0;
                 }
 
                 if (hasVScroll && hasHScroll) {
@@ -1148,10 +1153,8 @@ namespace MelriVio
 
         public int HorizontalScrollbarHeight {
             get {
-                foreach (Control control in listView.Controls) {
-                    if (control.GetType().Equals(typeof(HScrollBar))) {
-                        return control.Height;
-                    }
+                if (HorizontalScrollbarVisible) {
+                    return SystemInformation.HorizontalScrollBarHeight;
                 }
 
                 return 0;
