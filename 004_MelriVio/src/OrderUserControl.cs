@@ -842,7 +842,7 @@ namespace MelriVio
 
             // A service item belongs to one customer, so choosing it also switches the document to
             // that customer.
-            if (null == OrderHeader.OrderDetailCustomer.Customer || s.CustomerId != OrderHeader.OrderDetailCustomer.CustomerId)
+            if (null != s && (null == OrderHeader.OrderDetailCustomer.Customer || s.CustomerId != OrderHeader.OrderDetailCustomer.CustomerId))
             {
                 setCustomer(s.CustomerId);
                 customerLinkUserControl1.Id = s.CustomerId;
