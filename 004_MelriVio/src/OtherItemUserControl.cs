@@ -300,7 +300,7 @@ namespace MelriVio
       // through the find button, so disabling that button is what locks it.
       this.nameTextBox.ReadOnly = this.ReadOnly;
 
-      this.primarySupplierTextBox.ReadOnly = this.ReadOnly;
+      this.primarySupplierTextBox.ReadOnly = true;
       this.findPrimarySupplierButton.Enabled = !this.ReadOnly;
 
       this.salesCategoryIdComboBox.Enabled = !this.ReadOnly;
