@@ -215,6 +215,8 @@ namespace MelriVio
 			Role.PaidOutsCanCreate = item.PaidOutsCanCreate;
 			Role.PaidOutsCanDelete = item.PaidOutsCanDelete;
 			Role.PaidOutsCanEdit = item.PaidOutsCanEdit;
+
+			wirePropertyGrids(Role);
 		}
 
 		private void roleBindingSource_CurrentItemChanged(object sender, EventArgs e)
