@@ -12,6 +12,7 @@ namespace MelriVio
     public partial class SalesCategoryListUserControl : DataListUserControl
     {
         private List<SalesCategory> cache;
+        private readonly object cacheLock = new object();
 
         public SalesCategoryListUserControl()
         {
@@ -100,13 +101,15 @@ namespace MelriVio
 
         protected override void OnDoWork(DoWorkEventArgs e)
         {
-            // Paging is keyed on the Id of the last cached row, so each batch must stay ordered by
-            // ascending Id; re-sorting the cache by another column before loading finishes makes
-            // the next batch start after whatever row is now last.
+            // Paging is keyed on the highest Id cached so far, so re-sorting the cache before
+            // loading finishes does not change where the next batch starts.
             var lastId = -1;
-            if (Cache.Count > 0)
+            lock (cacheLock)
             {
-                lastId = Cache[Cache.Count - 1].Id;
+                if (Cache.Count > 0)
+                {
+                    lastId = Cache.Max(p => p.Id);
+                }
             }
             // Up to 256 rows with Id greater than lastId per call; lastId of -1 starts from the
             // beginning. Example: with 512 rows cached and the last Id 530, the next query asks
@@ -120,7 +123,10 @@ namespace MelriVio
             // loading has reached the end.
             if (items.Count > 0)
             {
-                Cache.AddRange(items);
+                lock (cacheLock)
+                {
+                    Cache.AddRange(items);
+                }
                 e.Result = true;
 
                 // Guarding on TotalRows avoids dividing by zero. Example: 256 cached of 1,000
@@ -210,6 +216,8 @@ namespace MelriVio
 
             // Only the rows already cached are sorted; rows loaded later are appended in Id order
             // after them.
+            lock (cacheLock)
+            {
             if (sortColumnIndex == idColumnHeader.Index)
             {
                 Cache = (sortOrder == SortOrder.Ascending ?
@@ -258,6 +266,7 @@ namespace MelriVio
                 Cache = (sortOrder == SortOrder.Ascending ?
                             Cache.OrderBy(p => p.Inactive).ToList() :
                             Cache.OrderByDescending(p => p.Inactive).ToList());
+            }
             }
             listView.Refresh();
         }
@@ -313,8 +322,8 @@ namespace MelriVio
 
         private void showSalesCategory(int index)
         {
-            // The index is captured when the form opens; if the cache is later re-sorted, reloaded
-            // or shortened, the handlers below act on whatever row is at that index then.
+            // The handlers below look the row up again by Id, so a cache that is later re-sorted,
+            // reloaded or shortened still has the right row updated or removed.
             var salesCategory = Cache[index];
             if (salesCategory == null) return;
             var form = new SalesCategoryForm();
@@ -326,11 +335,14 @@ namespace MelriVio
                 // so the cached row shows the saved values and not the values the data context
                 // already held.
                 DataContext.Refresh(System.Data.Linq.RefreshMode.OverwriteCurrentValues, salesCategory);
+                index = Cache.FindIndex(p => p.Id == form.Id);
+                if (index == -1) return;
                 Cache[index] = DataContext.SalesCategories.Where(p => p.Id == form.Id).FirstOrDefault();
                 listView.RedrawItems(index, index, false);
             };
             form.Deleted += (sender, e) =>
             {
+                index = Cache.FindIndex(p => p.Id == form.Id);
                 if (index == -1) return;
                 Cache.RemoveAt(index);
                 listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
@@ -347,14 +359,15 @@ namespace MelriVio
             var form = new SalesCategoryForm();
             form.Add();
             form.Show();
-            // index stays -1 until the first save adds the new row; later saves of the same form
-            // replace that row instead of adding it again.
+            // index is looked up by Id on each event: -1 until the first save adds the new row;
+            // later saves of the same form replace that row wherever it now is.
             var index = -1;
             form.SaveChanges += (sender, e) =>
             {
                 var newEntity = DataContext.SalesCategories.Where(p => p.Id == form.Id).FirstOrDefault();
                 // Nothing happens if the saved Id is not found for the form.
                 if (newEntity == null) return;
+                index = Cache.FindIndex(p => p.Id == form.Id);
                 if (index == -1)
                 {
                     Cache.Add(newEntity);
@@ -371,6 +384,7 @@ namespace MelriVio
             form.Deleted += (sender, e) =>
             {
                 // A delete before the first save has no cached row to remove.
+                index = Cache.FindIndex(p => p.Id == form.Id);
                 if (index == -1) return;
                 Cache.RemoveAt(index);
                 listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
