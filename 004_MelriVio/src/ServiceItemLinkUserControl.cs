@@ -191,9 +191,12 @@ namespace MelriVio
         {
             OnDataSourceChanged();
 
-            // The note icon keeps its last state when no item is bound.
+            // The note icon is hidden when no item is bound.
             if (ServiceItem == null)
+            {
+                notePictureBox.Visible = false;
                 return;
+            }
             
             bool v = !string.IsNullOrWhiteSpace(ServiceItem.Notes);
             notePictureBox.Visible = v;
