@@ -12,6 +12,7 @@ namespace MelriVio
     public class ServiceItemPickListUserControl : PickListUserControl
     {
         private List<ServiceItem> cache;
+        private readonly object cacheLock = new object();
         private bool resubmitFlag;
 
         private IContainer components;
@@ -114,6 +115,8 @@ namespace MelriVio
 
             listView.SetSortIcon(sortColumnIndex, sortOrder);
 
+            lock (cacheLock)
+            {
             if (sortColumnIndex == idColumnHeader.Index)
             {
                 Cache = sortOrder == SortOrder.Ascending
@@ -185,6 +188,7 @@ namespace MelriVio
                     ? Cache.OrderBy(p => p.Customer == null ? null : p.Customer.FirstName).ThenBy(p => p.Customer == null ? null : p.Customer.LastName).ToList()
                     : Cache.OrderByDescending(p => p.Customer == null ? null : p.Customer.FirstName).ThenByDescending(p => p.Customer == null ? null : p.Customer.LastName).ToList();
             }
+            }
 
             // Refresh repaints the visible rows, which are read again from the reordered cache.
             listView.Refresh();
@@ -233,8 +237,8 @@ namespace MelriVio
 
         private void showServiceItem(int index)
         {
-            // An item is captured by index, so sorting or reloading before the edit form saves can
-            // make the handler write into another position.
+            // The item is looked up again by Id when the edit form saves, because sorting or
+            // reloading can move it to another position.
             var serviceItem = Cache[index];
             if (serviceItem == null) return;
 
@@ -246,9 +250,13 @@ namespace MelriVio
                 // The tracked entity is overwritten from the database so the query below does not
                 // hand back stale cached values.
                 DataContext.Refresh(RefreshMode.OverwriteCurrentValues, serviceItem);
-                Cache[index] = DataContext.ServiceItems.Where(p => p.Id == form.Id).FirstOrDefault();
+                var current = Cache.FindIndex(p => p.Id == serviceItem.Id);
+                if (current < 0) return;
 
-                listView.RedrawItems(index, index, false);
+                Cache[current] = DataContext.ServiceItems.Where(p => p.Id == form.Id).FirstOrDefault();
+
+                if (current < listView.VirtualListSize)
+                    listView.RedrawItems(current, current, false);
             };
         }
 
@@ -422,16 +430,17 @@ namespace MelriVio
         protected override void OnDoWork(DoWorkEventArgs e)
         {
             int lastId = -1;
-            if (Cache.Count > 0)
+            lock (cacheLock)
             {
-                var lastItem = Cache[Cache.Count - 1];
-                lastId = lastItem.Id;
+                if (Cache.Count > 0)
+                {
+                    lastId = Cache.Max(p => p.Id);
+                }
             }
 
-            // Keyset paging: each pass fetches the next 256 rows with an Id above the last cached
-            // one, so the cache must stay in ascending Id order while loading. Sorting by another
-            // column mid-load would make the next batch start from the wrong Id and skip or repeat
-            // rows.
+            // Keyset paging: each pass fetches the next 256 rows with an Id above the highest
+            // cached one, so sorting by another column mid-load does not make the next batch skip
+            // or repeat rows.
             var items = baseQuery.Where(p => p.Id > lastId).OrderBy(p => p.Id).Take(256).ToList();
             // An empty batch marks the end of loading; OnRunWorkerCompleted reads this false
             // result as "done" instead of starting another pass.
@@ -441,7 +450,10 @@ namespace MelriVio
                 return;
             }
 
-            Cache.AddRange(items);
+            lock (cacheLock)
+            {
+                Cache.AddRange(items);
+            }
 
             e.Result = true;
 
