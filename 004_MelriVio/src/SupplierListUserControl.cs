@@ -22,6 +22,7 @@ namespace MelriVio
 		/// reset, and the Cache getter then recreates it empty.
 		/// </summary>
 		private List<Supplier> cache;
+		private readonly object cacheLock = new object();
 		private IContainer components;
 		private ListView listView;
 		private ColumnHeader idColumnHeader;
@@ -207,8 +208,8 @@ namespace MelriVio
 		}
 
 		/// <summary>
-		/// Loads one page per run by keyset paging. It resumes after the Id of the last cached
-		/// entry, so the cache must end with the highest Id loaded so far. For example, with 600
+		/// Loads one page per run by keyset paging. It resumes after the highest Id cached so far,
+		/// so a sort while loading does not change where it resumes. For example, with 600
 		/// matching rows, runs add 256, 256 and 88 rows, and the fourth run finds nothing and
 		/// reports false.
 		/// </summary>
@@ -216,9 +217,12 @@ namespace MelriVio
 		{
 			int lastId = -1;
 
-			if (Cache.Count > 0)
+			lock (cacheLock)
 			{
-				lastId = Cache[Cache.Count - 1].Id;
+				if (Cache.Count > 0)
+				{
+					lastId = Cache.Max(p => p.Id);
+				}
 			}
 
 			List<Supplier> suppliers = baseQuery.Where(p => p.Id > lastId).OrderBy(p => p.Id).Take(256).ToList();
@@ -229,7 +233,10 @@ namespace MelriVio
 				return;
 			}
 
-			Cache.AddRange(suppliers);
+			lock (cacheLock)
+			{
+				Cache.AddRange(suppliers);
+			}
 			e.Result = true;
 
 			// Skips the progress report when there is no total, which avoids dividing by zero.
@@ -322,6 +329,8 @@ namespace MelriVio
 
 			listView.SetSortIcon(sortColumnIndex, sortOrder);
 
+			lock (cacheLock)
+			{
 			if (sortColumnIndex == this.idColumnHeader.Index)
 			{
 				this.Cache = sortOrder == SortOrder.Ascending
@@ -381,6 +390,7 @@ namespace MelriVio
 				this.Cache = sortOrder == SortOrder.Ascending
 					? Cache.OrderBy(p => p.Inactive).ToList()
 					: Cache.OrderByDescending(p => p.Inactive).ToList();
+			}
 			}
 			listView.Refresh();
 		}
@@ -477,8 +487,8 @@ namespace MelriVio
 		}
 
 		/// <summary>
-		/// The handlers capture index, so they update or remove whatever row sits at that position
-		/// when the form raises its events.
+		/// The handlers look the supplier up by Id when the form raises its events, so they update
+		/// or remove that supplier's row wherever it sits.
 		/// </summary>
 		private void showSupplier(int index)
 		{
@@ -497,16 +507,22 @@ namespace MelriVio
 				this.DataContext.Refresh(RefreshMode.OverwriteCurrentValues, supplier);
 				// The entity is re-read from the database after refreshing, so the row shows saved
 				// values.
-				Cache[index] = this.DataContext.Suppliers.Where(p => p.Id == supplierForm.Id).FirstOrDefault();
-				this.listView.RedrawItems(index, index, false);
-			};
-			supplierForm.Deleted += (sender, e) =>
-			{
-				if (index == -1)
+				int current = Cache.FindIndex(p => p != null && p.Id == supplier.Id);
+				if (current == -1)
 				{
 					return;
 				}
-				Cache.RemoveAt(index);
+				Cache[current] = this.DataContext.Suppliers.Where(p => p.Id == supplierForm.Id).FirstOrDefault();
+				this.listView.RedrawItems(current, current, false);
+			};
+			supplierForm.Deleted += (sender, e) =>
+			{
+				int current = Cache.FindIndex(p => p != null && p.Id == supplier.Id);
+				if (current == -1)
+				{
+					return;
+				}
+				Cache.RemoveAt(current);
 				listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
 			};
 		}
@@ -521,9 +537,9 @@ namespace MelriVio
             SupplierForm supplierForm = new SupplierForm();
 			supplierForm.Add();
 			supplierForm.Show();
-			// Stays -1 until the first save appends the new supplier. Later saves from the same
-			// form then update that row instead of adding it again. A delete before any save
-			// leaves the cache untouched.
+			// Each event looks the new supplier's row up by Id: -1 until the first save appends
+			// it, after which later saves update that row wherever a sort has put it. A delete
+			// before any save leaves the cache untouched.
 			int index = -1;
 			supplierForm.SaveChanges += (sender, e) =>
 			{
@@ -534,6 +550,7 @@ namespace MelriVio
 					return;
 				}
 
+				index = Cache.FindIndex(p => p != null && p.Id == supplier.Id);
 				if (index == -1)
 				{
 					// add
@@ -554,6 +571,7 @@ namespace MelriVio
 			};
 			supplierForm.Deleted += (sender, e) =>
 			{
+				index = Cache.FindIndex(p => p != null && p.Id == supplierForm.Id);
 				if (index == -1)
 				{
 					return;
