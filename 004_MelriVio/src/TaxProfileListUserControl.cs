@@ -16,6 +16,8 @@ namespace MelriVio
 		/// setting null starts a reload from scratch.
 		/// </summary>
 		private List<TaxProfile> cache = null;
+		private int lastLoadedId = -1;
+		private readonly object cacheLock = new object();
 		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
 		public List<TaxProfile> Cache
 		{
@@ -24,6 +26,7 @@ namespace MelriVio
 				if (cache == null)
 				{
 					cache = new List<TaxProfile>();
+					lastLoadedId = -1;
 				}
 
 				return cache;
@@ -50,6 +53,7 @@ namespace MelriVio
 			// changing its size; such rows stay blank.
 			if (e.ItemIndex > Cache.Count - 1)
 			{
+				e.Item = new ListViewItem();
 				return;
 			}
 
@@ -119,13 +123,13 @@ namespace MelriVio
 
 		protected override void OnDoWork(DoWorkEventArgs e)
 		{
-			// Keyset paging: each batch takes the next 256 rows with an Id above the last cached
-			// one, so the cache must stay in ascending Id order while loading. With 600 rows,
+			// Keyset paging: each batch takes the next 256 rows with an Id above the last loaded
+			// one, whatever order the cache is in. With 600 rows,
 			// batches of 256, 256 and 88 arrive, and a fourth empty batch ends the load.
 			int lastId = -1;
 			if (Cache.Count > 0)
 			{
-				lastId = Cache[Cache.Count - 1].Id;
+				lastId = lastLoadedId;
 			}
 
 			List<TaxProfile> items = baseQuery
@@ -142,7 +146,11 @@ namespace MelriVio
 				return;
 			}
 
-			Cache.AddRange(items);
+			lock (cacheLock)
+			{
+				Cache.AddRange(items);
+				lastLoadedId = items[items.Count - 1].Id;
+			}
 			e.Result = true;
 
 			if (TotalRows <= 0)
@@ -209,8 +217,10 @@ namespace MelriVio
 
 			listView.SetSortIcon(sortColumnIndex, sortOrder);
 
-			// Sorting reorders the cache in memory only. Sorting on any column but Id ascending
-			// breaks the Id order that paging in OnDoWork relies on.
+			// Sorting reorders the cache in memory only. Paging in OnDoWork keeps its own last
+			// loaded Id, so it does not rely on this order.
+			lock (cacheLock)
+			{
 			if (sortColumnIndex == idColumnHeader.Index)
 			{
 				Cache = sortOrder == SortOrder.Ascending ? Cache.OrderBy(p => p.Id).ToList() : Cache.OrderByDescending(p => p.Id).ToList();
@@ -244,6 +254,7 @@ namespace MelriVio
 			if(sortColumnIndex == tax2OnTax1ColumnHeader.Index)
 			{
 				Cache = sortOrder == SortOrder.Ascending ? Cache.OrderBy(p => p.Tax2OnTax1).ToList() : Cache.OrderByDescending(p => p.Tax2OnTax1).ToList();
+			}
 			}
 
 			listView.Refresh();
@@ -309,14 +320,20 @@ namespace MelriVio
 			TaxProfileForm form = new TaxProfileForm();
 			form.Id = taxProfile.Id;
 			form.Show();
-			// The handler keeps the row index from when the form was opened, so it updates that
-			// cache slot and redraws only that row.
+			// The handlers find the row by Id each time, so a sort or delete since the form was
+			// opened does not change which cache slot they update and redraw.
 			form.SaveChanges += (sender, e) =>
 				{
 					// Grab new copy of the data
 					DataContext.Refresh(RefreshMode.OverwriteCurrentValues, taxProfile);
 
 					// Update the internal cache
+					index = Cache.FindIndex(p => p != null && p.Id == taxProfile.Id);
+					if (index == -1)
+					{
+						return; // Not in the cache any more
+					}
+
 					Cache[index] = DataContext.TaxProfiles.Where(p => p.Id == form.Id).FirstOrDefault();
 
 					// Refresh
@@ -325,6 +342,7 @@ namespace MelriVio
 
 			form.Deleted += (sender, e) =>
 				{
+					index = Cache.FindIndex(p => p != null && p.Id == taxProfile.Id);
 					if (index == -1)
 					{
 						return; // Do not remove from the cache
@@ -346,8 +364,8 @@ namespace MelriVio
 			TaxProfileForm form = new TaxProfileForm();
 			form.Add();
 			form.Show();
-			// A new profile has no row yet. The first save appends it and stores its index, and
-			// later saves from the same form update that row instead of adding another.
+			// A new profile has no row yet. Each event looks its row up by Id: the first save
+			// appends it, and later saves from the same form update that row wherever it now is.
 			int index = -1; // No current index
 			form.SaveChanges += (sender, e) =>
 			{
@@ -358,6 +376,7 @@ namespace MelriVio
 					return; // Probably a transient error. It's simply not there. Win. No crash.
 				}
 
+				index = Cache.FindIndex(p => p != null && p.Id == taxProfile.Id);
 				if (index == -1)
 				{
 					// Insert into the internal cache
@@ -385,6 +404,7 @@ namespace MelriVio
 
 			form.Deleted += (sender, e) =>
 			{
+				index = Cache.FindIndex(p => p != null && p.Id == form.Id);
 				if (index == -1)
 				{
 					return; // Do not remove from the cache
