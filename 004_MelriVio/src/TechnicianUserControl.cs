@@ -57,9 +57,14 @@ namespace MelriVio
                     if (this.Technician.Picture != null)
                     {
                         using (var stream = new MemoryStream(this.Technician.PictureBytes))
+                        using (var image = Image.FromStream(stream))
                         {
-                            this.pictureBox1.Image = Image.FromStream(stream);
+                            this.pictureBox1.Image = new Bitmap(image);
                         }
+                    }
+                    else
+                    {
+                        this.pictureBox1.Image = Resources.unknown_person_96x96;
                     }
                 }
             }
