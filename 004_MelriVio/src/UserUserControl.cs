@@ -121,6 +121,9 @@ namespace MelriVio
                 return;
             }
 
+            if (User == null)
+                return;
+
             // The login name is fixed once the account has a database Id, which is above zero only
             // after its first save.
             nameTextBox.ReadOnly = User.Id > 0;
