@@ -34,7 +34,7 @@ namespace MelriVio
                 if (CurrentSiteId == 0)
                     throw new InvalidOperationException("Current site has not been set");
 
-                if (currentSite == null)
+                if (currentSite == null || currentSite.Id != CurrentSiteId)
                     currentSite = DataContext.Sites.Where(p => p.Id == CurrentSiteId).FirstOrDefault();
                 
                 return currentSite;
