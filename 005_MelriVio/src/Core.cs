@@ -31,6 +31,7 @@ namespace MelriVio
           // Dropping the cached context means the next access opens a new session on the new
           // connection; tracked entities and pending changes from the old one are abandoned.
           dataContext = null;
+          authenticatedUser = null;
         }
       }
     }
