@@ -146,8 +146,8 @@ namespace MelriVio
                 {
                     xmlWriter.WriteStartElement("DataItem");
                     xmlWriter.WriteAttributeString("key", data.Key.ToString());
-                    // Data values are written raw, so their text goes into the XML unescaped.
-                    xmlWriter.WriteRaw(data.Value.ToString());
+                    // Data values are written as escaped text; a null value gives an empty element.
+                    xmlWriter.WriteString(Convert.ToString(data.Value));
                     xmlWriter.WriteEndElement();
                 }
                 xmlWriter.WriteEndElement();
@@ -236,8 +236,8 @@ namespace MelriVio
 
         public static DateTime EndOfWeek(this DateTime dt, DayOfWeek startOfWeek)
         {
-            // Seven days after the start gives the day after the week's last day, at 23:59:59.
-            return EndOfDay(StartOfWeek(dt, startOfWeek).AddDays(7));
+            // Six days after the start gives the week's last day, at 23:59:59.
+            return EndOfDay(StartOfWeek(dt, startOfWeek).AddDays(6));
         }
 
         public static DateTime FirstDayOfYear(this DateTime dt)

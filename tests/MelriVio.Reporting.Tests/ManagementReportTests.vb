@@ -1,3 +1,5 @@
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports MelriVio.Reporting.CoreReports.Management
 
 Public Class ManagementReportTests
@@ -53,6 +55,17 @@ Public Class ManagementReportTests
         Assert.Equal(50.0, CDbl(Rows(r.LabourCategorySalesDetailSubreport).Single()("LabourTotal")))
         Assert.Equal("Courier", Rows(r.TotalCashPaidOutSubreport).Single()("Payee"))
         Assert.Equal(28.0, CDbl(Rows(r.TotalSalesAccountedForSubreport)(0)("AmountAccountedFor")))
+    End Sub
+
+    <Fact> Public Sub ReconciliationWeeksRunFromMondayToTheEndOfSunday()
+        Dim panel = New Reconciliation().ParameterControl
+        For Each item In {"ThisWeekToolStripMenuItem", "LastWeekToolStripMenuItem"}
+            CType(panel.GetType().GetProperty(item, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(panel), ToolStripItem).PerformClick()
+            Dim first = CType(panel.Controls.Find("StartDateTimePicker", True)(0), DateTimePicker).Value
+            Dim last = CType(panel.Controls.Find("EndDateTimePicker", True)(0), DateTimePicker).Value
+            Assert.Equal(DayOfWeek.Monday, first.DayOfWeek)
+            Assert.Equal(first.Date.AddDays(6).AddHours(23).AddMinutes(59).AddSeconds(59), last)
+        Next
     End Sub
 
     <Fact> Public Sub UnresolvedListsOpenAttentionItemsSinceTheStartDate()

@@ -92,7 +92,7 @@ Public Class ReconciliationParameterUserControl
 
     Private Sub ThisWeekToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThisWeekToolStripMenuItem.Click
         StartDateTimePicker.Value = DateTime.Now.StartOfWeek(DayOfWeek.Monday)
-        EndDateTimePicker.Value = DateTime.Now.EndOfWeek(DayOfWeek.Sunday)
+        EndDateTimePicker.Value = DateTime.Now.EndOfWeek(DayOfWeek.Monday)
     End Sub
 
 
@@ -100,7 +100,7 @@ Public Class ReconciliationParameterUserControl
         ' Steps back seven days, then takes that date's week. On a Wednesday this gives the
         ' previous week.
         StartDateTimePicker.Value = DateTime.Now.AddDays(-7).StartOfWeek(DayOfWeek.Monday)
-        EndDateTimePicker.Value = DateTime.Now.AddDays(-7).EndOfWeek(DayOfWeek.Sunday)
+        EndDateTimePicker.Value = DateTime.Now.AddDays(-7).EndOfWeek(DayOfWeek.Monday)
     End Sub
 
     Private Sub ThisMonthToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThisMonthToolStripMenuItem.Click
