@@ -16,6 +16,7 @@ namespace MelriVio
 		public event EventHandler NewOrderRequested;
 
 		private List<ServiceItem> cache;
+		private readonly object cacheLock = new object();
 
 		private System.ComponentModel.IContainer components = null;
 		private System.Windows.Forms.StatusStrip statusStrip1;
@@ -180,12 +181,14 @@ namespace MelriVio
 		protected override void OnDoWork(DoWorkEventArgs e)
 		{
 			int lastId = -1;
-			if (Cache.Count > 0)
-				lastId = Cache[Cache.Count - 1].Id;
-			// Keyset paging: each batch takes the next 256 rows whose Id is above the last cached
-			// entry, ordered by Id. This relies on the last cached entry holding the highest Id
-			// loaded so far; an empty cache starts from -1, so the first batch begins at the
-			// lowest Id.
+			lock (cacheLock)
+			{
+				if (Cache.Count > 0)
+					lastId = Cache.Max(p => p.Id);
+			}
+			// Keyset paging: each batch takes the next 256 rows whose Id is above the highest
+			// cached one, ordered by Id, whatever order a sort has put the cache in; an empty
+			// cache starts from -1, so the first batch begins at the lowest Id.
 			var items = baseQuery.Where(p => p.Id > lastId).OrderBy(p => p.Id).Take(256).ToList();
 			if (items.Count == 0)
 			{
@@ -195,7 +198,10 @@ namespace MelriVio
 				return;
 			}
 
-			this.Cache.AddRange(items);
+			lock (cacheLock)
+			{
+				this.Cache.AddRange(items);
+			}
 			e.Result = true;
 
 			// A zero total would divide by zero in the percent step. In that case the batch is
@@ -283,6 +289,8 @@ namespace MelriVio
 
 			listView.SetSortIcon(sortColumnIndex, sortOrder);
 
+			lock (cacheLock)
+			{
 			if (sortColumnIndex == idColumnHeader.Index)
 			{
 				// Sorting reorders only the rows already in memory; nothing is queried again.
@@ -343,6 +351,7 @@ namespace MelriVio
 				// Customers sort by first name and then by last name, in the same direction.
 				Cache = sortOrder == SortOrder.Ascending ? Cache.OrderBy(p => p.Customer.FirstName).ThenBy(p => p.Customer.LastName).ToList() :
 					Cache.OrderByDescending(p => p.Customer.FirstName).ThenByDescending(p => p.Customer.LastName).ToList();
+			}
 			}
 
 			listView.Refresh();
@@ -453,11 +462,15 @@ namespace MelriVio
 					// Cached values are overwritten from the database before the row is read again
 					// and redrawn.
 					DataContext.Refresh(RefreshMode.OverwriteCurrentValues, serviceItem);
+					index = this.Cache.FindIndex(p => p != null && p.Id == form.Id);
+					if (index == -1)
+						return;
 					this.Cache[index] = this.DataContext.ServiceItems.Where(p => p.Id == form.Id).FirstOrDefault();
 					listView.RedrawItems(index, index, false);
 				};
 			form.Deleted += (sender, e) =>
 				{
+					index = this.Cache.FindIndex(p => p != null && p.Id == form.Id);
 					if (index == -1)
 						return;
 
@@ -489,8 +502,8 @@ namespace MelriVio
 			}
 			form.Add();
 			form.Show();
-			// An index of -1 marks an item that has not been saved yet. The first save appends it
-			// to the cache, and later saves replace it at the same index.
+			// Each event looks the item's row up by Id; -1 marks an item that is not in the cache
+			// yet. The first save appends it, and later saves replace it wherever it now is.
 			int index = -1;
 			form.SaveChanges += (sender, e) =>
 				{
@@ -499,6 +512,7 @@ namespace MelriVio
 						return;
 
 					// The first save adds one row and grows the virtual list to match.
+					index = this.Cache.FindIndex(p => p != null && p.Id == form.Id);
 					if (index == -1)
 					{
 						Cache.Add(serviceItem);
@@ -517,6 +531,7 @@ namespace MelriVio
 
 			form.Deleted += (sender, e) =>
 			{
+				index = this.Cache.FindIndex(p => p != null && p.Id == form.Id);
 				if (index == -1)
 					return;
 
