@@ -19,6 +19,7 @@ namespace MelriVio
     public abstract partial class EntityListUserControl<T> : DataListUserControl where T : class
     {
         private List<T> cache;
+        private readonly object cacheLock = new object();
         private static readonly ParameterExpression p = Expression.Parameter(typeof(T), "p");
         private static readonly Func<T, int> idOf = Expression.Lambda<Func<T, int>>(Expression.Property(p, "Id"), p).Compile();
 
@@ -123,14 +124,17 @@ namespace MelriVio
         /// </summary>
         protected override void OnDoWork(DoWorkEventArgs e)
         {
-            int lastId = Cache.Count > 0 ? idOf(Cache[Cache.Count - 1]) : -1;
+            int lastId;
+            lock (cacheLock)
+                lastId = Cache.Count > 0 ? Cache.Max(idOf) : -1;
             var items = baseQuery.Where(where(Expression.GreaterThan(column("Id"), Expression.Constant(lastId))))
                 .OrderBy(Expression.Lambda<Func<T, int>>(column("Id"), p)).Take(256).ToList();
             e.Result = items.Count > 0;
             if (items.Count == 0)
                 return;
 
-            Cache.AddRange(items);
+            lock (cacheLock)
+                Cache.AddRange(items);
             if (TotalRows <= 0)
                 return;
             LoadCacheBackgroundWorker.ReportProgress((int)((double)Cache.Count / TotalRows * 100));
@@ -214,9 +218,10 @@ namespace MelriVio
             sortOrder = e.Column == sortColumnIndex && sortOrder == SortOrder.Ascending ? SortOrder.Descending : SortOrder.Ascending;
             sortColumnIndex = e.Column;
             listView.SetSortIcon(sortColumnIndex, sortOrder);
-            Cache = sortOrder == SortOrder.Ascending
-                ? Cache.OrderBy(x => valueOf(x, e.Column)).ToList()
-                : Cache.OrderByDescending(x => valueOf(x, e.Column)).ToList();
+            lock (cacheLock)
+                Cache = sortOrder == SortOrder.Ascending
+                    ? Cache.OrderBy(x => valueOf(x, e.Column)).ToList()
+                    : Cache.OrderByDescending(x => valueOf(x, e.Column)).ToList();
             listView.Refresh();
         }
 
@@ -246,7 +251,7 @@ namespace MelriVio
             if (listView.SelectedIndices.Count > 0)
             {
                 foreach (int index in listView.SelectedIndices)
-                    show(Cache[index], index);
+                    show(Cache[index]);
                 return;
             }
 
@@ -257,14 +262,14 @@ namespace MelriVio
             if (found == -1)
                 MessageBox.Show(string.Format("Cannot find Item#: {0}", goToForm.Id), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information);
             else
-                show(Cache[found], found);
+                show(Cache[found]);
         }
 
         /// <summary>
-        /// Opens the record's window; its saves replace the row (or append it, for a new record,
-        /// at index -1) and its delete removes it.
+        /// Opens the record's window; its saves replace the row, found by Id wherever a sort has
+        /// put it (or append it, for a record not in the list), and its delete removes it.
         /// </summary>
-        private void show(T entity, int index)
+        private void show(T entity)
         {
             DataItemForm form = CreateForm();
             if (entity == null)
@@ -279,10 +284,10 @@ namespace MelriVio
                 entity = byId(form.Id).FirstOrDefault();
                 if (entity == null)
                     return;
-                if (index == -1 || index >= Cache.Count)
+                int index = indexOf(form.Id);
+                if (index == -1)
                 {
                     Cache.Add(entity);
-                    index = Cache.Count - 1;
                     listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
                     updateCount();
                 }
@@ -294,7 +299,8 @@ namespace MelriVio
             };
             form.Deleted += (sender, e) =>
             {
-                if (index == -1 || index >= Cache.Count)
+                int index = indexOf(form.Id);
+                if (index == -1)
                     return;
                 Cache.RemoveAt(index);
                 listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
@@ -306,7 +312,7 @@ namespace MelriVio
         {
             if (!CanCreate)
                 return;
-            show(null, -1);
+            show(null);
             base.Add();
         }
 
