@@ -460,9 +460,8 @@ namespace MelriVio
         }
 
         /// <summary>
-        /// The supplier text boxes are kept read-only by the designer and filled through the
-        /// pickers. Setting them from ReadOnly here would leave them editable whenever the control
-        /// is not read-only.
+        /// The supplier text boxes stay read-only, as the designer sets them, and are filled through
+        /// the pickers; typing in them would rename the bound supplier.
         /// </summary>
         protected override void OnReadOnlyChanged()
         {
@@ -472,9 +471,9 @@ namespace MelriVio
             this.locationTextBox.ReadOnly = this.ReadOnly;
             this.productSizeTextBox.ReadOnly = this.ReadOnly;
             this.manufacturerTextBox.ReadOnly = this.ReadOnly;
-            this.primarySupplierTextBox.ReadOnly = this.ReadOnly;
+            this.primarySupplierTextBox.ReadOnly = true;
             this.findPrimarySupplierButton.Enabled = !this.ReadOnly;
-            this.secondarySupplierTextBox.ReadOnly = this.ReadOnly;
+            this.secondarySupplierTextBox.ReadOnly = true;
             this.findSecondarySupplierButton.Enabled = !this.ReadOnly;
             this.salesCategoryIdComboBox.Enabled = !this.ReadOnly;
             this.ourCostTextBox.ReadOnly = this.ReadOnly;
