@@ -112,10 +112,14 @@ namespace MelriVio.Tests
                 Assert.Equal("Acme Parts", list.Cache.Last().Name);
 
                 Click(form, window.NewOtherButton);
-                Assert.Equal("Acme Parts", TestApp.Field<OtherItemUserControl>(Opened<OtherItemForm>(), "dataItemUserControl").OtherItem.Supplier.Name);
+                var other = TestApp.Field<OtherItemUserControl>(Opened<OtherItemForm>(), "dataItemUserControl");
+                Assert.Equal("Acme Parts", other.OtherItem.Supplier.Name);
+                Assert.True(TestApp.Field<TextBox>(other, "primarySupplierTextBox").ReadOnly);
                 Select(list, supplier.Id);
                 TestApp.Field<ToolStripMenuItem>(list, "stockItemToolStripMenuItem").PerformClick();
-                Assert.Equal("Acme Parts", TestApp.Field<StockItemUserControl>(Opened<StockItemForm>(), "dataItemUserControl").StockItem.Supplier.Name);
+                var stock = TestApp.Field<StockItemUserControl>(Opened<StockItemForm>(), "dataItemUserControl");
+                Assert.Equal("Acme Parts", stock.StockItem.Supplier.Name);
+                Assert.True(TestApp.Field<TextBox>(stock, "primarySupplierTextBox").ReadOnly && TestApp.Field<TextBox>(stock, "secondarySupplierTextBox").ReadOnly);
 
                 field(3).Text = "Ottawa";
                 Click(form, window.SaveAndCloseEntityButton);
