@@ -536,7 +536,7 @@ namespace MelriVio
             {
                 // Each original payment is reversed with the same amount negated, under the Credit
                 // payment type. The original payment type is kept in OriginalPaymentTypeId.
-                var ocd = new OrderCheckoutDetail()
+                var reversal = new OrderCheckoutDetail()
                 {
                     Amount = -d.Amount,
                     CheckoutDate = DateTime.Now,
@@ -551,12 +551,12 @@ namespace MelriVio
                 };
 
 
-                OrderHeader.OrderCheckoutDetails.Add(ocd);
+                OrderHeader.OrderCheckoutDetails.Add(reversal);
             }
 
             foreach (var t in p.TransactionArHeaders)
             {
-                var nT = 
+                var creditTransaction = 
                     new TransactionArHeader()
                     {
                         Amount = -t.Amount,
@@ -571,11 +571,11 @@ namespace MelriVio
                         TransactionTypeId = TransactionTypeWrapper.GetId(TransactionTypeKind.Credit),
                         CustomerId = OrderHeader.OrderDetailCustomer.CustomerId
                     };
-                OrderHeader.TransactionArHeaders.Add(nT);
+                OrderHeader.TransactionArHeaders.Add(creditTransaction);
 
                 foreach(var detail in t.TransactionArDetails)
                 {
-                    var nDetail = new TransactionArDetail()
+                    var creditDetail = new TransactionArDetail()
                     {
                         Amount = -detail.Amount,
                         Notes = detail.Notes,
@@ -585,7 +585,7 @@ namespace MelriVio
                         TransactionTypeId = TransactionTypeWrapper.GetId(TransactionTypeKind.Credit),
                         RelatedTransactionArHeaderId = t.Id
                     };
-                    nT.TransactionArDetails.Add(nDetail);
+                    creditTransaction.TransactionArDetails.Add(creditDetail);
                 }
 
                 // The original receivable's balance is zeroed because the credit now offsets it.
@@ -647,8 +647,8 @@ namespace MelriVio
                     if (dates.Count() > 0)
                     {
                         
-                        var earlyStamp = dates.Max().Value.Date;
-                        if (OrderHeader.DocumentDate.Value.Date < earlyStamp)
+                        var latestPreviousDate = dates.Max().Value.Date;
+                        if (OrderHeader.DocumentDate.Value.Date < latestPreviousDate)
                         {
                             throw new ValidationException("Document date cannot be earlier than previous documents.");
                         }
@@ -911,11 +911,10 @@ namespace MelriVio
             this.updateTaxDisplay();
             if (null != OrderHeader)
             {
-                // In this local, true means the document is editable: only Open and EstimateSent
-                // documents can be edited. The user's role can then lock estimates or orders
-                // further.
-                var readOnly = OrderHeader.Status == OrderStatus.Open || OrderHeader.Status == OrderStatus.EstimateSent;
-                ReadOnly = !readOnly;
+                // Only Open and EstimateSent documents can be edited. The user's role can then lock
+                // estimates or orders further.
+                var editable = OrderHeader.Status == OrderStatus.Open || OrderHeader.Status == OrderStatus.EstimateSent;
+                ReadOnly = !editable;
                 if (!ReadOnly)
                 {
                     switch (OrderHeader.DocumentType)
@@ -949,7 +948,7 @@ namespace MelriVio
 
                 // Totals are recalculated only while the document is editable. Closed documents
                 // keep their stored figures.
-                if (readOnly)
+                if (editable)
                 {
                     updateTotals();
                 }
@@ -1057,7 +1056,7 @@ namespace MelriVio
             }
 
             // This running sum is the base for shop supplies, and it later becomes the subtotal.
-            var calculatedShopSupplies = OrderHeader.TotalService + OrderHeader.TotalStock + OrderHeader.TotalOther;
+            var subTotal = OrderHeader.TotalService + OrderHeader.TotalStock + OrderHeader.TotalOther;
             var shopSupplies = 0m;
 
             // Shop supplies are charged only when the site uses a calculation method and at least
@@ -1071,7 +1070,7 @@ namespace MelriVio
                 if (CurrentSite.Setting.ShopSuppliesCalculationMethod == ShopSupplyCalculation.Percentage)
                 {
                     // For example, lines of 100.00 + 50.00 + 0.00 at a rate of 10 give 15.00.
-                    shopSupplies = calculatedShopSupplies * (decimal)(CurrentSite.Setting.ShopSuppliesRate / 100d);
+                    shopSupplies = subTotal * (decimal)(CurrentSite.Setting.ShopSuppliesRate / 100d);
                 }
                 if (CurrentSite.Setting.ShopSuppliesCalculationMethod == ShopSupplyCalculation.PercentageServices)
                 {
@@ -1113,10 +1112,10 @@ namespace MelriVio
 
             // This is the subtotal: line totals plus shop supplies. With 150.00 of lines and 10.00
             // of shop supplies, the subtotal is 160.00.
-            calculatedShopSupplies += shopSupplies;
-            if (OrderHeader.SubTotal != calculatedShopSupplies)
+            subTotal += shopSupplies;
+            if (OrderHeader.SubTotal != subTotal)
             {
-                OrderHeader.SubTotal = calculatedShopSupplies;
+                OrderHeader.SubTotal = subTotal;
             }
 
             var tax1 = 0m;
@@ -1267,8 +1266,7 @@ namespace MelriVio
             purchaseOrderNumberTextBox.ReadOnly = this.ReadOnly;
             totalsPanel.Enabled = !ReadOnly;
             allocationPanel.Enabled = !ReadOnly;
-            var enable = !ReadOnly;
-            documentDateDateTimePicker.Enabled = enable;
+            documentDateDateTimePicker.Enabled = !ReadOnly;
             base.OnReadOnlyChanged();
         }
 
