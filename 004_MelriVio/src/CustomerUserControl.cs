@@ -220,20 +220,20 @@ namespace MelriVio
 
             // Counts the price level flags. Exactly one must be set: none or several both fail.
             // Add sets PriceLevel1, so a new customer passes unless the user changes it.
-            int traceCount = 0;
+            int priceLevelCount = 0;
 
             if (Customer.PriceLevel1)
-                traceCount++;
+                priceLevelCount++;
             if (Customer.PriceLevel2)
-                traceCount++;
+                priceLevelCount++;
             if (Customer.PriceLevel3)
-                traceCount++;
+                priceLevelCount++;
             if (Customer.PriceLevel4)
-                traceCount++;
+                priceLevelCount++;
 
-            if (traceCount == 0)
+            if (priceLevelCount == 0)
                 throw new ValidationException("Please select a price level.");
-            if (traceCount > 1)
+            if (priceLevelCount > 1)
                 throw new ValidationException("Please select only one price level.");
 
             base.ValidateItem();

@@ -296,9 +296,9 @@ namespace MelriVio
                     // Scale so the larger side becomes 96 px and the aspect ratio is kept. For
                     // example, 400x300 gives factors 4.17 and 3.13, so it divides by 4.17 and
                     // produces 96x72. Smaller images are enlarged: 50x40 becomes 96x77.
-                    var wDifferene = image.Width / 96D;
-                    var hDifference = image.Height / 96D;
-                    var resizeFactor = wDifferene > hDifference ? wDifferene : hDifference;
+                    var widthScale = image.Width / 96D;
+                    var heightScale = image.Height / 96D;
+                    var resizeFactor = widthScale > heightScale ? widthScale : heightScale;
                     var imageWidth = Convert.ToInt32(image.Width / resizeFactor);
                     var imageHeight = Convert.ToInt32(image.Height / resizeFactor);
                     this.pictureBox1.Image = image.GetThumbnailImage(imageWidth, imageHeight, null, IntPtr.Zero);

@@ -245,9 +245,9 @@ namespace MelriVio
             const string LOWER_CASE = "abcdefghijklmnopqrstuvwxyz";
             const string UPPER_CASE = "ABCDEFGHIJKLMNOPQRSTUVWXYZ";
             const string DIGITS = "0123456789";
-            // SPECIAL_CHARS is letters and digits; trimming those from both ends leaves a
+            // Trimming letters and digits from both ends leaves a
             // non-empty string only when some other character sits at the start or end.
-            const string SPECIAL_CHARS = LOWER_CASE + UPPER_CASE + DIGITS;
+            const string LETTERS_AND_DIGITS = LOWER_CASE + UPPER_CASE + DIGITS;
 
 
             // Every rule is checked and combined with AND, so the result is false if any rule
@@ -273,7 +273,7 @@ namespace MelriVio
             {
                 // A symbol found only between letters or digits is trimmed with them, so "ab!cd"
                 // fails the check while "!abcd" passes.
-                satisfy &= (password.Trim(SPECIAL_CHARS.ToCharArray()).Length > 0);
+                satisfy &= (password.Trim(LETTERS_AND_DIGITS.ToCharArray()).Length > 0);
             }
 
             // Now check the password string that must not be in the password

@@ -81,11 +81,11 @@ namespace MelriVio
         {
             // Only the low 24 bits are read as R, G and B; the result is opaque and the top byte
             // is ignored.
-            byte a = (byte)(color >> 16);
-            byte b = (byte)(color >> 8);
-            byte c = (byte)color;
+            byte red = (byte)(color >> 16);
+            byte green = (byte)(color >> 8);
+            byte blue = (byte)color;
 
-            return Color.FromArgb(a, b, c);
+            return Color.FromArgb(red, green, blue);
         }
 
         public static uint ToUInt(this Color color)
