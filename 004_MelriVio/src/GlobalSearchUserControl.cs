@@ -567,17 +567,17 @@ namespace MelriVio
 
         private void add(IEntity entity)
         {
-            GlobalSearchResult cache = new GlobalSearchResult();
-            cache.Id = entity.Id;
-            cache.DisplayName = entity.DisplayName;
-            cache.EntityType = entity.GetType();
+            GlobalSearchResult result = new GlobalSearchResult();
+            result.Id = entity.Id;
+            result.DisplayName = entity.DisplayName;
+            result.EntityType = entity.GetType();
             // Only orders carry a SubType; it is shown in the Type column.
             if (entity.GetType().Equals(typeof(OrderHeader)))
             {
                 OrderHeader order = entity as OrderHeader;
-                cache.SubType = order.DocumentTypeDescription;
+                result.SubType = order.DocumentTypeDescription;
             }
-            this.add(cache);
+            this.add(result);
         }
 
         /// <summary>

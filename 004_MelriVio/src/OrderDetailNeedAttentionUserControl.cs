@@ -117,35 +117,35 @@ namespace MelriVio
         /// </summary>
         public void Duplicate(int id)
         {
-            var ad = DataContext.OrderDetailNeedAttentions.Where(p => p.OrderHeaderId == id).OrderBy(p => p.Id);
-            foreach (OrderDetailNeedAttention orderDetail in ad)
+            var sourceItems = DataContext.OrderDetailNeedAttentions.Where(p => p.OrderHeaderId == id).OrderBy(p => p.Id);
+            foreach (OrderDetailNeedAttention orderDetail in sourceItems)
             {
-                var order = new OrderDetailNeedAttention();
-                order.Comment = orderDetail.Comment;
-                order.Description = orderDetail.Description;
-                order.Ignore = orderDetail.Ignore;
-                order.PrintOnOrder = orderDetail.PrintOnOrder;
-                order.Resolved = orderDetail.Resolved;
-                order.ShowAlert = orderDetail.ShowAlert;
-                order.SortOrder = orderDetail.SortOrder;
-                bindingSource.Add(order);
+                var copy = new OrderDetailNeedAttention();
+                copy.Comment = orderDetail.Comment;
+                copy.Description = orderDetail.Description;
+                copy.Ignore = orderDetail.Ignore;
+                copy.PrintOnOrder = orderDetail.PrintOnOrder;
+                copy.Resolved = orderDetail.Resolved;
+                copy.ShowAlert = orderDetail.ShowAlert;
+                copy.SortOrder = orderDetail.SortOrder;
+                bindingSource.Add(copy);
             }
         }
 
         public void Credit(int id)
         {
-            var ad = DataContext.OrderDetailNeedAttentions.Where(p => p.OrderHeaderId == id).OrderBy(p => p.Id);
-            foreach (OrderDetailNeedAttention orderDetail in ad)
+            var sourceItems = DataContext.OrderDetailNeedAttentions.Where(p => p.OrderHeaderId == id).OrderBy(p => p.Id);
+            foreach (OrderDetailNeedAttention orderDetail in sourceItems)
             {
-                var order = new OrderDetailNeedAttention();
-                order.Comment = orderDetail.Comment;
-                order.Description = orderDetail.Description;
-                order.Ignore = orderDetail.Ignore;
-                order.PrintOnOrder = orderDetail.PrintOnOrder;
-                order.Resolved = orderDetail.Resolved;
-                order.ShowAlert = orderDetail.ShowAlert;
-                order.SortOrder = orderDetail.SortOrder;
-                bindingSource.Add(order);
+                var copy = new OrderDetailNeedAttention();
+                copy.Comment = orderDetail.Comment;
+                copy.Description = orderDetail.Description;
+                copy.Ignore = orderDetail.Ignore;
+                copy.PrintOnOrder = orderDetail.PrintOnOrder;
+                copy.Resolved = orderDetail.Resolved;
+                copy.ShowAlert = orderDetail.ShowAlert;
+                copy.SortOrder = orderDetail.SortOrder;
+                bindingSource.Add(copy);
             }
         }
 

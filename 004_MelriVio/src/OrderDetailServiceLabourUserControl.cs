@@ -215,13 +215,13 @@ namespace MelriVio
                 if (cell == null)
                     return;
 
-                var cc = dataGridView.CurrentCell;
-                if (cc == null)
+                var currentCell = dataGridView.CurrentCell;
+                if (currentCell == null)
                     return;
 
                 // Spell checking is turned on only for the description column. Other text cells,
                 // such as units and price, would otherwise be flagged as misspelt.
-                nHunspellTextBoxExtender1.SetSpellCheckEnabled(e.Control, cc.ColumnIndex == descriptionDataGridViewTextBoxColumn.Index);
+                nHunspellTextBoxExtender1.SetSpellCheckEnabled(e.Control, currentCell.ColumnIndex == descriptionDataGridViewTextBoxColumn.Index);
             }
         }
 
@@ -400,8 +400,8 @@ namespace MelriVio
             // Get technician from last one entered
             if (TypedList != null && TypedList.Count() > 0)
             {
-                var lastTechnician = TypedList.Last();
-                orderDetailLabour.TechnicianId = lastTechnician.TechnicianId;
+                var lastLine = TypedList.Last();
+                orderDetailLabour.TechnicianId = lastLine.TechnicianId;
             }
 
             e.NewObject = orderDetailLabour;

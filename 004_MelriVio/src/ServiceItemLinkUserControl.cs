@@ -198,8 +198,7 @@ namespace MelriVio
                 return;
             }
             
-            bool v = !string.IsNullOrWhiteSpace(ServiceItem.Notes);
-            notePictureBox.Visible = v;
+            notePictureBox.Visible = !string.IsNullOrWhiteSpace(ServiceItem.Notes);
         }
 
         public bool Collapsed { get; set; }

@@ -489,9 +489,9 @@ namespace MelriVio
 
             // e.Result is set in OnDoWork as true while more batches may remain and false when the
             // query ran dry.
-            var done = (bool)e.Result;
+            var moreBatches = (bool)e.Result;
 
-            if (!done)
+            if (!moreBatches)
             {
                 toolStripProgressBar1.Visible = false;
                 updateCount();

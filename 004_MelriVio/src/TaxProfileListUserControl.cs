@@ -180,9 +180,9 @@ namespace MelriVio
 
 			// True means a batch was added and the base class is left to continue; false hides the
 			// progress bar and shows the final count.
-			bool needsRefresh = (bool)e.Result;
+			bool batchAdded = (bool)e.Result;
 
-			if (needsRefresh == false)
+			if (batchAdded == false)
 			{
 				toolStripProgressBar1.Visible = false;
 				updateCount();
