@@ -320,9 +320,7 @@ namespace MelriVio
             ribbonBar.SalesCategoriesManagementButtonClick += new EventHandler(ribbonBar_SalesCategoriesManagementButtonClick);
             ribbonBar.StockCategoriesManagementButtonClick += new EventHandler(ribbonBar_StockCategoriesManagementButtonClick);
             ribbonBar.CustomFieldsManagementButtonClick += new EventHandler(ribbonBar_CustomFieldsManagementButtonClick);
-            // The Options button is routed to ribbonBar_CompanyManagementButtonClick, which opens
-            // OptionsForm.
-            ribbonBar.OptionsManagementButtonClick += new EventHandler(ribbonBar_CompanyManagementButtonClick);
+            ribbonBar.OptionsManagementButtonClick += new EventHandler(ribbonBar_OptionsManagementButtonClick);
             ribbonBar.LabourListManagementButtonClick += new EventHandler(ribbonBar_LabourListManagementButtonClick);
             ribbonBar.StockItemPriceChangeButtonClick += new EventHandler(ribbonBar_StockItemPriceChangeButtonClick);
             ribbonBar.LabourPriceChangeButtonClick += new EventHandler(ribbonBar_LabourPriceChangeButtonClick);
@@ -1023,7 +1021,7 @@ namespace MelriVio
         /// this returns. Checking it first would be undone here. The five matching methods below
         /// follow the same rule for their own lists.
         /// </summary>
-        private void cleadCustomersActiveFilterButtons()
+        private void clearCustomersActiveFilterButtons()
         {
             ribbonBar.DisplayCustomersShowActiveButton.Checked = false;
             ribbonBar.DisplayCustomersShowAllButton.Checked = false;
@@ -1031,7 +1029,7 @@ namespace MelriVio
             customerListUserControl1.RefreshCache(true);
         }
 
-        private void cleadSuppliersActiveFilterButtons()
+        private void clearSuppliersActiveFilterButtons()
         {
             ribbonBar.DisplaySuppliersShowActiveButton.Checked = false;
             ribbonBar.DisplaySuppliersShowAllButton.Checked = false;
@@ -1039,7 +1037,7 @@ namespace MelriVio
             supplierListUserControl1.RefreshCache(true);
         }
 
-        private void cleadServiceItemsActiveFilterButtons()
+        private void clearServiceItemsActiveFilterButtons()
         {
             ribbonBar.DisplayServiceItemsShowActiveButton.Checked = false;
             ribbonBar.DisplayServiceItemsShowAllButton.Checked = false;
@@ -1047,7 +1045,7 @@ namespace MelriVio
             serviceItemListUserControl1.RefreshCache(true);
         }
 
-        private void cleadTechniciansActiveFilterButtons()
+        private void clearTechniciansActiveFilterButtons()
         {
             ribbonBar.DisplayTechniciansShowActiveButton.Checked = false;
             ribbonBar.DisplayTechniciansShowAllButton.Checked = false;
@@ -1055,7 +1053,7 @@ namespace MelriVio
             technicianListUserControl1.RefreshCache(true);
         }
 
-        private void cleadOthersActiveFilterButtons()
+        private void clearOthersActiveFilterButtons()
         {
             ribbonBar.DisplayOthersShowActiveButton.Checked = false;
             ribbonBar.DisplayOthersShowAllButton.Checked = false;
@@ -1063,7 +1061,7 @@ namespace MelriVio
             otherItemListUserControl1.RefreshCache(true);
         }
 
-        private void cleadStockItemsActiveFilterButtons()
+        private void clearStockItemsActiveFilterButtons()
         {
             ribbonBar.DisplayStockItemsShowActiveButton.Checked = false;
             ribbonBar.DisplayStockItemsShowAllButton.Checked = false;
@@ -1124,126 +1122,126 @@ namespace MelriVio
         private void ribbonBar_DisplayCustomersShowInactiveButtonClick(object sender, EventArgs e)
         {
             customerListUserControl1.ActiveFilter = ActiveFilter.Inactive;
-            cleadCustomersActiveFilterButtons();
+            clearCustomersActiveFilterButtons();
             ribbonBar.DisplayCustomersShowInactiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayCustomersShowActiveButtonClick(object sender, EventArgs e)
         {
             customerListUserControl1.ActiveFilter = ActiveFilter.Active;
-            cleadCustomersActiveFilterButtons();
+            clearCustomersActiveFilterButtons();
             ribbonBar.DisplayCustomersShowActiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayCustomersShowAllButtonClick(object sender, EventArgs e)
         {
             customerListUserControl1.ActiveFilter = ActiveFilter.All;
-            cleadCustomersActiveFilterButtons();
+            clearCustomersActiveFilterButtons();
             ribbonBar.DisplayCustomersShowAllButton.Checked = true;
         }
 
         private void ribbonBar_DisplaySuppliersShowInactiveButtonClick(object sender, EventArgs e)
         {
             supplierListUserControl1.ActiveFilter = ActiveFilter.Inactive;
-            cleadSuppliersActiveFilterButtons();
+            clearSuppliersActiveFilterButtons();
             ribbonBar.DisplaySuppliersShowInactiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplaySuppliersShowActiveButtonClick(object sender, EventArgs e)
         {
             supplierListUserControl1.ActiveFilter = ActiveFilter.Active;
-            cleadSuppliersActiveFilterButtons();
+            clearSuppliersActiveFilterButtons();
             ribbonBar.DisplaySuppliersShowActiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplaySuppliersShowAllButtonClick(object sender, EventArgs e)
         {
             supplierListUserControl1.ActiveFilter = ActiveFilter.All;
-            cleadSuppliersActiveFilterButtons();
+            clearSuppliersActiveFilterButtons();
             ribbonBar.DisplaySuppliersShowAllButton.Checked = true;
         }
 
         private void ribbonBar_DisplayServiceItemsShowInactiveButtonClick(object sender, EventArgs e)
         {
             serviceItemListUserControl1.ActiveFilter = ActiveFilter.Inactive;
-            cleadServiceItemsActiveFilterButtons();
+            clearServiceItemsActiveFilterButtons();
             ribbonBar.DisplayServiceItemsShowInactiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayServiceItemsShowActiveButtonClick(object sender, EventArgs e)
         {
             serviceItemListUserControl1.ActiveFilter = ActiveFilter.Active;
-            cleadServiceItemsActiveFilterButtons();
+            clearServiceItemsActiveFilterButtons();
             ribbonBar.DisplayServiceItemsShowActiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayServiceItemsShowAllButtonClick(object sender, EventArgs e)
         {
             serviceItemListUserControl1.ActiveFilter = ActiveFilter.All;
-            cleadServiceItemsActiveFilterButtons();
+            clearServiceItemsActiveFilterButtons();
             ribbonBar.DisplayServiceItemsShowAllButton.Checked = true;
         }
 
         private void ribbonBar_DisplayTechniciansShowInactiveButtonClick(object sender, EventArgs e)
         {
             technicianListUserControl1.ActiveFilter = ActiveFilter.Inactive;
-            cleadTechniciansActiveFilterButtons();
+            clearTechniciansActiveFilterButtons();
             ribbonBar.DisplayTechniciansShowInactiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayTechniciansShowActiveButtonClick(object sender, EventArgs e)
         {
             technicianListUserControl1.ActiveFilter = ActiveFilter.Active;
-            cleadTechniciansActiveFilterButtons();
+            clearTechniciansActiveFilterButtons();
             ribbonBar.DisplayTechniciansShowActiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayTechniciansShowAllButtonClick(object sender, EventArgs e)
         {
             technicianListUserControl1.ActiveFilter = ActiveFilter.All;
-            cleadTechniciansActiveFilterButtons();
+            clearTechniciansActiveFilterButtons();
             ribbonBar.DisplayTechniciansShowAllButton.Checked = true;
         }
 
         private void ribbonBar_DisplayOthersShowInactiveButtonClick(object sender, EventArgs e)
         {
             otherItemListUserControl1.ActiveFilter = ActiveFilter.Inactive;
-            cleadOthersActiveFilterButtons();
+            clearOthersActiveFilterButtons();
             ribbonBar.DisplayOthersShowInactiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayOthersShowActiveButtonClick(object sender, EventArgs e)
         {
             otherItemListUserControl1.ActiveFilter = ActiveFilter.Active;
-            cleadOthersActiveFilterButtons();
+            clearOthersActiveFilterButtons();
             ribbonBar.DisplayOthersShowActiveButton.Checked = true;
         }
 
         private void ribbonBar_DisplayOthersShowAllButtonClick(object sender, EventArgs e)
         {
             otherItemListUserControl1.ActiveFilter = ActiveFilter.All;
-            cleadOthersActiveFilterButtons();
+            clearOthersActiveFilterButtons();
             ribbonBar.DisplayOthersShowAllButton.Checked = true;
         }
 
         private void ribbonBar_DisplayStockItemsShowInactiveButtonClick(object sender, EventArgs e)
         {
             stockItemListUserControl1.ActiveFilter = ActiveFilter.Inactive;
-            cleadStockItemsActiveFilterButtons();
+            clearStockItemsActiveFilterButtons();
             ribbonBar.DisplayStockItemsShowInactiveButton.Checked = true;
         }
        
         private void ribbonBar_DisplayStockItemsShowActiveButtonClick(object sender, EventArgs e)
         {
             stockItemListUserControl1.ActiveFilter = ActiveFilter.Active;
-            cleadStockItemsActiveFilterButtons();
+            clearStockItemsActiveFilterButtons();
             ribbonBar.DisplayStockItemsShowActiveButton.Checked = true;
         }
         
         private void ribbonBar_DisplayStockItemsShowAllButtonClick(object sender, EventArgs e)
         {
             stockItemListUserControl1.ActiveFilter = ActiveFilter.All;
-            cleadStockItemsActiveFilterButtons();
+            clearStockItemsActiveFilterButtons();
             ribbonBar.DisplayStockItemsShowAllButton.Checked = true;
         }
         
@@ -1265,8 +1263,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1290,8 +1287,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1315,8 +1311,7 @@ namespace MelriVio
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter,
                     AllowCharge = true
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1336,8 +1331,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1402,8 +1396,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1423,8 +1416,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1444,8 +1436,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1465,8 +1456,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1486,8 +1476,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1507,8 +1496,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1528,8 +1516,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1549,8 +1536,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1570,8 +1556,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1591,8 +1576,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1612,8 +1596,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1644,8 +1627,7 @@ namespace MelriVio
                 // four-digit year, two-digit month and two-digit day, joined by hyphens. No
                 // extension is added here.
                 report.Filename = string.Format("ReconciliationReport-{0}", DateTime.Now.ToString("yyyy-MM-dd"));
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1665,8 +1647,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1686,8 +1667,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1707,8 +1687,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1781,8 +1760,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1802,8 +1780,7 @@ namespace MelriVio
                     SiteId = Program.CurrentSite.Id,
                     SendToPrinter = Program.CurrentSite.Setting.SendToPrinter
                 };
-                var reportFrom = new ReportForm();
-                reportFrom.ShowReport(report);
+                new ReportForm().ShowReport(report);
             }
             finally
             {
@@ -1886,7 +1863,7 @@ namespace MelriVio
             }
         }
         
-        private void ribbonBar_CompanyManagementButtonClick(object sender, EventArgs e)
+        private void ribbonBar_OptionsManagementButtonClick(object sender, EventArgs e)
         {
             try
             {
