@@ -12,8 +12,7 @@ namespace MelriVio
             // Set after InitializeComponent, which creates the list control.
             this.DataListControl = dataItemListUserControl1;
             dataItemListUserControl1.ItemControl = new CreditCardUserControl();
-            var list = dataItemListUserControl1;
-            dataItemListUserControl1.Query = () => list.DataContext.CreditCards.Where(p => p.SiteId == list.CurrentSiteId).OrderBy(p => p.Name).ToList();
+            dataItemListUserControl1.Query = () => dataItemListUserControl1.DataContext.CreditCards.Where(p => p.SiteId == dataItemListUserControl1.CurrentSiteId).OrderBy(p => p.Name).ToList();
             this.Icon = MelriVio.Properties.Resources.TableHS.ToIcon(16, true);
         }
 

@@ -12,8 +12,7 @@ namespace MelriVio
             // Set after InitializeComponent, which creates the list control.
             this.DataListControl = dataItemListUserControl1;
             dataItemListUserControl1.ItemControl = new PaidOutUserControl();
-            var list = dataItemListUserControl1;
-            dataItemListUserControl1.Query = () => list.DataContext.PaidOuts.Where(p => p.SiteId == list.CurrentSiteId).OrderByDescending(p => p.TransactionDate).ToList();
+            dataItemListUserControl1.Query = () => dataItemListUserControl1.DataContext.PaidOuts.Where(p => p.SiteId == dataItemListUserControl1.CurrentSiteId).OrderByDescending(p => p.TransactionDate).ToList();
             this.Icon = MelriVio.Properties.Resources.TableHS.ToIcon(16, true);
         }
 

@@ -79,7 +79,7 @@ namespace MelriVio {
 			}
 			// Loops until the schema row matches SchemaVersion exactly. Only a SqlException loops
 			// again; a missing, older or newer schema ends the program.
-			bool firstRetry = true, configOk = false;
+			bool configOk = false;
 			while(!configOk) {
 				try {
 					Core.ConnectionString = Settings.Default.ConnectionString;

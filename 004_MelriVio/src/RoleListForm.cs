@@ -15,8 +15,7 @@ namespace MelriVio
             this.DataListControl = dataItemListUserControl1;
             dataItemListUserControl1.ItemControl = roleUserControl;
             dataItemListUserControl1.ListContextMenuStrip = contextMenuStrip1;
-            var list = dataItemListUserControl1;
-            dataItemListUserControl1.Query = () => list.DataContext.Roles.Where(p => p.SiteId == list.CurrentSiteId).OrderBy(p => p.FriendlyName).ToList();
+            dataItemListUserControl1.Query = () => dataItemListUserControl1.DataContext.Roles.Where(p => p.SiteId == dataItemListUserControl1.CurrentSiteId).OrderBy(p => p.FriendlyName).ToList();
             this.Icon = MelriVio.Properties.Resources.TableHS.ToIcon(16, true);
         }
 

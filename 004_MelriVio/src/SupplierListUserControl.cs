@@ -397,7 +397,6 @@ namespace MelriVio
 
 		private void SupplierListUserControl_Load(object sender, EventArgs e)
 		{
-			bool isDesignMode = this.IsDesignMode;
 		}
 
 		#endregion

@@ -12,8 +12,7 @@ namespace MelriVio
             // Set after InitializeComponent, which creates the list control.
             this.DataListControl = dataItemListUserControl1;
             dataItemListUserControl1.ItemControl = new UserUserControl();
-            var list = dataItemListUserControl1;
-            dataItemListUserControl1.Query = () => list.DataContext.Users.OrderBy(p => p.UserName).ToList();
+            dataItemListUserControl1.Query = () => dataItemListUserControl1.DataContext.Users.OrderBy(p => p.UserName).ToList();
             this.Icon = MelriVio.Properties.Resources.TableHS.ToIcon(16, true);
         }
 
