@@ -278,8 +278,7 @@ Public Class SqlHelper
     ''' Measured from Date.Now, so the result is negative once InspectionDue has passed.
     ''' </summary>
     Public Function DaysToInspectionExpiry(ByVal InspectionDue As Date) As Integer
-        Dim days As Integer = CInt(DateDiff(DateInterval.Day, Date.Now, InspectionDue))
-        Return days
+        Return CInt(DateDiff(DateInterval.Day, Date.Now, InspectionDue))
     End Function
 
     ' Function to compute the number of weeks based on the start and end date using the DateDiff function for 7 days
@@ -1040,12 +1039,12 @@ Public Class SqlHelper
         Connection.Open()
 
         Dim Command As New SqlCommand(sql, Connection)
-        Dim JobId As String = CStr(CInt(Command.ExecuteScalar))
+        Dim serviceItemId As Integer = CInt(Command.ExecuteScalar)
         Command.Dispose()
         Connection.Close()
         Connection.Dispose()
 
-        Return CInt(JobId)
+        Return serviceItemId
     End Function
 
 End Class

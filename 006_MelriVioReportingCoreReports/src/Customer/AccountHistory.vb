@@ -115,10 +115,10 @@ Namespace Customer
 
             ' DirectCast holds because the ParameterControl getter only ever creates an
             ' AccountHistoryParameterUserControl.
-            Dim param1 As AccountHistoryParameterUserControl = DirectCast(Me.ParameterControl, AccountHistoryParameterUserControl)
+            Dim parameters As AccountHistoryParameterUserControl = DirectCast(Me.ParameterControl, AccountHistoryParameterUserControl)
 
-            Dim startDate As DateTime = param1.StartDate
-            Dim endDate As DateTime = param1.EndDate
+            Dim startDate As DateTime = parameters.StartDate
+            Dim endDate As DateTime = parameters.EndDate
 
             'step 0:  get current balance forward 
             Dim sql As String = String.Empty
@@ -134,7 +134,7 @@ Namespace Customer
 
             ' This one display name fills the description, type, method and reference columns of
             ' the BF row.
-            Dim txnTypeList As String = TransactionTypeWrapper.GetItem(TransactionTypeKind.BalanceForward).DisplayName
+            Dim balanceForwardName As String = TransactionTypeWrapper.GetItem(TransactionTypeKind.BalanceForward).DisplayName
             Dim reader As SqlClient.SqlDataReader = helper.GetReader(sql)
             ' With no transactions up to the start date the query returns no rows, and the report
             ' gets no BF row.
@@ -149,14 +149,14 @@ Namespace Customer
                         r.Item("OrderHeaderID") = 0
                         r.Item("TransactionCode") = "BF"
                         r.Item("CustomerID") = Me.CustomerId
-                        r.Item("ServiceDescription") = txnTypeList
+                        r.Item("ServiceDescription") = balanceForwardName
                         ' The BF row's date comes from a separate helper query, not from the
                         ' summed transactions.
                         r.Item("TransactionDate") = helper.GetCustomerBalanceForwardDate(Me.CustomerId, startDate)
-                        r.Item("TransactionType") = txnTypeList
+                        r.Item("TransactionType") = balanceForwardName
                         r.Item("Amount") = SqlWrapper.Field2Curr(reader.Item("BalanceForward"))
-                        r.Item("MethodOfPayment") = txnTypeList
-                        r.Item("Reference") = txnTypeList
+                        r.Item("MethodOfPayment") = balanceForwardName
+                        r.Item("Reference") = balanceForwardName
                         r.Item("FirstName") = SqlWrapper.Field2Str(reader.Item("FirstName"))
                         r.Item("LastName") = SqlWrapper.Field2Str(reader.Item("LastName"))
                         Me.Data.Rows.Add(r)
@@ -327,14 +327,12 @@ Namespace Customer
 
         Protected Overrides Sub SetCustomReportFields()
             'Set CustomerHistory filter fields on the report
-            Dim param1 As AccountHistoryParameterUserControl = DirectCast(Me.ParameterControl, AccountHistoryParameterUserControl)
-            Dim startDate As DateTime = param1.StartDate
-            Dim endDate As DateTime = param1.EndDate
+            Dim parameters As AccountHistoryParameterUserControl = DirectCast(Me.ParameterControl, AccountHistoryParameterUserControl)
 
             ' The report definition must hold a TextObject named txtReportInfo. It shows text such
             ' as "Start: <start>, End: <end>".
             Dim reportInfo As TextObject = DirectCast(Me.Report.ReportDefinition.ReportObjects("txtReportInfo"), TextObject)
-            reportInfo.Text = param1.SelectedFilterDescription
+            reportInfo.Text = parameters.SelectedFilterDescription
 
         End Sub
 

@@ -367,8 +367,8 @@ Namespace Management
             commandText += "WHERE     (SiteID = " & CStr(SiteId) & ") "
             ' The range runs from the start of the first day to the end of the last, both
             ' inclusive, so equal start and end dates cover one whole day.
-            commandText += String.Format("AND (TransactionDate >= {0}) ", CStr(StartOfDay(StartDate).ToSqlDateTime))
-            commandText += String.Format("AND (TransactionDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
+            commandText += String.Format("AND (TransactionDate >= {0}) ", StartOfDay(StartDate).ToSqlDateTime)
+            commandText += String.Format("AND (TransactionDate <= {0}) ", EndOfDay(EndDate).ToSqlDateTime)
 
             Dim helper As SqlHelper = New SqlHelper(ConnectionString, SiteId)
             reader = helper.GetReader(commandText)
@@ -421,8 +421,8 @@ Namespace Management
             ' Only interest and prepayment receipt transactions count as collections here.
             commandText += String.Format("WHERE     (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {GetId(TransactionTypeKind.Interest), GetId(TransactionTypeKind.PrepaymentReceipt)}))
             commandText += " AND     (TransactionArHeader.SiteID = " & CStr(SiteId) & ") "
-            commandText += String.Format("AND (TransactionArHeader.TransactionDate >= {0}) ", CStr(StartOfDay(StartDate).ToSqlDateTime))
-            commandText += String.Format("AND (TransactionArHeader.TransactionDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
+            commandText += String.Format("AND (TransactionArHeader.TransactionDate >= {0}) ", StartOfDay(StartDate).ToSqlDateTime)
+            commandText += String.Format("AND (TransactionArHeader.TransactionDate <= {0}) ", EndOfDay(EndDate).ToSqlDateTime)
 
             Dim sqlConnect As New SqlConnection(ConnectionString)
             Dim adapter As New SqlDataAdapter(commandText, sqlConnect)
@@ -454,8 +454,8 @@ Namespace Management
             commandText += "TransactionTypes ON TransactionArHeader.TransactionTypeId = TransactionTypes.Id "
             ' Only charge transactions are listed.
             commandText += String.Format("WHERE     (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {GetId(TransactionTypeKind.Charge)}))
-            commandText += String.Format("AND (TransactionArHeader.TransactionDate >= {0}) ", CStr(StartOfDay(StartDate).ToSqlDateTime))
-            commandText += String.Format("AND (TransactionArHeader.TransactionDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
+            commandText += String.Format("AND (TransactionArHeader.TransactionDate >= {0}) ", StartOfDay(StartDate).ToSqlDateTime)
+            commandText += String.Format("AND (TransactionArHeader.TransactionDate <= {0}) ", EndOfDay(EndDate).ToSqlDateTime)
 
             Dim sqlConnect As New SqlConnection(ConnectionString)
             Dim adapter As New SqlDataAdapter(commandText, sqlConnect)
@@ -483,8 +483,8 @@ Namespace Management
             ' together under a null description.
             commandText += "LabourItems ON OrderDetailServiceLabour.LabourItemId = LabourItems.Id "
             commandText += "WHERE     (OrderHeader.SiteID = " & CStr(SiteId) & ") "
-            commandText += String.Format("AND (OrderHeader.DocumentDate >= {0}) ", CStr(StartOfDay(StartDate).ToSqlDateTime))
-            commandText += String.Format("AND (OrderHeader.DocumentDate <= {0}) ", CStr(EndOfDay(EndDate).ToSqlDateTime))
+            commandText += String.Format("AND (OrderHeader.DocumentDate >= {0}) ", StartOfDay(StartDate).ToSqlDateTime)
+            commandText += String.Format("AND (OrderHeader.DocumentDate <= {0}) ", EndOfDay(EndDate).ToSqlDateTime)
             ' The statuses go into the IN list as their integer values. Orders in any other status
             ' are left out of the labour totals.
             commandText += String.Format("AND (OrderHeader.StatusId in ({0})) ", String.Join(",", {CStr(CInt(OrderStatus.ClosedSale)), CStr(CInt(OrderStatus.InProgress)), CStr(CInt(OrderStatus.Scheduled)), CStr(CInt(OrderStatus.NoSale))}))

@@ -66,14 +66,14 @@ Namespace ServiceItem
 
             Dim sql As String = String.Empty
             Dim conn As SqlClient.SqlConnection
-            Dim adap As SqlClient.SqlDataAdapter
+            Dim adapter As SqlClient.SqlDataAdapter
 
             ' If no row has this Id, Data ends up with no rows, and nothing here checks for that.
             sql = "SELECT * FROM ServiceItems WHERE Id = " & ServiceItemId
             Me.Data = New DataTable("ServiceItems")
             conn = New SqlClient.SqlConnection(Me.ConnectionString)
-            adap = New SqlClient.SqlDataAdapter(sql, conn)
-            adap.Fill(Me.Data)
+            adapter = New SqlClient.SqlDataAdapter(sql, conn)
+            adapter.Fill(Me.Data)
             conn.Close()
             conn.Dispose()
 
@@ -86,24 +86,24 @@ Namespace ServiceItem
 
         Private Function BuildServiceItemHistoryDetail() As DataTable
             ' Columns are added as DocumentNumber, DocumentDate, Counter, Description, Units,
-            ' LineTotal; the variable numbers do not follow that order.
+            ' LineTotal.
             Dim mydatatable As New DataTable("ServiceItemHistory")
 
-            Dim dc5 As New DataColumn("DocumentNumber", GetType(System.String))
-            Dim dc6 As New DataColumn("DocumentDate", GetType(System.DateTime))
-            Dim dc0 As New DataColumn("Counter", GetType(System.Int32))
-            Dim dc1 As New DataColumn("Description", GetType(System.String))
-            Dim dc3 As New DataColumn("Units", GetType(System.Double))
-            Dim dc4 As New DataColumn("LineTotal", GetType(System.Double))
+            Dim documentNumberColumn As New DataColumn("DocumentNumber", GetType(System.String))
+            Dim documentDateColumn As New DataColumn("DocumentDate", GetType(System.DateTime))
+            Dim counterColumn As New DataColumn("Counter", GetType(System.Int32))
+            Dim descriptionColumn As New DataColumn("Description", GetType(System.String))
+            Dim unitsColumn As New DataColumn("Units", GetType(System.Double))
+            Dim lineTotalColumn As New DataColumn("LineTotal", GetType(System.Double))
 
 
             With mydatatable
-                .Columns.Add(dc5)
-                .Columns.Add(dc6)
-                .Columns.Add(dc0)
-                .Columns.Add(dc1)
-                .Columns.Add(dc3)
-                .Columns.Add(dc4)
+                .Columns.Add(documentNumberColumn)
+                .Columns.Add(documentDateColumn)
+                .Columns.Add(counterColumn)
+                .Columns.Add(descriptionColumn)
+                .Columns.Add(unitsColumn)
+                .Columns.Add(lineTotalColumn)
             End With
 
             Return mydatatable
