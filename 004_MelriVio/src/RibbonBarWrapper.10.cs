@@ -201,9 +201,9 @@ namespace MelriVio
                 if (_managementSalesCategoryListReportButton == null)
                 {
                     _managementSalesCategoryListReportButton = addButton(ManagementReportsGroup, Properties.Resources.ManagementSalesCategoryListButtonText);
-                    // All six report buttons use the same literal IconId. Changing it here alone
+                    // All six report buttons use ID_REPORT_ICON. Changing it here alone
                     // would make this button differ from the others.
-                    _managementSalesCategoryListReportButton.IconId = 3;
+                    _managementSalesCategoryListReportButton.IconId = ID_REPORT_ICON;
                     _managementSalesCategoryListReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     // Report buttons also get a tooltip from resources. A missing resource entry
                     // shows up here on first read, not at startup.
@@ -231,7 +231,7 @@ namespace MelriVio
                 if (_managementReconciliationReportButton == null)
                 {
                     _managementReconciliationReportButton = addButton(ManagementReportsGroup, Properties.Resources.ManagementReconciliationButtonText);
-                    _managementReconciliationReportButton.IconId = 3;
+                    _managementReconciliationReportButton.IconId = ID_REPORT_ICON;
                     _managementReconciliationReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _managementReconciliationReportButton.TooltipText = Properties.Resources.ManagementReconciliationReportDescription;
                 }
@@ -257,7 +257,7 @@ namespace MelriVio
                 if (_managementInspectionsDueReportButton == null)
                 {
                     _managementInspectionsDueReportButton = addButton(ManagementReportsGroup, Properties.Resources.ManagementInspectionsDueButtonText);
-                    _managementInspectionsDueReportButton.IconId = 3;
+                    _managementInspectionsDueReportButton.IconId = ID_REPORT_ICON;
                     _managementInspectionsDueReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _managementInspectionsDueReportButton.TooltipText = Properties.Resources.ManagementInspectionsDueReportDescription;
                 }
@@ -283,7 +283,7 @@ namespace MelriVio
                 if (_managementLabourCodeListReportButton == null)
                 {
                     _managementLabourCodeListReportButton = addButton(ManagementReportsGroup, Properties.Resources.ManagementLabourCodeListButtonText);
-                    _managementLabourCodeListReportButton.IconId = 3;
+                    _managementLabourCodeListReportButton.IconId = ID_REPORT_ICON;
                     _managementLabourCodeListReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _managementLabourCodeListReportButton.TooltipText = Properties.Resources.ManagementLabourCodeListReportDescription;
                 }
@@ -309,7 +309,7 @@ namespace MelriVio
                 if (_managementUnresolvedAttentionItemsReportButton == null)
                 {
                     _managementUnresolvedAttentionItemsReportButton = addButton(ManagementReportsGroup, Properties.Resources.ManagementUnresolvedAttentionItemsButtonText);
-                    _managementUnresolvedAttentionItemsReportButton.IconId = 3;
+                    _managementUnresolvedAttentionItemsReportButton.IconId = ID_REPORT_ICON;
                     _managementUnresolvedAttentionItemsReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _managementUnresolvedAttentionItemsReportButton.TooltipText = Properties.Resources.ManagementUnresolvedAttentionItemsReportDescription;
                 }
@@ -335,7 +335,7 @@ namespace MelriVio
                 if (_managementVoidsReportButton == null)
                 {
                     _managementVoidsReportButton = addButton(ManagementReportsGroup, Properties.Resources.ManagementVoidsButtonText);
-                    _managementVoidsReportButton.IconId = 3;
+                    _managementVoidsReportButton.IconId = ID_REPORT_ICON;
                     _managementVoidsReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _managementVoidsReportButton.TooltipText = Properties.Resources.ManagementVoidsReportDescription;
                 }
@@ -456,8 +456,7 @@ namespace MelriVio
         }
 
         /// <summary>
-        /// The Delete button uses a literal IconId where its neighbours use named constants. Keep
-        /// that in mind when reordering icons.
+        /// The Delete button uses ID_DELETE_ICON, a named constant like its neighbours.
         /// </summary>
         public CommandBarButton DeleteEntityButton 
         {
@@ -467,7 +466,7 @@ namespace MelriVio
                 if (_deleteEntityButton == null)
                 {
                     _deleteEntityButton = addButton(ActionsEntityGroup, Properties.Resources.DeleteButtonText);
-                    _deleteEntityButton.IconId = 9;
+                    _deleteEntityButton.IconId = ID_DELETE_ICON;
                     _deleteEntityButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
 

@@ -170,7 +170,7 @@ namespace MelriVio
                     // CommandBar.
                     CommandBarGalleryItems statusItems = CommandBar.CreateGalleryItems(nextControlId);
                     statusItems.ItemWidth = 0;
-                    statusItems.ItemHeight = ID_FIND_SMALL_ICON;
+                    statusItems.ItemHeight = 17;
                     // The insertion order of these four items fixes the ListIndex positions that
                     // AppointmentShowAsValue maps in both directions. Keep the two in step when
                     // adding or reordering statuses.
@@ -179,10 +179,9 @@ namespace MelriVio
                     statusItems.AddItem((int)AppointmentBusyStatus.Busy, Appointment.GetStatusDescription(AppointmentBusyStatus.Busy));
                     statusItems.AddItem((int)AppointmentBusyStatus.OutOfOffice, Appointment.GetStatusDescription(AppointmentBusyStatus.OutOfOffice));
 
-                    // The control type passed here comes from an icon constant cast to
-                    // XTPControlType. The cast to CommandBarGallery relies on that value producing
-                    // a gallery control.
-                    CommandBarGallery statusGallery = (CommandBarGallery)popup.Controls.Add((XTPControlType)ID_PRINT_ICON, nextControlId, "", -1, false);
+                    // The cast to CommandBarGallery relies on xtpControlGallery producing a
+                    // gallery control.
+                    CommandBarGallery statusGallery = (CommandBarGallery)popup.Controls.Add(XTPControlType.xtpControlGallery, nextControlId, "", -1, false);
                     statusGallery.Width = 120;
                     // Width matches the combo box width of 120 so the dropdown lines up under it.
                     statusGallery.Height = 68;
@@ -441,7 +440,6 @@ namespace MelriVio
                 // The system button is added to the ribbon once, then reused on every later read.
                 if (controlFile == null)
                 {
-                    controlFile = null;
                     controlFile = this.RibbonBar.AddSystemButton();
                 }
 

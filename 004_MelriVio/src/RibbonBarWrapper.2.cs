@@ -17,22 +17,21 @@ namespace MelriVio
         /// </summary>
         private void loadIcons()
         {
-            // Id 1 is the refresh arrow, which RefreshOrdersButton uses by number. Changing the
-            // number here means changing it there as well.
-            AddIcon(Resources._112_RefreshArrow_Blue_32x32_72, 1);
-            AddIcon(Resources.base_binoculars_32, 2);
-            AddIcon(Resources.PrintEntireDocument, 3);
+            // ID_REFRESH_ICON is the refresh arrow, which RefreshOrdersButton also uses.
+            AddIcon(Resources._112_RefreshArrow_Blue_32x32_72, ID_REFRESH_ICON);
+            AddIcon(Resources.base_binoculars_32, ID_FIND_ICON);
+            AddIcon(Resources.PrintEntireDocument, ID_REPORT_ICON);
             // Ids 4 and 5 are registered out of numeric order. The order here only affects the
             // order of registration, because lookup is by id.
-            AddIcon(Resources.base_calendar_32, 5);
-            AddIcon(Resources.List, 4);
-            AddIcon(Resources.Filter2HS, 6);
-            AddIcon(Resources.GoToNextHS, 7);
+            AddIcon(Resources.base_calendar_32, ID_CALENDAR_ICON);
+            AddIcon(Resources.List, ID_LIST_ICON);
+            AddIcon(Resources.Filter2HS, ID_FILTER_SMALL_ICON);
+            AddIcon(Resources.GoToNextHS, ID_GOTO_SMALL_ICON);
             AddIcon(Resources.Cursor_16x16, ID_CURSOR_ICON);
             AddIcon(Resources.ProtectFormHS, ID_LOCK_SMALL_ICON);
-            // Id 8 is the folder icon, which OpenOrderButton uses by number.
-            AddIcon(Resources.Folder, 8);
-            AddIcon(Resources.Delete_black_32x32, 9);
+            // ID_OPEN_ICON is the folder icon, which OpenOrderButton also uses.
+            AddIcon(Resources.Folder, ID_OPEN_ICON);
+            AddIcon(Resources.Delete_black_32x32, ID_DELETE_ICON);
             AddIcon(Resources.Print_32x32, ID_PRINT_ICON);
             // The result of Combine on the two bitmaps is registered as a single icon under one
             // id.
@@ -321,7 +320,7 @@ namespace MelriVio
                     // configured.
                     _homeSearchComboBox = addComboBox(HomeActionGroup, "Search:");
                     _homeSearchComboBox.DropDownListStyle = true;
-                    _homeSearchComboBox.Width = ID_NEW_CUSTOMER_ICON;
+                    _homeSearchComboBox.Width = 200;
                 }
                 return _homeSearchComboBox;
             }
@@ -442,8 +441,8 @@ namespace MelriVio
                 if (_openOrderButton == null)
                 {
                     _openOrderButton = addButton(CommonOrdersGroup, Resources.OpenButtonText);
-                    // This is a literal icon id that matches the folder registered in loadIcons.
-                    _openOrderButton.IconId = 8;
+                    // ID_OPEN_ICON is the folder registered in loadIcons.
+                    _openOrderButton.IconId = ID_OPEN_ICON;
                 }
                 return _openOrderButton;
             }
@@ -469,9 +468,8 @@ namespace MelriVio
                 if (_refreshOrdersButton == null)
                 {
                     _refreshOrdersButton = addButton(CommonOrdersGroup, Resources.RefreshButtonText);
-                    // This is a literal icon id that matches the refresh arrow registered in
-                    // loadIcons.
-                    _refreshOrdersButton.IconId = 1;
+                    // ID_REFRESH_ICON is the refresh arrow registered in loadIcons.
+                    _refreshOrdersButton.IconId = ID_REFRESH_ICON;
                 }
                 return _refreshOrdersButton;
             }

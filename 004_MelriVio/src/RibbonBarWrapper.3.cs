@@ -230,10 +230,10 @@ namespace MelriVio {
         public CommandBarButton DisplayOrdersShowAllButton {
             get {
                 if (_displayOrdersShowAllButton == null) {
-                    // The display buttons use literal icon ids instead of the ID_ constants used
-                    // above. Every filter except Show All shares icon 6.
+                    // Every display filter except Show All shares ID_FILTER_SMALL_ICON. Show All
+                    // uses ID_LIST_ICON.
                     _displayOrdersShowAllButton = addButton(DisplayOrdersGroup, Properties.Resources.AllOrdersButtonText);
-                    _displayOrdersShowAllButton.IconId = 4;
+                    _displayOrdersShowAllButton.IconId = ID_LIST_ICON;
                     // Show All starts checked, so the list opens unfiltered. Nothing here clears
                     // the other display buttons; unchecking them when another filter is picked is
                     // up to the subscribers.
@@ -255,7 +255,7 @@ namespace MelriVio {
             get {
                 if (_displayOrdersShowWipButton == null) {
                     _displayOrdersShowWipButton = addButton(DisplayOrdersGroup, Properties.Resources.WIPOrdersButtonText);
-                    _displayOrdersShowWipButton.IconId = 6;
+                    _displayOrdersShowWipButton.IconId = ID_FILTER_SMALL_ICON;
                 }
 
                 return _displayOrdersShowWipButton;
@@ -273,7 +273,7 @@ namespace MelriVio {
             get {
                 if (_displayOrdersShowInvoicedButton == null) {
                     _displayOrdersShowInvoicedButton = addButton(DisplayOrdersGroup, Properties.Resources.InvoicedOrdersButtonText);
-                    _displayOrdersShowInvoicedButton.IconId = 6;
+                    _displayOrdersShowInvoicedButton.IconId = ID_FILTER_SMALL_ICON;
                 }
 
                 return _displayOrdersShowInvoicedButton;
@@ -291,7 +291,7 @@ namespace MelriVio {
             get {
                 if (_displayOrdersShowVoidedButton == null) {
                     _displayOrdersShowVoidedButton = addButton(DisplayOrdersGroup, Properties.Resources.VoidedOrdersButtonText);
-                    _displayOrdersShowVoidedButton.IconId = 6;
+                    _displayOrdersShowVoidedButton.IconId = ID_FILTER_SMALL_ICON;
                 }
 
                 return _displayOrdersShowVoidedButton;
@@ -309,7 +309,7 @@ namespace MelriVio {
             get {
                 if (_displayEstimatesShowOpenButton == null) {
                     _displayEstimatesShowOpenButton = addButton(DisplayOrdersGroup, Properties.Resources.OpenButtonText);
-                    _displayEstimatesShowOpenButton.IconId = 6;
+                    _displayEstimatesShowOpenButton.IconId = ID_FILTER_SMALL_ICON;
                 }
 
                 return _displayEstimatesShowOpenButton;
@@ -327,7 +327,7 @@ namespace MelriVio {
             get {
                 if (_displayEstimatesShowConvertedButton == null) {
                     _displayEstimatesShowConvertedButton = addButton(DisplayOrdersGroup, Properties.Resources.ConvertedEstimatesButtonText);
-                    _displayEstimatesShowConvertedButton.IconId = 6;
+                    _displayEstimatesShowConvertedButton.IconId = ID_FILTER_SMALL_ICON;
                 }
 
                 return _displayEstimatesShowConvertedButton;
@@ -345,7 +345,7 @@ namespace MelriVio {
             get {
                 if (_displayEstimatesShowCancelledButton == null) {
                     _displayEstimatesShowCancelledButton = addButton(DisplayOrdersGroup, Properties.Resources.CancelledEstimatesButtonText);
-                    _displayEstimatesShowCancelledButton.IconId = 6;
+                    _displayEstimatesShowCancelledButton.IconId = ID_FILTER_SMALL_ICON;
                 }
 
                 return _displayEstimatesShowCancelledButton;
@@ -373,7 +373,7 @@ namespace MelriVio {
             get {
                 if (_findOrderButton == null) {
                     _findOrderButton = addButton(FindOrdersGroup, Properties.Resources.FindButtonText);
-                    _findOrderButton.IconId = 2;
+                    _findOrderButton.IconId = ID_FIND_ICON;
                 }
 
                 return _findOrderButton;
@@ -391,7 +391,7 @@ namespace MelriVio {
             get {
                 if (_goToOrderButton == null) {
                     _goToOrderButton = addButton(FindOrdersGroup, Properties.Resources.GoToButtonText);
-                    _goToOrderButton.IconId = 7;
+                    _goToOrderButton.IconId = ID_GOTO_SMALL_ICON;
                 }
 
                 return _goToOrderButton;

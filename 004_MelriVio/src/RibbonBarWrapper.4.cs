@@ -248,7 +248,7 @@ namespace MelriVio
 			{
 				if ( _openCustomerButton == null ) {
 					_openCustomerButton = addButton ( CommonCustomersGroup, Resources.OpenButtonText );
-					_openCustomerButton.IconId = 8;
+					_openCustomerButton.IconId = ID_OPEN_ICON;
 				}
 				return _openCustomerButton;
 			}
@@ -273,7 +273,7 @@ namespace MelriVio
 			{
 				if ( _deleteCustomerButton == null ) {
 					_deleteCustomerButton = addButton ( CommonCustomersGroup, Resources.DeleteButtonText );
-					_deleteCustomerButton.IconId = 9;
+					_deleteCustomerButton.IconId = ID_DELETE_ICON;
 					_deleteCustomerButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
 				}
 				return _deleteCustomerButton;
@@ -299,7 +299,7 @@ namespace MelriVio
 			{
 				if ( _refreshCustomersButton == null ) {
 					_refreshCustomersButton = addButton ( CommonCustomersGroup, Resources.RefreshButtonText );
-					_refreshCustomersButton.IconId = 1;
+					_refreshCustomersButton.IconId = ID_REFRESH_ICON;
 				}
 				return _refreshCustomersButton;
 			}
@@ -405,7 +405,7 @@ namespace MelriVio
 		}
 
 		/// <summary>
-		/// All three display filter buttons share IconId 6. They can be told apart only by caption.
+		/// All three display filter buttons share ID_FILTER_SMALL_ICON. They can be told apart only by caption.
 		/// </summary>
 		public CommandBarButton DisplayCustomersShowAllButton
 		{
@@ -413,7 +413,7 @@ namespace MelriVio
 			{
 				if ( _displayCustomersShowAllButton == null ) {
 					_displayCustomersShowAllButton = addButton ( DisplayCustomersGroup, Resources.AllButtonText );
-					_displayCustomersShowAllButton.IconId = 6;
+					_displayCustomersShowAllButton.IconId = ID_FILTER_SMALL_ICON;
 				}
 				return _displayCustomersShowAllButton;
 			}
@@ -438,7 +438,7 @@ namespace MelriVio
 			{
 				if ( _displayCustomersShowActiveButton == null ) {
 					_displayCustomersShowActiveButton = addButton ( DisplayCustomersGroup, Resources.ActiveButtonText );
-					_displayCustomersShowActiveButton.IconId = 6;
+					_displayCustomersShowActiveButton.IconId = ID_FILTER_SMALL_ICON;
 				}
 				return _displayCustomersShowActiveButton;
 			}
@@ -467,7 +467,7 @@ namespace MelriVio
 			{
 				if ( _displayCustomersShowInactiveButton == null ) {
 					_displayCustomersShowInactiveButton = addButton ( DisplayCustomersGroup, Resources.InactiveButtonText );
-					_displayCustomersShowInactiveButton.IconId = 6;
+					_displayCustomersShowInactiveButton.IconId = ID_FILTER_SMALL_ICON;
 				}
 				return _displayCustomersShowInactiveButton;
 			}
@@ -502,7 +502,7 @@ namespace MelriVio
 		}
 
 		/// <summary>
-		/// The report buttons share IconId 3 and carry a tooltip taken from a resource description,
+		/// The report buttons share ID_REPORT_ICON and carry a tooltip taken from a resource description,
 		/// which the other customer buttons do not set.
 		/// </summary>
 		public CommandBarButton CustomerListReportButton
@@ -511,7 +511,7 @@ namespace MelriVio
 			{
 				if ( _customerListReportButton == null ) {
 					_customerListReportButton = addButton ( CustomerReportsGroup, Resources.CustomerListButtonText );
-					_customerListReportButton.IconId = 3;
+					_customerListReportButton.IconId = ID_REPORT_ICON;
 					_customerListReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
 					_customerListReportButton.TooltipText = Resources.CustomerListReportDescription;
 				}
@@ -538,7 +538,7 @@ namespace MelriVio
 			{
 				if ( _customerStatementReportButton == null ) {
 					_customerStatementReportButton = addButton ( CustomerReportsGroup, Resources.CustomerStatementsButtonText );
-					_customerStatementReportButton.IconId = 3;
+					_customerStatementReportButton.IconId = ID_REPORT_ICON;
 					_customerStatementReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
 					_customerStatementReportButton.TooltipText = Resources.CustomerStatementsReportDescription;
 				}
@@ -565,7 +565,7 @@ namespace MelriVio
 			{
 				if ( _customerChargesReportButton == null ) {
 					_customerChargesReportButton = addButton ( CustomerReportsGroup, Resources.CustomerChargesButtonText );
-					_customerChargesReportButton.IconId = 3;
+					_customerChargesReportButton.IconId = ID_REPORT_ICON;
 					_customerChargesReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
 					_customerChargesReportButton.TooltipText = Resources.CustomerChargesReportDescription;
 				}
@@ -596,7 +596,7 @@ namespace MelriVio
 			{
 				if ( _customerAccountHistoryReportButton == null ) {
 					_customerAccountHistoryReportButton = addButton ( CustomerReportsGroup, Resources.CustomerAccountHistoryButtonText );
-					_customerAccountHistoryReportButton.IconId = 3;
+					_customerAccountHistoryReportButton.IconId = ID_REPORT_ICON;
 					_customerAccountHistoryReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
 					_customerAccountHistoryReportButton.TooltipText = Resources.CustomerAccountHistoryReportDescription;
 				}

@@ -46,7 +46,7 @@ namespace MelriVio
                 {
                     _customerAgedListReportButton = addButton(this.CustomerReportsGroup,
                         Properties.Resources.CustomerAgedListButtonText);
-                    _customerAgedListReportButton.IconId = 3;
+                    _customerAgedListReportButton.IconId = ID_REPORT_ICON;
 
                     _customerAgedListReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _customerAgedListReportButton.TooltipText = Properties.Resources.CustomerAgedListReportDescription;
@@ -87,7 +87,7 @@ namespace MelriVio
                 {
                     _customerAccountStatementsReportPopup = addButtonPopUp(this.CustomerReportsGroup,
                         Properties.Resources.CustomerAccountStatementsButtonText);
-                    _customerAccountStatementsReportPopup.IconId = 3;
+                    _customerAccountStatementsReportPopup.IconId = ID_REPORT_ICON;
 
                     _customerAccountStatementsReportPopup.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _customerAccountStatementsReportPopup.TooltipText = Properties.Resources.CustomerAccountStatementsReportDescription;
@@ -175,7 +175,7 @@ namespace MelriVio
                 {
                     _customerCreditReportButton = addButton(this.CustomerReportsGroup,
                         Properties.Resources.CustomerCreditButtonText);
-                    _customerCreditReportButton.IconId = 3;
+                    _customerCreditReportButton.IconId = ID_REPORT_ICON;
 
                     _customerCreditReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _customerCreditReportButton.TooltipText = Properties.Resources.CustomerCreditReportDescription;
@@ -213,7 +213,7 @@ namespace MelriVio
                 {
                     _customerOutstandingChargeListButton = addButton(this.CustomerReportsGroup,
                         Properties.Resources.CustomerOutstandingChargeListButton);
-                    _customerOutstandingChargeListButton.IconId = 3;
+                    _customerOutstandingChargeListButton.IconId = ID_REPORT_ICON;
 
                     _customerOutstandingChargeListButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _customerOutstandingChargeListButton.TooltipText = Properties.Resources.CustomerOutstandingChargeListDescription;
@@ -279,7 +279,7 @@ namespace MelriVio
                 {
                     _findCustomerButton = addButton(this.FindCustomersGroup,
                         Properties.Resources.FindButtonText);
-                    _findCustomerButton.IconId = 2;
+                    _findCustomerButton.IconId = ID_FIND_ICON;
                 }
                 return _findCustomerButton;
             }
@@ -309,7 +309,7 @@ namespace MelriVio
                 {
                     _goToCustomerButton = addButton(this.FindCustomersGroup,
                         Properties.Resources.GoToButtonText);
-                    _goToCustomerButton.IconId = 7;
+                    _goToCustomerButton.IconId = ID_GOTO_SMALL_ICON;
                 }
                 return _goToCustomerButton;
             }
@@ -600,7 +600,7 @@ namespace MelriVio
                 {
                     _deleteCustomerAppointmentButton = addButton(this.AppointmentsCustomersGroup,
                         Properties.Resources.DeleteButtonText);
-                    _deleteCustomerAppointmentButton.IconId = 9;
+                    _deleteCustomerAppointmentButton.IconId = ID_DELETE_ICON;
                     _deleteCustomerAppointmentButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
                 return _deleteCustomerAppointmentButton;
@@ -635,7 +635,7 @@ namespace MelriVio
                 {
                     _refreshAppointmentsButton = addButton(this.AppointmentsCustomersGroup,
                         Properties.Resources.RefreshButtonText);
-                    _refreshAppointmentsButton.IconId = 1;
+                    _refreshAppointmentsButton.IconId = ID_REFRESH_ICON;
                 }
                 return _refreshAppointmentsButton;
             }

@@ -5,10 +5,6 @@ using System.Security.Cryptography;
 using log4net;
 using MelriVio.Properties;
 
-using SW = MelriVio;
-using SWC = MelriVio.Core;
-using SWCR = MelriVio.Reporting.CoreReports;
-
 namespace MelriVio
 {
   /// <summary>
@@ -31,7 +27,7 @@ namespace MelriVio
           // the first reads decides the layout.
           _refreshStockItemsButton = addButton(CommonStockItemsGroup, Resources.RefreshButtonText);
 
-          _refreshStockItemsButton.IconId = 1;
+          _refreshStockItemsButton.IconId = ID_REFRESH_ICON;
         }
 
         return _refreshStockItemsButton;
@@ -92,7 +88,7 @@ namespace MelriVio
         {
           _displayStockItemsShowAllButton = addButton(DisplayStockItemsGroup, Resources.AllButtonText);
 
-          _displayStockItemsShowAllButton.IconId = 6;
+          _displayStockItemsShowAllButton.IconId = ID_FILTER_SMALL_ICON;
         }
 
         return _displayStockItemsShowAllButton;
@@ -119,7 +115,7 @@ namespace MelriVio
         {
           _displayStockItemsShowActiveButton = addButton(DisplayStockItemsGroup, Resources.ActiveButtonText);
 
-          _displayStockItemsShowActiveButton.IconId = 6;
+          _displayStockItemsShowActiveButton.IconId = ID_FILTER_SMALL_ICON;
         }
 
         return _displayStockItemsShowActiveButton;
@@ -146,7 +142,7 @@ namespace MelriVio
         {
           _displayStockItemsShowInactiveButton = addButton(DisplayStockItemsGroup, Resources.InactiveButtonText);
 
-          _displayStockItemsShowInactiveButton.IconId = 6;
+          _displayStockItemsShowInactiveButton.IconId = ID_FILTER_SMALL_ICON;
         }
 
         return _displayStockItemsShowInactiveButton;
@@ -194,7 +190,7 @@ namespace MelriVio
         {
           _stockPriceBookReportButton = addButton(StockReportsGroup, Resources.StockPriceBookButtonText);
 
-          _stockPriceBookReportButton.IconId = 3;
+          _stockPriceBookReportButton.IconId = ID_REPORT_ICON;
           _stockPriceBookReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
           _stockPriceBookReportButton.TooltipText = Resources.StockPriceBookReportDescription;
         }
@@ -223,7 +219,7 @@ namespace MelriVio
         {
           _stockGrossMarginReportButton = addButton(StockReportsGroup, Resources.StockGrossMarginButtonText);
 
-          _stockGrossMarginReportButton.IconId = 3;
+          _stockGrossMarginReportButton.IconId = ID_REPORT_ICON;
           _stockGrossMarginReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
           _stockGrossMarginReportButton.TooltipText = Resources.StockGrossMarginReportDescription;
         }
@@ -252,7 +248,7 @@ namespace MelriVio
         {
           _stockLocationListReportButton = addButton(StockReportsGroup, Resources.StockLocationListButtonText);
 
-          _stockLocationListReportButton.IconId = 3;
+          _stockLocationListReportButton.IconId = ID_REPORT_ICON;
           _stockLocationListReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
           _stockLocationListReportButton.TooltipText = Resources.StockLocationListReportDescription;
         }
@@ -285,7 +281,7 @@ namespace MelriVio
         {
           _stockSalesHistoryCategoryListReportButton = addButton(StockReportsGroup, Resources.StockSalesHistoryReportButtonText);
 
-          _stockSalesHistoryCategoryListReportButton.IconId = 3;
+          _stockSalesHistoryCategoryListReportButton.IconId = ID_REPORT_ICON;
           _stockSalesHistoryCategoryListReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
           _stockSalesHistoryCategoryListReportButton.TooltipText = Resources.StockSalesHistoryReportDescription;
         }
@@ -314,7 +310,7 @@ namespace MelriVio
         {
           _stockSalesHistoryReportButton = addButton(StockReportsGroup, Resources.StockSalesHistoryReportButtonText);
 
-          _stockSalesHistoryReportButton.IconId = 3;
+          _stockSalesHistoryReportButton.IconId = ID_REPORT_ICON;
           _stockSalesHistoryReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
           _stockSalesHistoryReportButton.TooltipText = Resources.StockSalesHistoryReportDescription;
         }
@@ -360,7 +356,7 @@ namespace MelriVio
         {
           _findStockItemButton = addButton(FindStockItemsGroup, Resources.FindButtonText);
 
-          _findStockItemButton.IconId = 2;
+          _findStockItemButton.IconId = ID_FIND_ICON;
         }
 
         return _findStockItemButton;
@@ -387,7 +383,7 @@ namespace MelriVio
         {
           _goToStockItemButton = addButton(FindStockItemsGroup, Resources.GoToButtonText);
 
-          _goToStockItemButton.IconId = 7;
+          _goToStockItemButton.IconId = ID_GOTO_SMALL_ICON;
         }
 
         return _goToStockItemButton;
@@ -641,7 +637,7 @@ namespace MelriVio
         {
           _openServiceItemButton = addButton(CommonServiceGroup, Resources.OpenButtonText);
 
-          _openServiceItemButton.IconId = 8;
+          _openServiceItemButton.IconId = ID_OPEN_ICON;
         }
 
         return _openServiceItemButton;

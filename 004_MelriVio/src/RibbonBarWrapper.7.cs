@@ -43,7 +43,7 @@ namespace MelriVio
                     // Reading CommonServiceGroup here builds that group first if it does not exist
                     // yet, so the group always exists before its button is added.
                     _deleteServiceItemButton = addButton(CommonServiceGroup, Properties.Resources.DeleteButtonText);
-                    _deleteServiceItemButton.IconId = 9;
+                    _deleteServiceItemButton.IconId = ID_DELETE_ICON;
                     _deleteServiceItemButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
                 return _deleteServiceItemButton;
@@ -80,7 +80,7 @@ namespace MelriVio
                     _refreshServiceButton = addButton(CommonServiceGroup, Properties.Resources.RefreshButtonText);
                     // Uses the same icon as RefreshOtherButton, so both refresh buttons look alike
                     // on the two tabs.
-                    _refreshServiceButton.IconId = 1;
+                    _refreshServiceButton.IconId = ID_REFRESH_ICON;
                 }
                 return _refreshServiceButton;
             }
@@ -127,9 +127,9 @@ namespace MelriVio
                 if (_displayServiceItemsShowAllButton == null)
                 {
                     _displayServiceItemsShowAllButton = addButton(DisplayServiceItemsGroup, Properties.Resources.AllButtonText);
-                    // Show all, active and inactive all use icon 6, so only their captions tell
-                    // them apart.
-                    _displayServiceItemsShowAllButton.IconId = 6;
+                    // Show all, active and inactive all use ID_FILTER_SMALL_ICON, so only their
+                    // captions tell them apart.
+                    _displayServiceItemsShowAllButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayServiceItemsShowAllButton;
             }
@@ -155,7 +155,7 @@ namespace MelriVio
                 if (_displayServiceItemsShowActiveButton == null)
                 {
                     _displayServiceItemsShowActiveButton = addButton(DisplayServiceItemsGroup, Properties.Resources.ActiveButtonText);
-                    _displayServiceItemsShowActiveButton.IconId = 6;
+                    _displayServiceItemsShowActiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayServiceItemsShowActiveButton;
             }
@@ -181,7 +181,7 @@ namespace MelriVio
                 if (_displayServiceItemsShowInactiveButton == null)
                 {
                     _displayServiceItemsShowInactiveButton = addButton(DisplayServiceItemsGroup, Properties.Resources.InactiveButtonText);
-                    _displayServiceItemsShowInactiveButton.IconId = 6;
+                    _displayServiceItemsShowInactiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayServiceItemsShowInactiveButton;
             }
@@ -225,7 +225,7 @@ namespace MelriVio
                 if (_serviceHistoryReportButton == null)
                 {
                     _serviceHistoryReportButton = addButton(LabourReportsGroup, Properties.Resources.ServiceHistoryButtonText);
-                    _serviceHistoryReportButton.IconId = 3;
+                    _serviceHistoryReportButton.IconId = ID_REPORT_ICON;
                     _serviceHistoryReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     // Only this button gets a tooltip. The others in this file show just their
                     // caption.
@@ -273,7 +273,7 @@ namespace MelriVio
                 if (_findServiceItemButton == null)
                 {
                     _findServiceItemButton = addButton(FindServiceItemsGroup, Properties.Resources.FindButtonText);
-                    _findServiceItemButton.IconId = 2;
+                    _findServiceItemButton.IconId = ID_FIND_ICON;
                 }
                 return _findServiceItemButton;
             }
@@ -299,7 +299,7 @@ namespace MelriVio
                 if (_goToServiceItemButton == null)
                 {
                     _goToServiceItemButton = addButton(FindServiceItemsGroup, Properties.Resources.GoToButtonText);
-                    _goToServiceItemButton.IconId = 7;
+                    _goToServiceItemButton.IconId = ID_GOTO_SMALL_ICON;
                 }
                 return _goToServiceItemButton;
             }
@@ -527,7 +527,7 @@ namespace MelriVio
                 {
                     // Placed in CommonOtherGroup after any other-tab button that was read earlier.
                     _openOtherButton = addButton(CommonOtherGroup, Properties.Resources.OpenButtonText);
-                    _openOtherButton.IconId = 8;
+                    _openOtherButton.IconId = ID_OPEN_ICON;
                 }
                 return _openOtherButton;
             }
@@ -555,7 +555,7 @@ namespace MelriVio
                     _deleteOtherButton = addButton(CommonOtherGroup, Properties.Resources.DeleteButtonText);
                     // Same icon and style as DeleteServiceItemButton. Only the tab it sits on
                     // tells the two apart.
-                    _deleteOtherButton.IconId = 9;
+                    _deleteOtherButton.IconId = ID_DELETE_ICON;
                     _deleteOtherButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
                 return _deleteOtherButton;
@@ -583,7 +583,7 @@ namespace MelriVio
                 {
                     // Shares its caption and icon with RefreshServiceButton.
                     _refreshOtherButton = addButton(CommonOtherGroup, Properties.Resources.RefreshButtonText);
-                    _refreshOtherButton.IconId = 1;
+                    _refreshOtherButton.IconId = ID_REFRESH_ICON;
                 }
                 return _refreshOtherButton;
             }
@@ -629,7 +629,7 @@ namespace MelriVio
                     // Reading this builds OtherTab and DisplayOthersGroup first if they do not
                     // exist yet.
                     _displayOthersShowAllButton = addButton(DisplayOthersGroup, Properties.Resources.AllButtonText);
-                    _displayOthersShowAllButton.IconId = 6;
+                    _displayOthersShowAllButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayOthersShowAllButton;
             }

@@ -65,7 +65,7 @@ namespace MelriVio
                     // The Active and Inactive buttons share text resources with the technician
                     // display group; only the group passed in tells them apart.
                     _displayOthersShowActiveButton = addButton(DisplayOthersGroup, Properties.Resources.ActiveButtonText);
-                    _displayOthersShowActiveButton.IconId = 6;
+                    _displayOthersShowActiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayOthersShowActiveButton;
             }
@@ -82,7 +82,7 @@ namespace MelriVio
                 if (_displayOthersShowInactiveButton == null)
                 {
                     _displayOthersShowInactiveButton = addButton(DisplayOthersGroup, Properties.Resources.InactiveButtonText);
-                    _displayOthersShowInactiveButton.IconId = 6;
+                    _displayOthersShowInactiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayOthersShowInactiveButton;
             }
@@ -139,7 +139,7 @@ namespace MelriVio
                     _displayTechniciansShowActiveButton = addButton(DisplayTechniciansGroup, Properties.Resources.ActiveButtonText);
                     // All display buttons use the same icon, so the caption is the only visual
                     // difference between All, Active and Inactive.
-                    _displayTechniciansShowActiveButton.IconId = 6;
+                    _displayTechniciansShowActiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayTechniciansShowActiveButton;
             }
@@ -153,7 +153,7 @@ namespace MelriVio
                 if (_displayTechniciansShowInactiveButton == null)
                 {
                     _displayTechniciansShowInactiveButton = addButton(DisplayTechniciansGroup, Properties.Resources.InactiveButtonText);
-                    _displayTechniciansShowInactiveButton.IconId = 6;
+                    _displayTechniciansShowInactiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayTechniciansShowInactiveButton;
             }
@@ -187,7 +187,7 @@ namespace MelriVio
                     // Building this button also builds OtherReportsGroup and, through it,
                     // OtherTab.
                     _otherListReportButton = addButton(OtherReportsGroup, Properties.Resources.OtherListButtonText);
-                    _otherListReportButton.IconId = 3;
+                    _otherListReportButton.IconId = ID_REPORT_ICON;
                     // Caption below the icon gives this report button the large layout, unlike the
                     // small Find and Display buttons.
                     _otherListReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
@@ -234,7 +234,7 @@ namespace MelriVio
                     // Find, Go To, Select and Clear all land in the same group; their order in it
                     // follows the order the four getters are first read.
                     _findOtherItemButton = addButton(FindOtherItemsGroup, Properties.Resources.FindButtonText);
-                    _findOtherItemButton.IconId = 2;
+                    _findOtherItemButton.IconId = ID_FIND_ICON;
                 }
                 return _findOtherItemButton;
             }
@@ -264,7 +264,7 @@ namespace MelriVio
                     // Shares FindOtherItemsGroup with Find, so reading this first puts Go To ahead
                     // of Find.
                     _goToOtherItemButton = addButton(FindOtherItemsGroup, Properties.Resources.GoToButtonText);
-                    _goToOtherItemButton.IconId = 7;
+                    _goToOtherItemButton.IconId = ID_GOTO_SMALL_ICON;
                 }
                 return _goToOtherItemButton;
             }
@@ -482,7 +482,7 @@ namespace MelriVio
                     _openTechnicianButton = addButton(CommonTechnicianGroup, Properties.Resources.OpenButtonText);
                     // Open has no large style, so it shows in the compact layout next to the large
                     // New and Delete buttons.
-                    _openTechnicianButton.IconId = 8;
+                    _openTechnicianButton.IconId = ID_OPEN_ICON;
                 }
                 return _openTechnicianButton;
             }
@@ -508,7 +508,7 @@ namespace MelriVio
                 if (_deleteTechnicianButton == null)
                 {
                     _deleteTechnicianButton = addButton(CommonTechnicianGroup, Properties.Resources.DeleteButtonText);
-                    _deleteTechnicianButton.IconId = 9;
+                    _deleteTechnicianButton.IconId = ID_DELETE_ICON;
                     // Large layout to match the New button in this group.
                     _deleteTechnicianButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
@@ -538,7 +538,7 @@ namespace MelriVio
                     _refreshTechniciansButton = addButton(CommonTechnicianGroup, Properties.Resources.RefreshButtonText);
                     // Added to the same common group; its place there depends on when this getter
                     // is first read relative to New, Open and Delete.
-                    _refreshTechniciansButton.IconId = 1;
+                    _refreshTechniciansButton.IconId = ID_REFRESH_ICON;
                 }
                 return _refreshTechniciansButton;
             }
@@ -579,7 +579,7 @@ namespace MelriVio
                     // The All button uses a different text resource from the Active and Inactive
                     // buttons but the same icon.
                     _displayTechniciansShowAllButton = addButton(DisplayTechniciansGroup, Properties.Resources.AllButtonText);
-                    _displayTechniciansShowAllButton.IconId = 6;
+                    _displayTechniciansShowAllButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displayTechniciansShowAllButton;
             }
@@ -613,7 +613,7 @@ namespace MelriVio
                     // Building the report button also builds TechnicianReportsGroup and, if
                     // needed, TechnicianTab.
                     _technicianListReportButton = addButton(TechnicianReportsGroup, Properties.Resources.TechnicianListButtonText);
-                    _technicianListReportButton.IconId = 3;
+                    _technicianListReportButton.IconId = ID_REPORT_ICON;
                     _technicianListReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     // Only the technician list report sets a tooltip; the other-item list report
                     // leaves it at the control's default.

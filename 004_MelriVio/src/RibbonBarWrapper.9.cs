@@ -17,7 +17,7 @@ namespace MelriVio{
 		}
 
 		/// <summary>
-		/// Built on first read: the button is added to TechnicianReportsGroup with icon 3,
+		/// Built on first read: the button is added to TechnicianReportsGroup with ID_REPORT_ICON,
 		/// large-icon style and a tooltip. Assigning through the setter only replaces the cached
 		/// reference and adds nothing to the ribbon; assigning null makes the next read add another
 		/// button.
@@ -26,7 +26,7 @@ namespace MelriVio{
 			get{
 				if(_technicianEfficiencyReportButton==null){
 					_technicianEfficiencyReportButton = addButton(TechnicianReportsGroup, MelriVio.Properties.Resources.TechnicianEfficiencyButtonText);
-					_technicianEfficiencyReportButton.IconId = 3;
+					_technicianEfficiencyReportButton.IconId = ID_REPORT_ICON;
 					_technicianEfficiencyReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
 					_technicianEfficiencyReportButton.TooltipText = MelriVio.Properties.Resources.TechnicianEfficiencyReportDescription;
 				}
@@ -70,7 +70,7 @@ namespace MelriVio{
 			get{
 				if(_findTechnicianButton==null){
 					_findTechnicianButton = addButton(FindTechniciansGroup, MelriVio.Properties.Resources.FindButtonText);
-					_findTechnicianButton.IconId = 2;
+					_findTechnicianButton.IconId = ID_FIND_ICON;
 				}
 				return _findTechnicianButton;
 			}
@@ -92,7 +92,7 @@ namespace MelriVio{
 			get{
 				if(_goToTechnicianButton==null){
 					_goToTechnicianButton = addButton(FindTechniciansGroup, MelriVio.Properties.Resources.GoToButtonText);
-					_goToTechnicianButton.IconId = 7;
+					_goToTechnicianButton.IconId = ID_GOTO_SMALL_ICON;
 				}
 				return _goToTechnicianButton;
 			}

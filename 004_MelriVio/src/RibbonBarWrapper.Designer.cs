@@ -56,7 +56,7 @@ namespace MelriVio
                 if (null == _openSupplierButton)
                 {
                     _openSupplierButton = addButton(CommonSuppliersGroup, Resources.OpenButtonText);
-                    _openSupplierButton.IconId = 8;
+                    _openSupplierButton.IconId = ID_OPEN_ICON;
                 }
                 return _openSupplierButton;
             }
@@ -80,7 +80,7 @@ namespace MelriVio
                 if (null == _deleteSupplierButton)
                 {
                     _deleteSupplierButton = addButton(CommonSuppliersGroup, Resources.DeleteButtonText);
-                    _deleteSupplierButton.IconId = 9;
+                    _deleteSupplierButton.IconId = ID_DELETE_ICON;
                     _deleteSupplierButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
                 return _deleteSupplierButton;
@@ -105,7 +105,7 @@ namespace MelriVio
                 if (null == _refreshSuppliersButton)
                 {
                     _refreshSuppliersButton = addButton(CommonSuppliersGroup, Resources.RefreshButtonText);
-                    _refreshSuppliersButton.IconId = 1;
+                    _refreshSuppliersButton.IconId = ID_REFRESH_ICON;
                 }
                 return _refreshSuppliersButton;
             }
@@ -142,7 +142,7 @@ namespace MelriVio
                 if (null == _displaySuppliersShowAllButton)
                 {
                     _displaySuppliersShowAllButton = addButton(DisplaySuppliersGroup, Resources.AllButtonText);
-                    _displaySuppliersShowAllButton.IconId = 6;
+                    _displaySuppliersShowAllButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displaySuppliersShowAllButton;
             }
@@ -166,7 +166,7 @@ namespace MelriVio
                 if (null == _displaySuppliersShowActiveButton)
                 {
                     _displaySuppliersShowActiveButton = addButton(DisplaySuppliersGroup, Resources.ActiveButtonText);
-                    _displaySuppliersShowActiveButton.IconId = 6;
+                    _displaySuppliersShowActiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displaySuppliersShowActiveButton;
             }
@@ -190,7 +190,7 @@ namespace MelriVio
                 if (null == _displaySuppliersShowInactiveButton)
                 {
                     _displaySuppliersShowInactiveButton = addButton(DisplaySuppliersGroup, Resources.InactiveButtonText);
-                    _displaySuppliersShowInactiveButton.IconId = 6;
+                    _displaySuppliersShowInactiveButton.IconId = ID_FILTER_SMALL_ICON;
                 }
                 return _displaySuppliersShowInactiveButton;
             }
@@ -227,7 +227,7 @@ namespace MelriVio
                 if (null == _supplierListReportButton)
                 {
                     _supplierListReportButton = addButton(SupplierReportsGroup, Resources.SupplierListButtonText);
-                    _supplierListReportButton.IconId = 3;
+                    _supplierListReportButton.IconId = ID_REPORT_ICON;
                     _supplierListReportButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                     _supplierListReportButton.TooltipText = Resources.SupplierListReportDescription;
                 }
@@ -266,7 +266,7 @@ namespace MelriVio
                 if (null == _findSupplierButton)
                 {
                     _findSupplierButton = addButton(FindSuppliersGroup, Resources.FindButtonText);
-                    _findSupplierButton.IconId = 2;
+                    _findSupplierButton.IconId = ID_FIND_ICON;
                 }
                 return _findSupplierButton;
             }
@@ -290,7 +290,7 @@ namespace MelriVio
                 if (null == _goToSupplierButton)
                 {
                     _goToSupplierButton = addButton(FindSuppliersGroup, Resources.GoToButtonText);
-                    _goToSupplierButton.IconId = 7;
+                    _goToSupplierButton.IconId = ID_GOTO_SMALL_ICON;
                 }
                 return _goToSupplierButton;
             }
@@ -486,7 +486,7 @@ namespace MelriVio
                 if (null == _openStockItemButton)
                 {
                     _openStockItemButton = addButton(CommonStockItemsGroup, Resources.OpenButtonText);
-                    _openStockItemButton.IconId = 8;
+                    _openStockItemButton.IconId = ID_OPEN_ICON;
                 }
                 return _openStockItemButton;
             }
@@ -510,7 +510,7 @@ namespace MelriVio
                 if (null == _deleteStockItemButton)
                 {
                     _deleteStockItemButton = addButton(CommonStockItemsGroup, Resources.DeleteButtonText);
-                    _deleteStockItemButton.IconId = 9;
+                    _deleteStockItemButton.IconId = ID_DELETE_ICON;
                     _deleteStockItemButton.Style = XTPButtonStyle.xtpButtonIconAndCaptionBelow;
                 }
                 return _deleteStockItemButton;
