@@ -57,7 +57,7 @@ start_dotnet() {
 start() {
   start_mariadb || return 1
   start_dotnet sqlserver stubs/SqlServer/SqlServer.csproj "$SQLSERVER_PORT" "$SQLSERVER_PORT" \
-    --init 005_MelriVio/Database/MelriVio.sql --mariadb "Server=127.0.0.1;Port=$MARIADB_PORT;User ID=root" || return 1
+    --init MelriVio.Core/Database/MelriVio.sql --mariadb "Server=127.0.0.1;Port=$MARIADB_PORT;User ID=root" || return 1
   if [ -f "$ROOT/stubs/Services/Services.csproj" ]; then
     start_dotnet services stubs/Services/Services.csproj "${SERVICES_PORT:-8733}" "${SERVICES_PORT:-8733}" \
       --reports .services/error-reports || return 1

@@ -5,7 +5,7 @@ set -u
 source "$(dirname "$0")/common.sh"
 cd "$ROOT"
 install_deps || exit 1
-exe="$ROOT/004_MelriVio/src/bin/Debug/net48/MelriVio.exe"
+exe="$ROOT/MelriVio/src/bin/Debug/net48/MelriVio.exe"
 [ -f "$exe" ] || build_all || exit 1
 start_services || exit 1
 trap stop_services EXIT

@@ -1,4 +1,4 @@
-// Stand-in for the AxXtremeCommandBars wrapper: the frame event-argument classes 001's interop.cs names (compile-only).
+// Stand-in for the AxXtremeCommandBars wrapper: the frame event-argument classes the interop.cs in AxXtremeCommandBars/src names (compile-only).
 namespace AxXtremeCommandBars
 {
     public class _DCommandBarsFrameEvents_GetClientBordersWidthEvent { }

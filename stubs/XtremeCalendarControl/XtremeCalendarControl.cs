@@ -1,4 +1,4 @@
-// Stand-in for the rest of the XtremeCalendarControl type library: the types 002's interop sources name (compile-only),
+// Stand-in for the rest of the XtremeCalendarControl type library: the types the interop sources in XtremeCalendarControl/src name (compile-only),
 // plus CalendarGlobalSettingsClass, which the program uses.
 using System;
 

@@ -1,4 +1,4 @@
-// Stand-in for the rest of the XtremeShortcutBar type library: only the types 003's interop source names (compile-only).
+// Stand-in for the rest of the XtremeShortcutBar type library: only the types the interop source in XtremeShortcutBar/src names (compile-only).
 namespace XtremeShortcutBar
 {
     public interface ShortcutBarItem { }
@@ -22,7 +22,7 @@ namespace XtremeShortcutBar
     public interface ImageManagerIcons { }
     public interface ImageManagerIcon { }
 
-    // 003's Dispose() methods call Finalize() directly (CS0245); this part gives the call a method to bind to.
+    // The interop source's Dispose() methods call Finalize() directly (CS0245); this part gives the call a method to bind to.
     internal sealed partial class _DShortcutBarEvents_EventProvider { private void Finalize() { } }
     internal sealed partial class _DShortcutCaptionEvents_EventProvider { private void Finalize() { } }
 }
