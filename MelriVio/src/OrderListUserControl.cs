@@ -667,8 +667,6 @@ namespace MelriVio
                     OnCacheCountChanged();
                     listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
                     updateCount();
-
-                    index = Cache.Count - 1;
                 } else {
                     DataContext.Refresh(RefreshMode.OverwriteCurrentValues, order);
                     Cache[index] = DataContext.OrderHeaders.FirstOrDefault(p => p.Id == f.Id); ;
@@ -716,8 +714,6 @@ namespace MelriVio
                     OnCacheCountChanged();
                     listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
                     updateCount();
-
-                    index = Cache.Count - 1;
                 } else {
                     DataContext.Refresh(RefreshMode.OverwriteCurrentValues, order);
                     Cache[index] = DataContext.OrderHeaders.FirstOrDefault(p => p.Id == f.Id); ;

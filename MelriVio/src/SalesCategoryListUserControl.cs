@@ -374,7 +374,6 @@ namespace MelriVio
                     OnCacheCountChanged();
                     listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
                     updateCount();
-                    index = Cache.Count - 1;
                     return;
                 }
                 DataContext.Refresh(System.Data.Linq.RefreshMode.OverwriteCurrentValues, newEntity);

@@ -519,7 +519,6 @@ namespace MelriVio
 						OnCacheCountChanged();
 						this.listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
 						updateCount();
-						index = Cache.Count - 1;
 					}
 					else
 					{

@@ -558,7 +558,6 @@ namespace MelriVio
 					this.OnCacheCountChanged();
 					listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
 					this.updateCount();
-					index = Cache.Count - 1;
 				}
 				else
 				{

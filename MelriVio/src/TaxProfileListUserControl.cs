@@ -385,9 +385,6 @@ namespace MelriVio
 					OnCacheCountChanged();
 					listView.SetVirtualListSizeWithoutRefresh(Cache.Count);
 					updateCount();
-					// From here on the Deleted handler can remove this row, because index is no
-					// longer -1.
-					index = Cache.Count - 1; // Now we have a new current index. This will ensure we updte the new row.
 					return;
 				}
 				else
