@@ -95,7 +95,7 @@ Public Class AccountAgedList
         query += vbTab + "SUM(CASE WHEN TransactionDate BETWEEN {2} AND {1} THEN Amount ELSE 0 END) AS Zero, "
         query += vbTab + "SUM(CASE WHEN TransactionDate BETWEEN {4} AND {3} THEN Amount ELSE 0 END) AS Thirty, "
         query += vbTab + "SUM(CASE WHEN TransactionDate BETWEEN {6} AND {5} THEN Amount ELSE 0 END) AS Sixty, "
-        query += vbTab + "SUM(CASE WHEN TransactionDate < {7} THEN Amount ELSE 0 END) AS Ninety, "
+        query += vbTab + "SUM(CASE WHEN TransactionDate < {6} THEN Amount ELSE 0 END) AS Ninety, "
         query += vbTab + "SUM(Amount) AS Balance "
         query += "FROM "
         query += vbTab + "TransactionArHeader INNER JOIN "
@@ -131,7 +131,7 @@ Public Class AccountAgedList
         Dim NinetyTo As DateTime = SixtyFrom.AddSeconds(-1)
 
         ' With T = AsAt.EndOfDay: Zero covers T-30d to T, Thirty covers T-60d-1s to T-30d-1s,
-        ' Sixty covers T-90d-2s to T-60d-2s, and Ninety takes everything before T-90d-3s. These
+        ' Sixty covers T-90d-2s to T-60d-2s, and Ninety takes everything before T-90d-2s. These
         ' match the locals above.
         query = String.Format(query, Me.SiteId, ctrl.AsAt.EndOfDay.ToSqlDateTime, CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).ToSqlDateTime, CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1).ToSqlDateTime, CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1)).AddDays(-30).ToSqlDateTime, CDate(CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1))).AddDays(-30).AddSeconds(-1).ToSqlDateTime, CDate(CDate(CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1))).AddDays(-30).AddSeconds(-1)).AddDays(-30).ToSqlDateTime, CDate(CDate(CDate(CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1))).AddDays(-30).AddSeconds(-1)).AddDays(-30).AddSeconds(-1)).ToSqlDateTime)
 
