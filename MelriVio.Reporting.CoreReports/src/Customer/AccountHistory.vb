@@ -123,13 +123,13 @@ Namespace Customer
             'step 0:  get current balance forward 
             Dim sql As String = String.Empty
 
-            ' The balance forward sums every account transaction dated up to the StartOfDay of the
+            ' The balance forward sums every account transaction dated before the StartOfDay of the
             ' start date. Grouping by name gives one row per customer name pair.
             sql = "SELECT SUM(dbo.TransactionArHeader.Amount) AS BalanceForward, dbo.Customers.FirstName, dbo.Customers.LastName "
             sql &= "FROM dbo.TransactionArHeader INNER JOIN "
             sql &= "dbo.Customers ON dbo.TransactionArHeader.CustomerId = dbo.Customers.Id "
             sql &= String.Format("WHERE (Customers.SiteId = {0}) AND (CustomerId = {1}) ", Me.SiteId, Me.CustomerId)
-            sql &= String.Format("AND (TransactionDate <= {0}) ", startDate.StartOfDay.ToSqlDateTime)
+            sql &= String.Format("AND (TransactionDate < {0}) ", startDate.StartOfDay.ToSqlDateTime)
             sql &= "GROUP BY dbo.Customers.FirstName, dbo.Customers.LastName "
 
             ' This one display name fills the description, type, method and reference columns of
@@ -166,6 +166,7 @@ Namespace Customer
 
                 sql = String.Empty
             End If
+            reader.Close()
 
             sql = String.Empty
 
@@ -225,6 +226,7 @@ Namespace Customer
                     Me.Data.Rows.Add(r)
                 Loop
             End If
+            r1.Close()
 
 
             'step 3: retrieve pos payments (grouped by paymentTypeId, orderHeaderId)
@@ -313,11 +315,14 @@ Namespace Customer
                                     End If
                                 Loop
                             End If
+                            PosAmounts.Close()
                         Loop
                     End If
+                    orderinfo.Close()
 
                 Loop
             End If
+            orderids.Close()
 
             ' This runs only after all BF, AR and POS rows are added, so the base class sees the
             ' complete table.
