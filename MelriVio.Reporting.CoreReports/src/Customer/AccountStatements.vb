@@ -120,65 +120,67 @@ Public Class AccountStatements
             Sql += "ORDER BY LastName"
         End If
 
-        Dim dr As SqlClient.SqlDataReader = Db.GetReader(Sql)
+        Using dr As SqlClient.SqlDataReader = Db.GetReader(Sql)
 
-        If dr.HasRows Then
-            While (dr.Read())
-                Dim payments As Double
-                Sql = String.Empty
-                ' The right outer joins keep AR transactions that have no order or service item.
-                ' For those rows Make, Model and ModelYear come back null.
-                Sql += "SELECT     TransactionArHeader.Id, TransactionArHeader.Amount, TransactionArHeader.TransactionDate, TransactionArHeader.Reference, TransactionArHeader.CustomerId, "
-                Sql += "                      ServiceItems.Make, ServiceItems.Model, ServiceItems.ModelYear, TransactionTypes.FriendlyName AS TransactionType "
-                Sql += "FROM         OrderDetailServiceItems INNER JOIN "
-                Sql += "                      ServiceItems ON OrderDetailServiceItems.ServiceItemId = ServiceItems.Id RIGHT OUTER JOIN "
-                Sql += "                      OrderHeader ON OrderDetailServiceItems.Id = OrderHeader.OrderDetailServiceItemId RIGHT OUTER JOIN "
-                Sql += "                      TransactionTypes INNER JOIN "
-                Sql += "                      TransactionArHeader ON TransactionTypes.Id = TransactionArHeader.TransactionTypeId ON OrderHeader.Id = TransactionArHeader.OrderHeaderId "
-                Sql += String.Format("WHERE     (TransactionArHeader.CustomerId = {0}) AND (TransactionArHeader.TransactionDate <= {1}) AND ", dr("ID"), asAt.EndOfDay.ToSqlDateTime)
-                ' Only invoices, credits and debits become rows. Payments are never listed on
-                ' their own; they are totalled per charge below.
-                Sql = Sql & String.Format("                      (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {TransactionTypeWrapper.GetId(TransactionTypeKind.Charge), TransactionTypeWrapper.GetId(TransactionTypeKind.Credit), TransactionTypeWrapper.GetId(TransactionTypeKind.ArDebit)}))
-                Sql += "ORDER BY TransactionArHeader.TransactionDate"
-                Dim dr1 As SqlClient.SqlDataReader = Db.GetReader(Sql)
+            If dr.HasRows Then
+                While (dr.Read())
+                    Dim payments As Double
+                    Sql = String.Empty
+                    ' The right outer joins keep AR transactions that have no order or service item.
+                    ' For those rows Make, Model and ModelYear come back null.
+                    Sql += "SELECT     TransactionArHeader.Id, TransactionArHeader.Amount, TransactionArHeader.TransactionDate, TransactionArHeader.Reference, TransactionArHeader.CustomerId, "
+                    Sql += "                      ServiceItems.Make, ServiceItems.Model, ServiceItems.ModelYear, TransactionTypes.FriendlyName AS TransactionType "
+                    Sql += "FROM         OrderDetailServiceItems INNER JOIN "
+                    Sql += "                      ServiceItems ON OrderDetailServiceItems.ServiceItemId = ServiceItems.Id RIGHT OUTER JOIN "
+                    Sql += "                      OrderHeader ON OrderDetailServiceItems.Id = OrderHeader.OrderDetailServiceItemId RIGHT OUTER JOIN "
+                    Sql += "                      TransactionTypes INNER JOIN "
+                    Sql += "                      TransactionArHeader ON TransactionTypes.Id = TransactionArHeader.TransactionTypeId ON OrderHeader.Id = TransactionArHeader.OrderHeaderId "
+                    Sql += String.Format("WHERE     (TransactionArHeader.CustomerId = {0}) AND (TransactionArHeader.TransactionDate <= {1}) AND ", dr("ID"), asAt.EndOfDay.ToSqlDateTime)
+                    ' Only invoices, credits and debits become rows. Payments are never listed on
+                    ' their own; they are totalled per charge below.
+                    Sql = Sql & String.Format("                      (TransactionTypes.Id IN ({0})) ", String.Join(",", New Object() {TransactionTypeWrapper.GetId(TransactionTypeKind.Charge), TransactionTypeWrapper.GetId(TransactionTypeKind.Credit), TransactionTypeWrapper.GetId(TransactionTypeKind.ArDebit)}))
+                    Sql += "ORDER BY TransactionArHeader.TransactionDate"
+                    Using dr1 As SqlClient.SqlDataReader = Db.GetReader(Sql)
 
-                If dr1.HasRows Then
-                    While (dr1.Read())
-                        ' Payments are totalled only up to the same cut-off, so a later payment
-                        ' does not lower an earlier month's statement.
-                        payments = Db.GetTotalPaymentsOnCharge(CInt(dr1("ID")), asAt)
-                        Dim amount As Double = SqlWrapper.Field2Curr(dr1("Amount"))
-                        ' The balance is the plain sum, e.g. amount 100.00 with payments -40.00
-                        ' gives 60.00.
-                        Dim balance As Double = amount + payments
-                        Dim newRow As DataRow = Data.NewRow()
+                        If dr1.HasRows Then
+                            While (dr1.Read())
+                                ' Payments are totalled only up to the same cut-off, so a later payment
+                                ' does not lower an earlier month's statement.
+                                payments = Db.GetTotalPaymentsOnCharge(CInt(dr1("ID")), asAt)
+                                Dim amount As Double = SqlWrapper.Field2Curr(dr1("Amount"))
+                                ' The balance is the plain sum, e.g. amount 100.00 with payments -40.00
+                                ' gives 60.00.
+                                Dim balance As Double = amount + payments
+                                Dim newRow As DataRow = Data.NewRow()
 
-                        ' Customer fields are repeated on every transaction row. A customer with
-                        ' no qualifying transactions adds no rows and so gets no statement.
-                        newRow.Item("CustomerID") = dr("ID")
-                        newRow.Item("Amount") = SqlWrapper.Field2Curr(dr1("Amount"))
-                        newRow.Item("TransactionDate") = SqlWrapper.Field2Date(dr1("TransactionDate"))
-                        newRow.Item("TransactionType") = SqlWrapper.Field2Str(dr1("TransactionType"))
-                        newRow.Item("Reference") = SqlWrapper.Field2Str(dr1("Reference"))
+                                ' Customer fields are repeated on every transaction row. A customer with
+                                ' no qualifying transactions adds no rows and so gets no statement.
+                                newRow.Item("CustomerID") = dr("ID")
+                                newRow.Item("Amount") = SqlWrapper.Field2Curr(dr1("Amount"))
+                                newRow.Item("TransactionDate") = SqlWrapper.Field2Date(dr1("TransactionDate"))
+                                newRow.Item("TransactionType") = SqlWrapper.Field2Str(dr1("TransactionType"))
+                                newRow.Item("Reference") = SqlWrapper.Field2Str(dr1("Reference"))
 
-                        newRow.Item("LastName") = SqlWrapper.Field2Str(dr("LastName"))
-                        newRow.Item("FirstName") = SqlWrapper.Field2Str(dr("FirstName"))
-                        newRow.Item("Address") = SqlWrapper.Field2Str(dr("Address"))
-                        newRow.Item("City") = SqlWrapper.Field2Str(dr("City"))
-                        newRow.Item("Province") = SqlWrapper.Field2Str(dr("Province"))
-                        newRow.Item("PostalCode") = SqlWrapper.Field2Str(dr("PostalCode"))
-                        newRow.Item("Phone1") = SqlWrapper.Field2Str(dr("Phone1"))
-                        newRow.Item("Email") = SqlWrapper.Field2Str(dr("Email"))
+                                newRow.Item("LastName") = SqlWrapper.Field2Str(dr("LastName"))
+                                newRow.Item("FirstName") = SqlWrapper.Field2Str(dr("FirstName"))
+                                newRow.Item("Address") = SqlWrapper.Field2Str(dr("Address"))
+                                newRow.Item("City") = SqlWrapper.Field2Str(dr("City"))
+                                newRow.Item("Province") = SqlWrapper.Field2Str(dr("Province"))
+                                newRow.Item("PostalCode") = SqlWrapper.Field2Str(dr("PostalCode"))
+                                newRow.Item("Phone1") = SqlWrapper.Field2Str(dr("Phone1"))
+                                newRow.Item("Email") = SqlWrapper.Field2Str(dr("Email"))
 
-                        newRow.Item("Payments") = payments
-                        newRow.Item("InvoiceBalance") = balance
+                                newRow.Item("Payments") = payments
+                                newRow.Item("InvoiceBalance") = balance
 
-                        newRow.Item("Description") = SqlWrapper.Field2Str(dr1("ModelYear")) & " " & SqlWrapper.Field2Str(dr1("Make")) & " " & SqlWrapper.Field2Str(dr1("Model"))
-                        Data.Rows.Add(newRow)
-                    End While
-                End If
-            End While
-        End If
+                                newRow.Item("Description") = SqlWrapper.Field2Str(dr1("ModelYear")) & " " & SqlWrapper.Field2Str(dr1("Make")) & " " & SqlWrapper.Field2Str(dr1("Model"))
+                                Data.Rows.Add(newRow)
+                            End While
+                        End If
+                    End Using
+                End While
+            End If
+        End Using
 
         MyBase.GenerateData()
     End Sub
