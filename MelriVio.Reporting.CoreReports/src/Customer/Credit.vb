@@ -61,16 +61,19 @@ Public Class Credit
         End If
 
         Dim conn As New System.Data.SqlClient.SqlConnection(ConnectionString)
-        conn.Open()
-        ' Replaces any earlier table, so each run holds only this query's rows.
-        Data = New DataTable("CreditList")
-        Dim da As New SqlClient.SqlDataAdapter(selectSql, conn)
-        ' SiteId is passed as a parameter; only the sort column is built into the SQL text.
-        da.SelectCommand.Parameters.AddWithValue("@SiteId", SiteId)
+        Try
+            conn.Open()
+            ' Replaces any earlier table, so each run holds only this query's rows.
+            Data = New DataTable("CreditList")
+            Dim da As New SqlClient.SqlDataAdapter(selectSql, conn)
+            ' SiteId is passed as a parameter; only the sort column is built into the SQL text.
+            da.SelectCommand.Parameters.AddWithValue("@SiteId", SiteId)
 
-        da.Fill(Data)
-        conn.Close()
-        conn.Dispose()
+            da.Fill(Data)
+        Finally
+            conn.Close()
+            conn.Dispose()
+        End Try
 
         MyBase.GenerateData()
     End Sub
