@@ -102,14 +102,17 @@ Public Class List
         End If
 
         Dim conn As New System.Data.SqlClient.SqlConnection(ConnectionString)
-        conn.Open()
-        Data = New DataTable("CustomerList")
-        Dim da As New SqlClient.SqlDataAdapter(selectSql, conn)
-        da.SelectCommand.Parameters.AddWithValue("@SiteId", SiteId)
+        Try
+            conn.Open()
+            Data = New DataTable("CustomerList")
+            Dim da As New SqlClient.SqlDataAdapter(selectSql, conn)
+            da.SelectCommand.Parameters.AddWithValue("@SiteId", SiteId)
 
-        da.Fill(Data)
-        conn.Close()
-        conn.Dispose()
+            da.Fill(Data)
+        Finally
+            conn.Close()
+            conn.Dispose()
+        End Try
 
         MyBase.GenerateData()
     End Sub
