@@ -86,40 +86,44 @@ Public Class OutstandingChargedInvoice
         SqlString &= "WHERE     (TransactionArHeader.CurrentBalance <> 0) AND (TransactionArHeader.SiteId = " & SiteId & ") "
 
         myReader = SQLHelper.GetReader(SqlString)
+        Try
 
-        ' With no rows, the table stays empty and the base GenerateData still runs.
-        If myReader.HasRows Then
-            While myReader.Read
-                Dim dr As DataRow = Data.NewRow
-                dr("DocumentNumber") = SqlWrapper.Field2Str(myReader("DocumentNumber"))
-                dr("TransactionType") = SqlWrapper.Field2Str(myReader("TransactionType"))
-                dr("Amount") = SqlWrapper.Field2Curr(myReader("Amount"))
-                dr("CurrentBalance") = SqlWrapper.Field2Curr(myReader("CurrentBalance"))
-                dr("TransactionDate") = SqlWrapper.Field2Date(myReader("TransactionDate"))
-                dr("Id") = SqlWrapper.Field2Long(myReader("Id"))
-                dr("FirstName") = SqlWrapper.Field2Str(myReader("FirstName"))
-                dr("LastName") = SqlWrapper.Field2Str(myReader("LastName"))
-                ' ModelYear is a Short column, so the converted value has to fit in Int16 or the
-                ' assignment throws.
-                dr("ModelYear") = SqlWrapper.Field2Long(myReader("ModelYear"))
-                dr("Model") = SqlWrapper.Field2Str(myReader("Model"))
-                dr("Make") = SqlWrapper.Field2Str(myReader("Make"))
+            ' With no rows, the table stays empty and the base GenerateData still runs.
+            If myReader.HasRows Then
+                While myReader.Read
+                    Dim dr As DataRow = Data.NewRow
+                    dr("DocumentNumber") = SqlWrapper.Field2Str(myReader("DocumentNumber"))
+                    dr("TransactionType") = SqlWrapper.Field2Str(myReader("TransactionType"))
+                    dr("Amount") = SqlWrapper.Field2Curr(myReader("Amount"))
+                    dr("CurrentBalance") = SqlWrapper.Field2Curr(myReader("CurrentBalance"))
+                    dr("TransactionDate") = SqlWrapper.Field2Date(myReader("TransactionDate"))
+                    dr("Id") = SqlWrapper.Field2Long(myReader("Id"))
+                    dr("FirstName") = SqlWrapper.Field2Str(myReader("FirstName"))
+                    dr("LastName") = SqlWrapper.Field2Str(myReader("LastName"))
+                    ' ModelYear is a Short column, so the converted value has to fit in Int16 or the
+                    ' assignment throws.
+                    dr("ModelYear") = SqlWrapper.Field2Long(myReader("ModelYear"))
+                    dr("Model") = SqlWrapper.Field2Str(myReader("Model"))
+                    dr("Make") = SqlWrapper.Field2Str(myReader("Make"))
 
-                ' Invoices with no payment yet get DBNull in both payment columns, so the report
-                ' shows blanks instead of a default date or zero.
-                Dim myLastPaymentDate As Date?
-                myLastPaymentDate = SQLHelper.GetLastInvoicePaymentDate(CType(myReader("TransactionArHeaderid"), Integer))
-                If myLastPaymentDate.HasValue = True Then
-                    dr("LastPaymentDate") = SQLHelper.GetLastInvoicePaymentDate(CType(myReader("TransactionArHeaderId"), Integer))
-                    dr("LastPaymentAmount") = SQLHelper.GetLastInvoicePaymentAmount(CType(myReader("TransactionArHeaderId"), Integer))
-                Else
-                    dr("LastPaymentDate") = System.DBNull.Value
-                    dr("LastPaymentAmount") = System.DBNull.Value
-                End If
+                    ' Invoices with no payment yet get DBNull in both payment columns, so the report
+                    ' shows blanks instead of a default date or zero.
+                    Dim myLastPaymentDate As Date?
+                    myLastPaymentDate = SQLHelper.GetLastInvoicePaymentDate(CType(myReader("TransactionArHeaderid"), Integer))
+                    If myLastPaymentDate.HasValue = True Then
+                        dr("LastPaymentDate") = SQLHelper.GetLastInvoicePaymentDate(CType(myReader("TransactionArHeaderId"), Integer))
+                        dr("LastPaymentAmount") = SQLHelper.GetLastInvoicePaymentAmount(CType(myReader("TransactionArHeaderId"), Integer))
+                    Else
+                        dr("LastPaymentDate") = System.DBNull.Value
+                        dr("LastPaymentAmount") = System.DBNull.Value
+                    End If
 
-                Data.Rows.Add(dr)
-            End While
-        End If
+                    Data.Rows.Add(dr)
+                End While
+            End If
+        Finally
+                myReader.Close()
+        End Try
 
         ' Runs only after every row has been added to Data.
         MyBase.GenerateData()
