@@ -20,7 +20,7 @@ Namespace Management
                 ' The document is created on first read. Assigning Nothing makes the next read
                 ' build a new one.
                 If _Report Is Nothing Then
-                    _Report = New UnresolvedAttentionItemsReport
+                    _Report = New InspectionsDueReport
                 End If
                 Return _Report
             End Get
