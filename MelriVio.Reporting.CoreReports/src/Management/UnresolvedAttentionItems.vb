@@ -98,9 +98,9 @@ Public Class UnresolvedAttentionItems
         Dim StartDate As DateTime = p.StartDate
 
         Dim t As TextObject = CType(Me.Report.ReportDefinition.ReportObjects.Item("DescriptionTextbox"), TextObject)
-        ' VB converts a Date to text with its time unless the time is midnight, so this normally
-        ' shows the picker's time too.
-        t.Text = "For invoices since " & StartDate
+        ' VB converts a Date to text with its time unless the time is midnight, so only the
+        ' date part is shown, matching the start of day used by the query.
+        t.Text = "For invoices since " & StartDate.ToShortDateString()
 
 
         MyBase.SetCustomReportFields()
