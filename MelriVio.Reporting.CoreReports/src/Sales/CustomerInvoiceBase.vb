@@ -461,7 +461,7 @@ Public Class CustomerInvoiceBase
         mySelectQuery1 = "SELECT     OrderHeader.Id, OrderHeader.DocumentNumber, OrderHeader.DocumentDate, OrderHeader.DocumentTypeId, "
         mySelectQuery1 += "OrderHeader.StatusId, Customers.FirstName, Customers.LastName, Customers.Address, Customers.City, "
         mySelectQuery1 += "Customers.Province, Customers.PostalCode, Customers.Phone1, Customers.Phone1Type, Customers.Phone2, "
-        mySelectQuery1 += "Customers.Phone2Type, Customers.Phone3Type, Customers.Contact, OrderHeader.TotalService, OrderHeader.TotalStock,  "
+        mySelectQuery1 += "Customers.Phone2Type, Customers.Phone3, Customers.Phone3Type, Customers.Contact, OrderHeader.TotalService, OrderHeader.TotalStock,  "
         mySelectQuery1 += "OrderHeader.TotalOther, OrderHeader.TotalDiscount, OrderHeader.TotalShopSupplies, OrderHeader.SubTotal, OrderHeader.Tax1, "
         mySelectQuery1 += "OrderHeader.Tax2, OrderHeader.Total, OrderHeader.MelriVio, OrderHeader.PurchaseOrderNumber, "
         mySelectQuery1 += "OrderHeader.VoidReason, OrderHeader.Notes, OrderHeader.PrintNotes, OrderHeader.ServiceItemPlate, "
