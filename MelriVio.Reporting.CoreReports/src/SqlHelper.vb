@@ -96,10 +96,11 @@ Public Class SqlHelper
             Throw New InvalidOperationException("Sql cannot be empty")
         End If
 
-        Dim oConnection As New SqlConnection(Me.ConnectionString)
-        oConnection.Open()
-        Dim oCommand As New SqlCommand(sql, oConnection)
-        Return oCommand.ExecuteScalar()
+        Using oConnection As New SqlConnection(Me.ConnectionString)
+            oConnection.Open()
+            Dim oCommand As New SqlCommand(sql, oConnection)
+            Return oCommand.ExecuteScalar()
+        End Using
     End Function
 
     ''' <summary>
@@ -138,11 +139,16 @@ Public Class SqlHelper
 
         ' An aggregate without GROUP BY always yields exactly one row, so the loop body runs once
         ' and returns.
-        If oReader.HasRows Then
-            While oReader.Read
-                Return CStr(oReader("BFDate"))
-            End While
-        End If
+        Try
+            If oReader.HasRows Then
+                While oReader.Read
+                    If IsDBNull(oReader("BFDate")) Then Return Nothing
+                    Return CStr(oReader("BFDate"))
+                End While
+            End If
+        Finally
+            oReader.Close()
+        End Try
         Return Nothing
     End Function
 
@@ -159,11 +165,15 @@ Public Class SqlHelper
         sql += String.Format("AND (TransactionDate <= {0}) ", AsAtDate.ToSqlDateTime)
         sql += String.Format("AND (TransactionTypeId = {0})", TransactionTypeWrapper.GetId(TransactionTypeKind.Payment))
         oReader = Me.GetReader(sql)
-        If oReader.HasRows Then
-            If oReader.Read Then
-                Return Field2Curr(oReader("Payments"))
+        Try
+            If oReader.HasRows Then
+                If oReader.Read Then
+                    Return Field2Curr(oReader("Payments"))
+                End If
             End If
-        End If
+        Finally
+            oReader.Close()
+        End Try
         Return 0
     End Function
 
@@ -210,12 +220,12 @@ Public Class SqlHelper
         Dim oCommand As SqlCommand
         Dim LastPayment As Double
 
-        ' MAX picks the largest Payment amount for the header, not the one with the latest date.
-        ' GetLastInvoicePaymentDate is worked out separately and may belong to a different
-        ' payment.
-        Dim sql As String = "SELECT     MAX(TransactionArDetail.Amount) AS LastPaymentAmount "
+        ' TOP 1 ordered by TransactionDate descending picks the Payment amount with the latest date.
+        ' GetLastInvoicePaymentDate is worked out separately.
+        Dim sql As String = "SELECT     TOP 1 TransactionArDetail.Amount AS LastPaymentAmount "
         sql += "FROM         TransactionArDetail "
         sql += String.Format("WHERE     (TransactionArDetail.TransactionTypeId = {0}) AND (RelatedTransactionArHeaderId = {1}) ", TransactionTypeWrapper.GetId(TransactionTypeKind.Payment), RelatedTransactionArHeaderId)
+        sql += "ORDER BY TransactionArDetail.TransactionDate DESC"
 
         ' create connection
         Dim Connection As New SqlConnection(Me.ConnectionString)
@@ -229,7 +239,9 @@ Public Class SqlHelper
 
         If Reader.HasRows Then
             While Reader.Read
-                LastPayment = Convert.ToDouble(Reader("LastPaymentAmount"))
+                If Not IsDBNull(Reader("LastPaymentAmount")) Then
+                    LastPayment = Convert.ToDouble(Reader("LastPaymentAmount"))
+                End If
             End While
         End If
 
@@ -702,11 +714,12 @@ Public Class SqlHelper
         If oReader.HasRows Then
             While oReader.Read
                 Dim RelatedTransID As Integer = Field2Long(oReader("Id"))
-                ' Payments are counted up to Date.Today exactly as passed, since
-                ' GetTotalPaymentsOnCharge applies no EndOfDay.
-                Amount = Me.GetTotalPaymentsOnCharge(RelatedTransID, Date.Today)
+                ' Payments are counted through the end of today, since
+                ' GetTotalPaymentsOnCharge applies no EndOfDay itself.
+                Amount = Me.GetTotalPaymentsOnCharge(RelatedTransID, Date.Today.EndOfDay)
             End While
         End If
+        oReader.Close()
 
         Return Amount
 
@@ -854,6 +867,7 @@ Public Class SqlHelper
                 TaxNumber = Field2Str(oReader("BusinessNumber"))
             End While
         End If
+        oReader.Close()
         Return TaxNumber
     End Function
 
@@ -898,8 +912,8 @@ Public Class SqlHelper
 
     ''' <summary>
     ''' The order must resolve through its customer to a tax profile. With no row, ExecuteScalar
-    ''' returns Nothing and the ToString call throws. A NULL Tax1Name becomes an empty string, which
-    ''' Tax1Defined treats as undefined.
+    ''' returns Nothing, which Convert.ToString turns into an empty string. A NULL Tax1Name becomes
+    ''' an empty string, which Tax1Defined treats as undefined.
     ''' </summary>
     Public Function GetTax1Name(ByVal orderHeaderId As Integer) As String
 
@@ -921,7 +935,7 @@ Public Class SqlHelper
         Connection.Open()
 
         Dim Command As New SqlCommand(sql, Connection)
-        Dim taxName As String = Command.ExecuteScalar.ToString
+        Dim taxName As String = Convert.ToString(Command.ExecuteScalar)
         Command.Dispose()
         Connection.Close()
         Connection.Dispose()
@@ -930,7 +944,7 @@ Public Class SqlHelper
     End Function
 
     ''' <summary>
-    ''' Same rules as GetTax1Name, applied to Tax2Name.
+    ''' Same query as GetTax1Name, applied to Tax2Name.
     ''' </summary>
     Public Function GetTax2Name(ByVal orderHeaderId As Integer) As String
 
