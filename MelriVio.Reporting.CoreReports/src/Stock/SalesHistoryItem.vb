@@ -120,11 +120,11 @@ Namespace Stock
 
             Dim cmdText As String = String.Empty
 
-            ' DISTINCT is over all four columns, so an item sold under different descriptions or
+            ' DISTINCT is over all selected columns, so an item sold under different descriptions or
             ' sales categories yields one row per combination.
             cmdText = "Select DISTINCT TOP (100) PERCENT "
             cmdText &= "OrderDetailStockItems.StockItemId, StockItems.InternalCodeNumber, OrderDetailStockItems.Description, "
-            cmdText &= "OrderDetailStockItems.SalesCategoryId "
+            cmdText &= "OrderDetailStockItems.SalesCategoryId, StockItems.Name "
             cmdText &= "FROM         OrderDetailStockItems INNER JOIN "
             cmdText &= "OrderHeader ON OrderDetailStockItems.OrderHeaderId = OrderHeader.Id LEFT OUTER JOIN "
             cmdText &= "StockItems ON OrderDetailStockItems.StockItemId = StockItems.Id "
@@ -172,80 +172,81 @@ Namespace Stock
                     cmdText &= "ORDER BY StockItems.Name"
             End Select
 
-            Dim reader As SqlClient.SqlDataReader = helper.GetReader(cmdText)
-            If reader.HasRows Then
-                ' Shared across all items and years; reset after each row is added.
-                Dim MonthCount As Double() = New Double(11) {}
-                Dim cmdMonthText As String = String.Empty
-                While reader.Read
-                    ' Every item gets one row per year in the range, even for years with no sales.
-                    For i As Integer = MinYear To MaxYear
-                        If Not reader.Item("StockItemID") Is DBNull.Value Then
-                            ' The constant column is only a label; the loop below reads the
-                            ' columns named 1 to 12.
-                            cmdMonthText = "SELECT 'UnitSales', [1], [2], [3], [4], [5], [6], [7], [8], [9], [10], [11], [12]" & System.Environment.NewLine
-                            cmdMonthText &= "FROM" & System.Environment.NewLine
-                            cmdMonthText &= "(SELECT     MONTH(OrderHeader.DocumentDate) AS MonthNumber, OrderDetailStockItems.Units AS Unit" & System.Environment.NewLine
-                            cmdMonthText &= "FROM         OrderHeader INNER JOIN" & System.Environment.NewLine
-                            cmdMonthText &= "                      OrderDetailStockItems ON OrderHeader.Id = OrderDetailStockItems.OrderHeaderId" & System.Environment.NewLine
-                            cmdMonthText &= String.Format("WHERE     (OrderHeader.SiteId = {0}) ", Me.SiteId) & System.Environment.NewLine
-                            cmdMonthText &= String.Format("AND (OrderHeader.DocumentTypeId IN ({0})) ", String.Join(",", 2, 3))
-                            cmdMonthText &= "                      AND (YEAR(OrderHeader.DocumentDate) = " & i.ToString() & ")" & System.Environment.NewLine
-                            cmdMonthText &= "                      AND (OrderDetailStockItems.StockItemId = " & SqlWrapper.Field2Long(reader.Item("StockItemID")) & ") "
+            Using reader As SqlClient.SqlDataReader = helper.GetReader(cmdText)
+                If reader.HasRows Then
+                    ' Shared across all items and years; reset after each row is added.
+                    Dim MonthCount As Double() = New Double(11) {}
+                    Dim cmdMonthText As String = String.Empty
+                    While reader.Read
+                        ' Every item gets one row per year in the range, even for years with no sales.
+                        For i As Integer = MinYear To MaxYear
+                            If Not reader.Item("StockItemID") Is DBNull.Value Then
+                                ' The constant column is only a label; the loop below reads the
+                                ' columns named 1 to 12.
+                                cmdMonthText = "SELECT 'UnitSales', [1], [2], [3], [4], [5], [6], [7], [8], [9], [10], [11], [12]" & System.Environment.NewLine
+                                cmdMonthText &= "FROM" & System.Environment.NewLine
+                                cmdMonthText &= "(SELECT     MONTH(OrderHeader.DocumentDate) AS MonthNumber, OrderDetailStockItems.Units AS Unit" & System.Environment.NewLine
+                                cmdMonthText &= "FROM         OrderHeader INNER JOIN" & System.Environment.NewLine
+                                cmdMonthText &= "                      OrderDetailStockItems ON OrderHeader.Id = OrderDetailStockItems.OrderHeaderId" & System.Environment.NewLine
+                                cmdMonthText &= String.Format("WHERE     (OrderHeader.SiteId = {0}) ", Me.SiteId) & System.Environment.NewLine
+                                cmdMonthText &= String.Format("AND (OrderHeader.DocumentTypeId IN ({0})) ", String.Join(",", 2, 3))
+                                cmdMonthText &= "                      AND (YEAR(OrderHeader.DocumentDate) = " & i.ToString() & ")" & System.Environment.NewLine
+                                cmdMonthText &= "                      AND (OrderDetailStockItems.StockItemId = " & SqlWrapper.Field2Long(reader.Item("StockItemID")) & ") "
 
-                            ' The sales category is repeated here so the monthly totals match the
-                            ' filtered item list.
-                            If myControl.SalesCategoryId > 0 Then
-                                cmdMonthText &= "                      AND (OrderDetailStockItems.SalesCategoryId = " & myControl.SalesCategoryId.ToString & ") "
+                                ' The sales category is repeated here so the monthly totals match the
+                                ' filtered item list.
+                                If myControl.SalesCategoryId > 0 Then
+                                    cmdMonthText &= "                      AND (OrderDetailStockItems.SalesCategoryId = " & myControl.SalesCategoryId.ToString & ") "
+                                End If
+
+                                cmdMonthText &= "                      ) AS SourceTable" & System.Environment.NewLine
+                                cmdMonthText &= "PIVOT" & System.Environment.NewLine
+                                cmdMonthText &= "(" & System.Environment.NewLine
+                                cmdMonthText &= "SUM(Unit)" & System.Environment.NewLine
+                                cmdMonthText &= "FOR MonthNumber IN ([1], [2], [3], [4], [5], [6], [7], [8], [9], [10], [11], [12])" & System.Environment.NewLine
+                                cmdMonthText &= ") AS PivotTable" & System.Environment.NewLine
+
+                                ' A separate connection is opened because the outer reader is still
+                                ' open while this query runs.
+                                Using con As New SqlClient.SqlConnection(Me.ConnectionString)
+                                    con.Open()
+                                    Dim cmd As New SqlClient.SqlCommand(cmdMonthText, con)
+                                    Dim myMonth As SqlClient.SqlDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
+                                    If myMonth.HasRows Then
+                                        While myMonth.Read
+                                            For j As Integer = 0 To 11
+                                                ' Pivot column "1" is January; it goes to index 0 and then
+                                                ' to P1.
+                                                MonthCount(j) = SqlWrapper.Field2Curr(myMonth((j + 1).ToString))
+                                            Next
+                                        End While
+                                    End If
+                                    ' Disposing the connection also ends the month query, which is opened
+                                    ' with CloseConnection.
+                                End Using
+
+                                Dim row As DataRow = Data.NewRow()
+                                row("RepYear") = i
+                                row("MyCodeNumber") = reader("InternalCodeNumber")
+                                row("Name") = reader("Description")
+                                ' This column holds the sales category, not the stock category.
+                                row("CategoryID") = reader("SalesCategoryId")
+                                For j As Integer = 0 To 11
+                                    row("P" & (j + 1).ToString) = MonthCount(j)
+                                Next
+                                Data.Rows.Add(row)
+
+                                ' Without this reset, a year whose pivot returns no row would repeat
+                                ' the previous row's counts.
+                                For j As Integer = 0 To 11
+                                    MonthCount(j) = 0
+                                Next
+
                             End If
-
-                            cmdMonthText &= "                      ) AS SourceTable" & System.Environment.NewLine
-                            cmdMonthText &= "PIVOT" & System.Environment.NewLine
-                            cmdMonthText &= "(" & System.Environment.NewLine
-                            cmdMonthText &= "SUM(Unit)" & System.Environment.NewLine
-                            cmdMonthText &= "FOR MonthNumber IN ([1], [2], [3], [4], [5], [6], [7], [8], [9], [10], [11], [12])" & System.Environment.NewLine
-                            cmdMonthText &= ") AS PivotTable" & System.Environment.NewLine
-
-                            ' A separate connection is opened because the outer reader is still
-                            ' open while this query runs.
-                            Dim con As New SqlClient.SqlConnection(Me.ConnectionString)
-                            con.Open()
-                            Dim cmd As New SqlClient.SqlCommand(cmdMonthText, con)
-                            Dim myMonth As SqlClient.SqlDataReader = cmd.ExecuteReader(CommandBehavior.CloseConnection)
-                            If myMonth.HasRows Then
-                                While myMonth.Read
-                                    For j As Integer = 0 To 11
-                                        ' Pivot column "1" is January; it goes to index 0 and then
-                                        ' to P1.
-                                        MonthCount(j) = SqlWrapper.Field2Curr(myMonth((j + 1).ToString))
-                                    Next
-                                End While
-                            End If
-                            ' Disposing the connection also ends the month query, which is opened
-                            ' with CloseConnection.
-                            con.Dispose()
-
-                            Dim row As DataRow = Data.NewRow()
-                            row("RepYear") = i
-                            row("MyCodeNumber") = reader("InternalCodeNumber")
-                            row("Name") = reader("Description")
-                            ' This column holds the sales category, not the stock category.
-                            row("CategoryID") = reader("SalesCategoryId")
-                            For j As Integer = 0 To 11
-                                row("P" & (j + 1).ToString) = MonthCount(j)
-                            Next
-                            Data.Rows.Add(row)
-
-                            ' Without this reset, a year whose pivot returns no row would repeat
-                            ' the previous row's counts.
-                            For j As Integer = 0 To 11
-                                MonthCount(j) = 0
-                            Next
-
-                        End If
-                    Next
-                End While
-            End If
+                        Next
+                    End While
+                End If
+            End Using
             ' Called only after every row has been added to Data.
             MyBase.GenerateData()
         End Sub
