@@ -198,8 +198,8 @@ Public Class SalesHistoryParameterUserControl
         ' The cast needs every item to be a SalesCategory. The DataSource set in Load supplies
         ' them.
         Dim filter As SalesCategory = CType(Me.SalesCategoryComboBox.SelectedItem, SalesCategory)
-        Me.SalesCategoryId = filter.Id
         Me._SalesCategoryName = filter.DisplayName
+        Me.SalesCategoryId = filter.Id
 
     End Sub
 
@@ -212,8 +212,8 @@ Public Class SalesHistoryParameterUserControl
         End If
 
         Dim filter As StockCategory = CType(Me.StockCategoryComboBox.SelectedItem, StockCategory)
-        Me.StockCategoryId = filter.Id
         Me._StockCategoryName = filter.DisplayName
+        Me.StockCategoryId = filter.Id
 
     End Sub
 
