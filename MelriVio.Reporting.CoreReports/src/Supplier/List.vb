@@ -95,13 +95,16 @@ Public Class List
 
         ' Fill the dataview that will be used for the report
         Dim connection As New SqlClient.SqlConnection(ConnectionString)
-        connection.Open()
-        Me.Data = New DataTable("vwSupplierList") ' this name must match the field
-        Dim dataAdapter As New SqlDataAdapter(sql, connection)
-        dataAdapter.SelectCommand.Parameters.AddWithValue("@SiteId", Me.SiteId)
-        dataAdapter.Fill(Me.Data)
-        connection.Close()
-        connection.Dispose()
+        Try
+            connection.Open()
+            Me.Data = New DataTable("vwSupplierList") ' this name must match the field
+            Dim dataAdapter As New SqlDataAdapter(sql, connection)
+            dataAdapter.SelectCommand.Parameters.AddWithValue("@SiteId", Me.SiteId)
+            dataAdapter.Fill(Me.Data)
+        Finally
+            connection.Close()
+            connection.Dispose()
+        End Try
 
         ' This runs after Data has been filled, so the base step sees the supplier rows.
         MyBase.GenerateData()
