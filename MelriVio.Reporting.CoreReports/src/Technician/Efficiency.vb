@@ -127,6 +127,7 @@ Public Class Efficiency
                         Data.Rows.Add(row)
                     End While
                 End If
+                Reader.Close()
             End While
         End If
         MasterReader.Close()
