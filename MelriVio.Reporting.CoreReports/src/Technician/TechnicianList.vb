@@ -38,14 +38,17 @@ Public Class TechnicianList
         SQL += "ORDER BY Name"
 
         Dim Conn As New SqlConnection(ConnectionString)
-        Conn.Open()
-        Me.Data = New DataTable("TechnicianList")
-        Dim Adapter As New SqlDataAdapter(SQL, Conn)
-        ' The site ID goes in as a SQL parameter, never in the query text.
-        Adapter.SelectCommand.Parameters.AddWithValue("@SiteId", SiteId)
-        Adapter.Fill(Me.Data)
-        Conn.Close()
-        Conn.Dispose()
+        Try
+            Conn.Open()
+            Me.Data = New DataTable("TechnicianList")
+            Dim Adapter As New SqlDataAdapter(SQL, Conn)
+            ' The site ID goes in as a SQL parameter, never in the query text.
+            Adapter.SelectCommand.Parameters.AddWithValue("@SiteId", SiteId)
+            Adapter.Fill(Me.Data)
+        Finally
+            Conn.Close()
+            Conn.Dispose()
+        End Try
 
         ' The base GenerateData runs only after Data is filled.
         Call MyBase.GenerateData()
