@@ -131,9 +131,9 @@ Public Class SqlHelper
         Dim oReader As SqlDataReader
         Dim sql As String = "SELECT     MAX(TransactionDate) AS BFDate "
         sql += "From TransactionArHeader "
-        ' A transaction stamped exactly at startDate.StartOfDay is included, because the
-        ' comparison is <=.
-        sql += String.Format("WHERE TransactionDate <= {0} ", startDate.StartOfDay.ToSqlDateTime)
+        ' A transaction stamped exactly at startDate.StartOfDay is left out, as it is from the
+        ' balance forward itself.
+        sql += String.Format("WHERE TransactionDate < {0} ", startDate.StartOfDay.ToSqlDateTime)
         sql += "AND (CustomerID = " & Field2Long(CustomerID) & ")"
         oReader = Me.GetReader(sql)
 
@@ -966,7 +966,7 @@ Public Class SqlHelper
         Connection.Open()
 
         Dim Command As New SqlCommand(sql, Connection)
-        Dim taxName As String = Command.ExecuteScalar.ToString
+        Dim taxName As String = Convert.ToString(Command.ExecuteScalar)
         Command.Dispose()
         Connection.Close()
         Connection.Dispose()
