@@ -96,8 +96,8 @@ Public Class Void
         Dim EndDate As DateTime = p.EndDate
 
         Dim t As TextObject = CType(Me.Report.ReportDefinition.ReportObjects.Item("DescriptionTextbox"), TextObject)
-        ' Both dates print with the pickers' time of day unless it is midnight.
-        t.Text = "For voids dated between " & StartDate & " and " & EndDate
+        ' Only the date parts are shown, matching the whole days the query covers.
+        t.Text = "For voids dated between " & StartDate.ToShortDateString() & " and " & EndDate.ToShortDateString()
 
 
         MyBase.SetCustomReportFields()

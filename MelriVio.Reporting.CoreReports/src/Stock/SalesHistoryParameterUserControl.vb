@@ -190,8 +190,8 @@ Public Class SalesHistoryParameterUserControl
         ' With nothing selected, which includes before the DataSource is bound, the values are Id
         ' 0 and the name "All".
         If (Me.SalesCategoryComboBox.SelectedItem Is Nothing) Then
-            Me.SalesCategoryId = 0
             Me._SalesCategoryName = "All"
+            Me.SalesCategoryId = 0
             Exit Sub
         End If
 
@@ -206,8 +206,8 @@ Public Class SalesHistoryParameterUserControl
     Private Sub UpdateStockCategory()
 
         If (Me.StockCategoryComboBox.SelectedItem Is Nothing) Then
-            Me.StockCategoryId = 0
             Me._StockCategoryName = "All"
+            Me.StockCategoryId = 0
             Exit Sub
         End If
 
