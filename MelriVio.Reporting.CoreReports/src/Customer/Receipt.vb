@@ -146,11 +146,14 @@ Public Class Receipt
 
         ' The connection is opened and closed around the single Fill.
         SqlConnection = New System.Data.SqlClient.SqlConnection(ConnectionString)
-        SqlConnection.Open()
-        SqlAdapter = New SqlDataAdapter(SqlString, SqlConnection)
-        SqlAdapter.Fill(Data)
-        SqlConnection.Close()
-        SqlConnection.Dispose()
+        Try
+            SqlConnection.Open()
+            SqlAdapter = New SqlDataAdapter(SqlString, SqlConnection)
+            SqlAdapter.Fill(Data)
+        Finally
+            SqlConnection.Close()
+            SqlConnection.Dispose()
+        End Try
 
         ' If no header row matches TransactionArHeaderId, Rows(0) throws here and no detail rows
         ' are built. The receipt date becomes the as-at date for previous payments.
@@ -222,6 +225,7 @@ Public Class Receipt
                 ReceiptDetailLinePreviousPayments = 0.0
             End While
         End If
+        myReader.Close()
 
     End Sub
 

@@ -570,6 +570,7 @@ Namespace Management
 
                 End While
             End If
+            Reader.Close()
             ' The paid-out row always comes last, after the card rows. Its amount is added to the
             ' total to offset the subtraction made in the cash row.
             Dim cashPaidOutDataRow As DataRow = TotalSalesAccountedForSubreport.NewRow
@@ -670,6 +671,7 @@ Namespace Management
 
                 End While
             End If
+            Reader.Close()
             ' Me.Data always ends with at least one row; with no category sales it holds a blank
             ' name and zero amounts. The positional indexes rely on the column order set in
             ' GenerateData.
