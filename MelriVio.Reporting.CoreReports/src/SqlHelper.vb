@@ -715,8 +715,9 @@ Public Class SqlHelper
             While oReader.Read
                 Dim RelatedTransID As Integer = Field2Long(oReader("Id"))
                 ' Payments are counted through the end of today, since
-                ' GetTotalPaymentsOnCharge applies no EndOfDay itself.
-                Amount = Me.GetTotalPaymentsOnCharge(RelatedTransID, Date.Today.EndOfDay)
+                ' GetTotalPaymentsOnCharge applies no EndOfDay itself. They are stored as negative
+                ' amounts, and Abs makes the amount received positive, as at the point of sale.
+                Amount = System.Math.Abs(Me.GetTotalPaymentsOnCharge(RelatedTransID, Date.Today.EndOfDay))
             End While
         End If
         oReader.Close()
