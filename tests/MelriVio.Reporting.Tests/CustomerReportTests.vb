@@ -23,11 +23,13 @@ Public Class CustomerReportTests
         For Each x In {(100D, -45), (20D, -5), (7D, -100), (9D, 1)}
             Ar(c, x.Item1, asAt.AddDays(x.Item2), TransactionTypeKind.Charge)
         Next
+        ' One second before the Sixty bucket's first second still belongs to Ninety.
+        Ins("TransactionArHeader", "SiteId", SiteId, "CustomerId", c, "Amount", 3D, "TransactionDate", New Date(2025, 12, 31, 23, 59, 56), "TransactionTypeId", TypeId(TransactionTypeKind.Charge))
         Dim r = New AccountAgedList()
         Pick(r.ParameterControl, "AsAtDateTimePicker", New Date(2026, 3, 10))
         Dim row = Rows(Run(r).Data).Single()
         Assert.Equal("Aged, Ann", row("Name"))
-        Assert.Equal({20.0, 100.0, 0.0, 7.0, 136.0}, {row("Zero"), row("Thirty"), row("Sixty"), row("Ninety"), row("Balance")}.Select(Function(v) CDbl(v)))
+        Assert.Equal({20.0, 100.0, 0.0, 10.0, 139.0}, {row("Zero"), row("Thirty"), row("Sixty"), row("Ninety"), row("Balance")}.Select(Function(v) CDbl(v)))
     End Sub
 
     <Fact> Public Sub CreditSumsChargesOfChargeableCustomers()
@@ -55,6 +57,8 @@ Public Class CustomerReportTests
         Dim charge = Ar(c, 80D, Date.Today.AddDays(-20), TransactionTypeKind.Charge, "OrderHeaderId", o, "CurrentBalance", 50D)
         Ar(c, 60D, Date.Today, TransactionTypeKind.Charge, "OrderHeaderId", o)
         Pay(c, charge, o, 30D, Date.Today.AddDays(-3))
+        ' An earlier payment of a smaller amount, which MAX of the negative amounts would pick.
+        Pay(c, charge, o, 20D, Date.Today.AddDays(-10))
         Dim row = Rows(Run(New OutstandingChargedInvoice()).Data).Single()
         Assert.Equal({"INV-7", "Ford", "50", "30"}, {row("DocumentNumber"), row("Make"), row("CurrentBalance"), Math.Abs(CDbl(row("LastPaymentAmount")))}.Select(Function(v) CStr(v)))
         Assert.Equal(Date.Today.AddDays(-3), CDate(row("LastPaymentDate")).Date)
@@ -77,15 +81,18 @@ Public Class CustomerReportTests
         Dim cash = PaymentTypeWrapper.GetId(PaymentTypeKind.Cash)
         Ar(c, 100D, start.AddDays(-5), TransactionTypeKind.Charge, "PaymentTypeId", cash)
         Ar(c, 40D, start.AddDays(2), TransactionTypeKind.Charge, "PaymentTypeId", cash)
+        ' A charge at the start date's midnight is listed once, not also carried in the balance forward.
+        Ins("TransactionArHeader", "SiteId", SiteId, "CustomerId", c, "Amount", 15D, "TransactionDate", start, "TransactionTypeId", TypeId(TransactionTypeKind.Charge), "PaymentTypeId", cash)
         Dim o = Order(c, ServiceItem(c), "DocumentNumber", "INV-9")
         Ins("OrderCheckoutDetail", "OrderHeaderId", o, "CustomerId", c, "Amount", 25D, "PaymentTypeId", cash, "OriginalPaymentTypeId", cash, "CheckoutDate", start.AddDays(3))
         Dim r = New AccountHistory() With {.CustomerId = c}
         Pick(r.ParameterControl, "StartDateTimePicker", start)
         Pick(r.ParameterControl, "EndDateTimePicker", Date.Today)
         Run(r)
-        Assert.Equal({"BF", "AR", "POS"}, Col(r.Data, "TransactionCode"))
-        Assert.Equal({"100", "40", ""}, Col(r.Data, "Amount").Select(Function(v) CStr(If(IsDBNull(v), "", v))))
-        Assert.Equal(25.0, CDbl(Rows(r.Data)(2)("PosAmount")))
+        Assert.Equal({"BF", "AR", "AR", "POS"}, Col(r.Data, "TransactionCode"))
+        Assert.Equal({"100", "15", "40", ""}, Col(r.Data, "Amount").Select(Function(v) CStr(If(IsDBNull(v), "", v))))
+        Assert.Equal(start.AddDays(-5).AddHours(12), CDate(Rows(r.Data)(0)("TransactionDate")))
+        Assert.Equal(25.0, CDbl(Rows(r.Data)(3)("PosAmount")))
     End Sub
 
     <Fact> Public Sub StatementShowsEachChargeWithItsPaymentsAndBalance()

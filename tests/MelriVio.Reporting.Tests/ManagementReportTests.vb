@@ -20,6 +20,7 @@ Public Class ManagementReportTests
         Dim r = New InspectionsDue()
         Pick(r.ParameterControl, "DueDateTimePicker", Date.Today.AddDays(7))
         Assert.Equal({"ABC1"}, Col(Run(r).Data, "PlateNumber"))
+        Assert.IsType(Of InspectionsDueReport)(r.Report)
     End Sub
 
     <Fact> Public Sub LabourCodeListsCodesWithTheirSubItems()

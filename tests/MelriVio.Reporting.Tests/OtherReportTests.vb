@@ -64,7 +64,7 @@ Public Class OtherReportTests
     End Sub
 
     Private Function Invoice(ByRef customerId As Integer) As Integer
-        customerId = Customer("Invoiced", "TaxProfileId", Scalar("SELECT MIN(Id) FROM TaxProfiles WHERE SiteId = @SiteId"))
+        customerId = Customer("Invoiced", "TaxProfileId", Scalar("SELECT MIN(Id) FROM TaxProfiles WHERE SiteId = @SiteId"), "Phone3", "555-0103")
         Dim o = Order(customerId, ServiceItem(customerId), "DocumentNumber", "INV-42", "DocumentTypeId", CInt(OrderDocumentType.Invoice),
                       "StatusId", CInt(OrderStatus.Closed), "SubTotal", 100D, "Tax1", 13D, "Total", 113D)
         Ins("OrderDetailStockItems", "OrderHeaderId", o, "SalesCategoryId", Category("Parts"), "Description", "Battery", "Units", 1D, "Price", 100D, "LineTotal", 100D)
@@ -75,15 +75,28 @@ Public Class OtherReportTests
         Dim c As Integer, o = Invoice(c)
         Dim cash = PaymentTypeWrapper.GetId(PaymentTypeKind.Cash)
         Ins("OrderCheckoutDetail", "OrderHeaderId", o, "CustomerId", c, "Amount", 50D, "PaymentTypeId", cash, "CheckoutDate", Date.Today)
+        ' The rest went on account, and 20 of it was paid there at noon today.
+        Dim charge = Ins("TransactionArHeader", "SiteId", SiteId, "CustomerId", c, "OrderHeaderId", o, "Amount", 63D, "TransactionDate", Date.Today, "TransactionTypeId", TypeId(TransactionTypeKind.Charge))
+        Dim payment = Ins("TransactionArHeader", "SiteId", SiteId, "CustomerId", c, "Amount", -20D, "TransactionDate", Date.Today.AddHours(12), "TransactionTypeId", TypeId(TransactionTypeKind.Payment))
+        Ins("TransactionArDetail", "TransactionArHeaderId", payment, "RelatedTransactionArHeaderId", charge, "OrderHeaderId", o, "Amount", -20D,
+            "TransactionTypeId", TypeId(TransactionTypeKind.Payment), "TransactionDate", Date.Today.AddHours(12))
         Dim r = Run(New DocumentCustomerStyle1() With {.OrderHeaderId = o})
         Dim head = Rows(r.Data).Single()
-        Assert.Equal({"INV-42", "Invoiced", "113", "63"}, {head("DocumentNumber"), head("LastName"), CDbl(head("Total")), CDbl(head("AmountDue"))}.Select(Function(v) CStr(v)))
+        Assert.Equal({"INV-42", "Invoiced", "113", "43", "555-0103"}, {head("DocumentNumber"), head("LastName"), CDbl(head("Total")), CDbl(head("AmountDue")), head("Phone3")}.Select(Function(v) CStr(v)))
         Assert.Equal({"Battery"}, Col(r.StockDetailDataTable, "Description"))
         Dim invoiceText = CStr(Scalar("SELECT InvoiceText FROM DocumentTypes WHERE SiteId = @SiteId"))
         Assert.Equal({invoiceText, invoiceText & " #:"}, {Text(r, "DocumentNameTextbox"), Text(r, "DocumentNumberTextbox")})
         Assert.Equal(Scalar("SELECT MIN(Tax1Name) FROM TaxProfiles WHERE SiteId = @SiteId") & ":", Text(r, "Tax1DescriptionTextbox"))
         Assert.False(r.Report.ReportDefinition.ReportObjects("AmountPaidTextBox").ObjectFormat.EnableSuppress)
         Assert.True(r.Report.ReportDefinition.Sections("AuthorizationSection").SectionFormat.EnableSuppress)
+    End Sub
+
+    <Fact> Public Sub InvoiceOfACustomerWithoutATaxProfileHidesTheTaxNames()
+        Dim c = Customer("Untaxed")
+        Dim o = Order(c, ServiceItem(c), "DocumentNumber", "INV-43", "DocumentTypeId", CInt(OrderDocumentType.Invoice), "StatusId", CInt(OrderStatus.Closed), "Total", 100D)
+        Dim r = Run(New DocumentCustomerStyle1() With {.OrderHeaderId = o})
+        Assert.True(r.Report.ReportDefinition.ReportObjects("Tax1DescriptionTextbox").ObjectFormat.EnableSuppress)
+        Assert.True(r.Report.ReportDefinition.ReportObjects("Tax2DescriptionTextbox").ObjectFormat.EnableSuppress)
     End Sub
 
     <Fact> Public Sub TechnicianCopyAndSiteInvoiceLayoutsUseTheSameOrder()
