@@ -89,7 +89,7 @@ Public Class AccountAgedList
         query += vbTab + "Customers.LastName,  "
         query += vbTab + "Customers.Email, "
         query += vbTab + "Customers.Phone1, "
-        ' {0} is the site id and {1} to {7} are the date bounds filled in by String.Format below.
+        ' {0} is the site id and {1} to {6} are the date bounds filled in by String.Format below.
         ' BETWEEN includes both ends, so each bucket's upper bound sits one second before the
         ' lower bound of the newer bucket.
         query += vbTab + "SUM(CASE WHEN TransactionDate BETWEEN {2} AND {1} THEN Amount ELSE 0 END) AS Zero, "
@@ -128,12 +128,11 @@ Public Class AccountAgedList
         Dim ThirtyFrom As DateTime = ThirtyTo.AddDays(-30)
         Dim SixtyTo As DateTime = ThirtyFrom.AddSeconds(-1)
         Dim SixtyFrom As DateTime = SixtyTo.AddDays(-30)
-        Dim NinetyTo As DateTime = SixtyFrom.AddSeconds(-1)
 
         ' With T = AsAt.EndOfDay: Zero covers T-30d to T, Thirty covers T-60d-1s to T-30d-1s,
         ' Sixty covers T-90d-2s to T-60d-2s, and Ninety takes everything before T-90d-2s. These
         ' match the locals above.
-        query = String.Format(query, Me.SiteId, ctrl.AsAt.EndOfDay.ToSqlDateTime, CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).ToSqlDateTime, CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1).ToSqlDateTime, CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1)).AddDays(-30).ToSqlDateTime, CDate(CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1))).AddDays(-30).AddSeconds(-1).ToSqlDateTime, CDate(CDate(CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1))).AddDays(-30).AddSeconds(-1)).AddDays(-30).ToSqlDateTime, CDate(CDate(CDate(CDate(CDate(ctrl.AsAt.EndOfDay.AddDays(-30)).AddSeconds(-1))).AddDays(-30).AddSeconds(-1)).AddDays(-30).AddSeconds(-1)).ToSqlDateTime)
+        query = String.Format(query, Me.SiteId, ZeroTo.ToSqlDateTime, ZeroFrom.ToSqlDateTime, ThirtyTo.ToSqlDateTime, ThirtyFrom.ToSqlDateTime, SixtyTo.ToSqlDateTime, SixtyFrom.ToSqlDateTime)
 
         Dim rd As SqlDataReader = db.GetReader(query)
         If rd.HasRows Then
