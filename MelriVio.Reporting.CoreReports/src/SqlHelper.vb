@@ -239,9 +239,7 @@ Public Class SqlHelper
 
         If Reader.HasRows Then
             While Reader.Read
-                If Not IsDBNull(Reader("LastPaymentAmount")) Then
-                    LastPayment = Convert.ToDouble(Reader("LastPaymentAmount"))
-                End If
+                LastPayment = Convert.ToDouble(Reader("LastPaymentAmount"))
             End While
         End If
 
