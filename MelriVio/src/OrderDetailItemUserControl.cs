@@ -21,6 +21,7 @@ namespace MelriVio
         where TItem : class
     {
         private int id;
+        private object discountBeforeEdit;
         private readonly string itemName;
         private readonly string linesName;
         private IContainer components;
@@ -255,8 +256,8 @@ namespace MelriVio
                 return;
 
             // The discount is typed as a whole percent (10) and kept as a fraction (0.10), which
-            // the P0 format shows as 10 %.
-            if (e.ColumnIndex == discountColumn.Index)
+            // the P0 format shows as 10 %. An edit that left the value as it was keeps it.
+            if (e.ColumnIndex == discountColumn.Index && !Equals(line.DiscountPercent, discountBeforeEdit))
                 line.DiscountPercent = line.DiscountPercent / 100;
 
             lineChanged(line);
@@ -437,6 +438,7 @@ namespace MelriVio
             this.dataGridView.Dock = DockStyle.Fill;
             this.dataGridView.GridColor = SystemColors.ControlLight;
             this.dataGridView.Name = "dataGridView";
+            this.dataGridView.CellBeginEdit += (s, e) => discountBeforeEdit = this.dataGridView[e.ColumnIndex, e.RowIndex].Value;
             this.dataGridView.CellEndEdit += new DataGridViewCellEventHandler(this.dataGridView_CellEndEdit);
             this.dataGridView.CellMouseUp += new DataGridViewCellMouseEventHandler(this.dataGridView_CellMouseUp);
             this.dataGridView.DataError += (s, e) => { };

@@ -16,6 +16,7 @@ namespace MelriVio
 
         private int id;
         private OrderHeader orderHeader;
+        private object discountBeforeEdit;
 
         private IContainer components;
         private BindingSource bindingSource;
@@ -155,10 +156,11 @@ namespace MelriVio
             if (e.ColumnIndex == discountPercentDataGridViewTextBoxColumn.Index)
             {
                 // The discount is typed as a whole percent, such as 10, but the column's P0 format
-                // treats the stored value as a fraction, so it is divided by 100 here and 0.10 is
-                // stored. Any later handler that reads DiscountPercent gets the value after this
-                // division.
-                item.DiscountPercent = item.DiscountPercent / 100;
+                // treats the stored value as a fraction, so a new value is divided by 100 here and
+                // 0.10 is stored. An edit that left the value as it was keeps it. Any later handler
+                // that reads DiscountPercent gets the value after this division.
+                if (!Equals(item.DiscountPercent, discountBeforeEdit))
+                    item.DiscountPercent = item.DiscountPercent / 100;
 
                 // Line total is units × price × (1 − discount fraction), rounded to 2 places with
                 // the configured rounding method. For example, 2 units at 50.00 with 0.10 gives
@@ -173,6 +175,7 @@ namespace MelriVio
 
         private void dataGridView_CellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
         {
+            discountBeforeEdit = dataGridView[e.ColumnIndex, e.RowIndex].Value;
             if (e.ColumnIndex == labourSubItemDataGridViewComboBoxColumn.Index)
             {
                 DataGridViewComboBoxCell comboBoxCell = (DataGridViewComboBoxCell)dataGridView[e.ColumnIndex, e.RowIndex];

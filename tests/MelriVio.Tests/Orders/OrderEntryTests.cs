@@ -97,6 +97,18 @@ namespace MelriVio.Tests
             Application.DoEvents();
         }
 
+        /// <summary>
+        /// Enters a cell's edit and leaves it with nothing typed. .NET then ends the edit with CellEndEdit; Mono
+        /// keeps the cell in edit on a value it cannot read back, so the edit is cancelled and the event raised.
+        /// </summary>
+        static void EnterAndLeave(DataGridView grid, string column, int row)
+        {
+            grid.CurrentCell = grid[Column(grid, column), row];
+            Assert.True(grid.BeginEdit(true));
+            Assert.True(grid.CancelEdit() && grid.EndEdit());
+            Call(grid, "OnCellEndEdit", new DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row));
+        }
+
         /// <summary>Picks the first item in the item editor of a cell (the new row when row is -1).</summary>
         static void PickFirst(DataGridView grid, string column, int row)
         {
@@ -383,6 +395,7 @@ namespace MelriVio.Tests
                 Application.DoEvents();
                 Assert.Equal(new object[] { "Brake job", 1.5, 80m }, new object[] { line.Description, line.Units, line.Price });
                 Type(grid, "discountPercentDataGridViewTextBoxColumn", 0, "10");
+                EnterAndLeave(grid, "discountPercentDataGridViewTextBoxColumn", 0);
                 Type(grid, "unitsDataGridViewTextBoxColumn", 0, "2");
                 Type(grid, "technicianDataGridViewComboBoxColumn", 0, "Tom");
                 // 2 h at 80.00 less 10 %.
@@ -542,6 +555,7 @@ namespace MelriVio.Tests
                 PickFirst(grid, "OtherItem", 0);
                 Type(grid, "Units", 0, "2");
                 Type(grid, "DiscountPercent", 0, "10");
+                EnterAndLeave(grid, "DiscountPercent", 0);
                 Type(grid, "TechnicianId", 0, "Tom");
                 Assert.Equal(new[] { 180m, 20m }, new[] { Shown(form, "totalOtherTextBox"), Shown(form, "totalDiscountTextBox") });
                 Click(form, Bar(form).SaveQuickAccessButton);
