@@ -269,21 +269,17 @@ namespace MelriVio
         StockLocationListReportButtonClick(StockLocationListReportButton, new EventArgs());
     }
 
-    /// <summary>
-    /// This button uses the same caption and tooltip resources as StockSalesHistoryReportButton, so
-    /// on the ribbon the two differ only by their position in the group.
-    /// </summary>
     public XtremeCommandBars.CommandBarButton StockSalesHistoryCategoryListReportButton
     {
       get
       {
         if (_stockSalesHistoryCategoryListReportButton == null)
         {
-          _stockSalesHistoryCategoryListReportButton = addButton(StockReportsGroup, Resources.StockSalesHistoryReportButtonText);
+          _stockSalesHistoryCategoryListReportButton = addButton(StockReportsGroup, Resources.StockSalesHistoryCategoryListReportButtonText);
 
           _stockSalesHistoryCategoryListReportButton.IconId = ID_REPORT_ICON;
           _stockSalesHistoryCategoryListReportButton.Style = XtremeCommandBars.XTPButtonStyle.xtpButtonIconAndCaptionBelow;
-          _stockSalesHistoryCategoryListReportButton.TooltipText = Resources.StockSalesHistoryReportDescription;
+          _stockSalesHistoryCategoryListReportButton.TooltipText = Resources.StockSalesHistoryCategoryListReportDescription;
         }
 
         return _stockSalesHistoryCategoryListReportButton;

@@ -235,6 +235,8 @@ namespace MelriVio.Properties {
         internal static string StockLocationListReportDescription => ResourceManager.GetString("StockLocationListReportDescription", resourceCulture);
         internal static string StockPriceBookButtonText => ResourceManager.GetString("StockPriceBookButtonText", resourceCulture);
         internal static string StockPriceBookReportDescription => ResourceManager.GetString("StockPriceBookReportDescription", resourceCulture);
+        internal static string StockSalesHistoryCategoryListReportButtonText => ResourceManager.GetString("StockSalesHistoryCategoryListReportButtonText", resourceCulture);
+        internal static string StockSalesHistoryCategoryListReportDescription => ResourceManager.GetString("StockSalesHistoryCategoryListReportDescription", resourceCulture);
         internal static string StockSalesHistoryReportButtonText => ResourceManager.GetString("StockSalesHistoryReportButtonText", resourceCulture);
         internal static string StockSalesHistoryReportDescription => ResourceManager.GetString("StockSalesHistoryReportDescription", resourceCulture);
         internal static string StockTabText => ResourceManager.GetString("StockTabText", resourceCulture);

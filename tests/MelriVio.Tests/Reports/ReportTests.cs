@@ -320,7 +320,7 @@ namespace MelriVio.Tests
                 var o = NewOrder(c, NewItem(c), x => { x.DocumentDate = new DateTime(2025, sale.Item2, 10); x.DocumentTypeId = (int)OrderDocumentType.Invoice; });
                 Add(new OrderDetailStockItem { OrderHeaderId = o.Id, StockItemId = sale.Item1.Id, SalesCategoryId = parts.Id, Description = sale.Item1.Name, Units = sale.Item3 });
             }
-            var byCategory = Rows(FromRibbon("Stock", r => r.StockSalesHistoryCategoryListReportButton, p => PickCategory(p, "Hoses and belts")), "P3");
+            var byCategory = Rows(FromRibbon("Stock", r => Ribbon.Find(TestApp.Field<CommandBars>(r, "CommandBar"), "Sales History By Category"), p => PickCategory(p, "Hoses and belts")), "P3");
             Assert.Equal(new[] { 7.0, 4.0 }, new[] { byCategory.Sum(r => Convert.ToDouble(r["P3"])), byCategory.Sum(r => Convert.ToDouble(r["P7"])) });
             var item = Rows(FromWindow(() => new StockItemForm(), belt.Id, r => r.StockSalesHistoryReportButton, p => PickCategory(p, "Hoses and belts")), "P3").Single();
             Assert.Equal(new[] { 2.0, 4.0 }, new[] { Convert.ToDouble(item["P3"]), Convert.ToDouble(item["P7"]) });
