@@ -17,9 +17,13 @@ Public Class ManagementReportTests
         Dim c = Customer("Due")
         ServiceItem(c, "PlateNumber", "ABC1", "InspectionDue", Date.Today.AddDays(7).AddHours(10))
         ServiceItem(c, "PlateNumber", "LATER", "InspectionDue", Date.Today.AddDays(8))
+        ' Serviced once it had come due: listed only when the panel's check box asks for it.
+        ServiceItem(c, "PlateNumber", "DONE", "InspectionDue", Date.Today.AddDays(7), "LastServiced", Date.Today.AddDays(7).AddHours(12))
         Dim r = New InspectionsDue()
         Pick(r.ParameterControl, "DueDateTimePicker", Date.Today.AddDays(7))
         Assert.Equal({"ABC1"}, Col(Run(r).Data, "PlateNumber"))
+        CType(r.ParameterControl.Controls.Find("includeCheckBox", True)(0), CheckBox).Checked = True
+        Assert.Equal({"ABC1", "DONE"}, Col(Run(r).Data, "PlateNumber").OrderBy(Function(x) x))
         Assert.IsType(Of InspectionsDueReport)(r.Report)
     End Sub
 

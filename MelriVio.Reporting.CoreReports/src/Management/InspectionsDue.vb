@@ -82,6 +82,10 @@ Namespace Management
             sql &= String.Format("AND (ServiceItems.InspectionDue <= {0}) ", pc.DueDate.EndOfDay.ToSqlDateTime)
             sql &= "And (Customers.Inactive = 0) "
             sql &= "And (ServiceItems.Inactive = 0) "
+            ' Items serviced since they came due are listed only when the panel's Include is ticked.
+            If Not pc.Include Then
+                sql &= "And (ServiceItems.LastServiced IS NULL OR ServiceItems.LastServiced < ServiceItems.InspectionDue) "
+            End If
 
 
             sql &= "ORDER BY Customers.LastName, Customers.FirstName"
