@@ -367,10 +367,9 @@ namespace MelriVio
             if (string.IsNullOrWhiteSpace(format))
                 format = "{0}:{1}";
 
-            // Only Hours and Minutes are formatted, so 25.5 hours shows as "1:30" and whole days
-            // are dropped.
+            // Whole hours, days included, and minutes are formatted, so 25.5 hours shows as "25:30".
             var results = TimeSpan.FromHours((double)hours);
-            return string.Format(format, results.Hours, results.Minutes);
+            return string.Format(format, (int)results.TotalHours, results.Minutes);
         }
 
         public static string FractionalHoursToString(decimal hours)

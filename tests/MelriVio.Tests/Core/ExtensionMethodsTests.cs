@@ -25,6 +25,7 @@ namespace MelriVio.Tests
             Assert.Equal(new DateTime(2024, 3, 6, 15, 0, 0), new DateTime(2024, 3, 6, 15, 0, 9).RoundDateToMinuteInterval(15, RoundingDirection.RoundDown));
             Assert.Equal(1.25m, ExtensionMethods.RoundDateToMinuteInterval(1.3m, 15, RoundingDirection.Round));
             Assert.Equal(1.5m, ExtensionMethods.RoundDateToMinuteInterval(1.3m, 30, RoundingDirection.RoundUp));
+            Assert.Equal("25:30", ExtensionMethods.FractionalHoursToString(25.5m));
 
             Assert.Equal(new DateTime(2024, 3, 4), t.StartOfWeek(DayOfWeek.Monday));
             Assert.Equal(new DateTime(2024, 3, 6, 23, 59, 59), t.EndOfDay());
